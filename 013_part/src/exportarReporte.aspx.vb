@@ -1,0 +1,5 @@
+Imports System.Web.UI
+
+Partial Public Class exportarReporte
+    Inherits System.Web.UI.Page
+End Class
