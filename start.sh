@@ -17,7 +17,7 @@ PUERTO_FCGI=${PUERTO_FCGI:-$((PUERTO + 1))}
 
 mkdir -p web/App_Data
 if [ ! -f web/App_Data/samm.db ]; then
-  cat db/schema.sql db/seed.sql | sqlite3 web/App_Data/samm.db
+  cat db/schema*.sql db/seed*.sql | sqlite3 web/App_Data/samm.db
 fi
 
 TRABAJO=$(mktemp -d /tmp/samm-sitio.XXXXXX)

@@ -4,6 +4,9 @@ Namespace samm_web
     Public Class FormularioASPX
         Inherits Page
 
+        ''' <summary>La ventana emergente de la página (su controles_general_popup).</summary>
+        Public Property popup As samm_controles.controles_general_popup
+
         ''' <summary>
         ''' Guarda una preferencia del usuario dado: p_str_preferencia es "&lt;nombre&gt;;::;&lt;valor&gt;", y el
         ''' valor reemplaza al que el usuario tenía para ese nombre.
