@@ -4,9 +4,9 @@ Imports System.Web.UI.HtmlControls
 Imports samm_controles
 Imports Microsoft.VisualBasic
 ''' <summary>
-''' Has no Load handler, so it adds no tooltip script and only exposes hdd_popup to content pages.
+''' Exposes hdd_popup to content pages and, on first load, gives img_menuAnterior its tooltip script.
 ''' </summary>
-Public Class master_master_mas_FormularioAyuda
+Partial Public Class master_master_mas_FormularioAyuda
     Inherits samm_web.MasterPage
     'Metodos necesarios para la comunicación entre el MasterPage y sus paginas contenido
     Public Overrides Function s_clientHiddenPOPUP() As String
@@ -17,5 +17,16 @@ Public Class master_master_mas_FormularioAyuda
     End Function
     Public Overrides Sub s_establecerHiddenPOPUP(ByVal p_str_value As String)
         hdd_popup.Value = p_str_value
+    End Sub
+    Protected Sub Page_Load1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Attributes are kept in view state, so setting them once survives postbacks.
+        If IsPostBack = False Then
+            img_menuAnterior.Attributes("onclick") = "javascript:s_mostrarBocadillo(event,'" & web.f_str_textoDesdeArchivoRecurso("res_etiquetas", "cambioMenu") & "')"
+            img_menuAnterior.Attributes("onfocus") = "javascript:s_mostrarBocadillo(event,'" & web.f_str_textoDesdeArchivoRecurso("res_etiquetas", "cambioMenu") & "')"
+            ' Hover clears the page-wide mousedown hide, so clicking the icon keeps its bubble
+            ' open; leaving restores it.
+            img_menuAnterior.Attributes("onmouseover") = "document.onmousedown = null;"
+            img_menuAnterior.Attributes("onmouseout") = "document.onmousedown=ocultar_bocadillo;"
+        End If
     End Sub
 End Class

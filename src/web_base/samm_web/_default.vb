@@ -13,6 +13,11 @@ Namespace samm_web
         Protected WithEvents btn_ingresar As Button
         Protected WithEvents lbl_mensaje As Label
 
+        ''' <summary>Con la sesión iniciada, el inicio lleva la cabecera y el menú de las maestras.</summary>
+        Protected Sub Page_PreInit(ByVal sender As Object, ByVal e As EventArgs) Handles Me.PreInit
+            If web.f_int_usuarioActual() > 0 Then MasterPageFile = "~/master/master/master_mas_FormularioSinGrilla.master"
+        End Sub
+
         Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
             If web.f_int_usuarioActual() > 0 Then
                 pan_ingreso.Visible = False

@@ -10,4 +10,5 @@
         d.style.display = 'block';
     }
     function ocultar_bocadillo() { document.getElementById('div_bocadillo').style.display = 'none'; }
+    document.onmousedown = ocultar_bocadillo;
 </script>
