@@ -34,11 +34,15 @@ Public Class ConexionBD
     ''' <summary>Ejecuta una consulta y devuelve sus filas.</summary>
     Public Shared Function f_dtt_consultar(ByVal p_str_sql As String, ByVal ParamArray p_arr_valores() As Object) As DataTable
         Dim l_dtt As New DataTable
+        ' Las claves que el lector dice de las columnas (p. ej. el id de una subconsulta, que puede ser nulo) no se exigen.
+        Dim l_dts As New DataSet With {.EnforceConstraints = False}
+        l_dts.Tables.Add(l_dtt)
         Using l_cnn As DbConnection = f_cnn_abrir(), l_cmd As DbCommand = f_cmd_crear(l_cnn, p_str_sql, p_arr_valores)
             Using l_rdr As DbDataReader = l_cmd.ExecuteReader()
                 l_dtt.Load(l_rdr)
             End Using
         End Using
+        l_dts.Tables.Remove(l_dtt)
         l_dtt.PrimaryKey = New DataColumn() {}
         For Each l_col As DataColumn In l_dtt.Columns
             l_col.ReadOnly = False

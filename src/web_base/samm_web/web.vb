@@ -34,6 +34,12 @@ Namespace samm_web
             Return CStr(a_obj_sesion("id_empresa"))
         End Function
 
+        ''' <summary>Dirección del sitio (esquema, servidor y raíz de la aplicación), sin "/" al final.</summary>
+        Public Function f_str_sitioWeb() As String
+            Dim l_req As HttpRequest = HttpContext.Current.Request
+            Return l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath.TrimEnd("/"c)
+        End Function
+
         ''' <summary>Texto de la licencia de la instalación (appSettings "licencia" del web.config).</summary>
         Public Function f_str_licencia(ByVal p_bln As Boolean) As String
             Return ConfigurationManager.AppSettings("licencia")

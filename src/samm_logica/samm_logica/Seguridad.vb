@@ -1,0 +1,24 @@
+Namespace samm_logica
+
+    ''' <summary>Permisos de los roles sobre los formularios (tabla seg_permiso).</summary>
+    Public Class Seguridad
+
+        Private m_int_rol As Integer
+        Private m_dtt_permisos As DataTable
+
+        ''' <summary>Carga los permisos del rol.</summary>
+        Public Sub s_setPermisos(ByVal p_int_rol As Integer)
+            m_int_rol = p_int_rol
+            m_dtt_permisos = ConexionBD.f_dtt_consultar("select formulario, permiso from seg_permiso where active=1 and id_rol=@p0", p_int_rol)
+        End Sub
+
+        ''' <summary>True si el rol tiene en la barra de herramientas del formulario el permiso (la acción) dado.</summary>
+        Public Function f_bol_tienePermisoEnBarraHerramientas(ByVal p_int_rol As Integer, ByVal p_str_formulario As String, ByVal p_str_accion As String) As Boolean
+            If m_dtt_permisos Is Nothing OrElse m_int_rol <> p_int_rol Then s_setPermisos(p_int_rol)
+            Return m_dtt_permisos.Rows.Cast(Of DataRow).Any(Function(r) String.Equals(CStr(r("formulario")), p_str_formulario, StringComparison.OrdinalIgnoreCase) AndAlso
+                                                                        String.Equals(CStr(r("permiso")), p_str_accion, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+    End Class
+
+End Namespace
