@@ -134,7 +134,7 @@ Partial Class mob_app_rep_2
 
     End Sub
     Protected Sub btnAceptar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAceptar.Click
-        s_guardarTiempos()
+        If Page.IsValid Then s_guardarTiempos()
     End Sub
     Private Function f_str_detalleReporteTecnico(ByVal p_int_id As Integer) As String
         Dim str_detalle As String = ""
