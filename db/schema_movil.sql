@@ -54,6 +54,3 @@ create view view_ort_programacion as select t.*,
   from ort_programacion t left join cat_catalogo a on a.id = t.[id_catalogo.actividad] left join seg_usuario on seg_usuario.id = t.id_usuario
   left join ort_reporteTecnico r on r.id = t.id_reporteTecnico left join doc_documento d on d.id = t.[id_documento.ot];
 
--- What each role may do on each form (permiso: a toolbar action such as firmar).
-create table seg_permiso (id integer primary key, id_rol int, formulario varchar(100) collate nocase, permiso varchar(50) collate nocase,
-  fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);

@@ -26,4 +26,4 @@ insert into ort_programacion (id, [id_documento.ot], id_reporteTecnico, [id_cata
   (4, 12, 1, 2, 1, 6, '2026-01-12 09:30:00', 1, 1, 1),
   (5, 12, 1, 1, 2, 6, '2026-01-12 08:00:00', 1.5, 1, 1),
   (6, 12, 1, 2, 2, 6, '2026-01-12 09:30:00', 1, 1, 1);
-insert into seg_permiso (id, id_rol, formulario, permiso, active, id_empresa) values (1, 2, 'ort_reporteTecnico', 'firmar', 1, 1);
+insert into seg_permiso (id_rol, formulario, permiso, active, id_empresa) values (2, 'ort_reporteTecnico', 'firmar', 1, 1);

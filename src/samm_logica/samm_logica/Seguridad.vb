@@ -9,7 +9,7 @@ Namespace samm_logica
         ''' <summary>Carga los permisos del rol.</summary>
         Public Sub s_setPermisos(ByVal p_int_rol As Integer)
             m_int_rol = p_int_rol
-            m_dtt_permisos = ConexionBD.f_dtt_consultar("select formulario, permiso from seg_permiso where active=1 and id_rol=@p0", p_int_rol)
+            m_dtt_permisos = ConexionBD.f_dtt_consultar("select formulario, permiso from seg_permiso where active=1 and id_rol=@p0 and formulario is not null", p_int_rol)
         End Sub
 
         ''' <summary>True si el rol tiene en la barra de herramientas del formulario el permiso (la acción) dado.</summary>
