@@ -9,6 +9,12 @@ Namespace samcore
         ''' <summary>True si la sesión p_str_sesion está registrada y no se ha cerrado.</summary>
         Function f_bln_sesionActiva(ByVal p_str_sesion As String) As Boolean
 
+        ''' <summary>Cantidad de registros de sesión guardados (abiertos y cerrados).</summary>
+        Function f_int_obtenerCantidadRegistros() As Integer
+
+        ''' <summary>Borra los registros de las sesiones ya cerradas.</summary>
+        Sub s_depurarSesiones()
+
     End Interface
 
     ''' <summary>Crea el objeto que maneja las sesiones de los usuarios.</summary>
@@ -36,6 +42,14 @@ Namespace samcore
         Public Function f_bln_sesionActiva(ByVal p_str_sesion As String) As Boolean Implements ISesionUsuario.f_bln_sesionActiva
             Return ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from seg_sesion where sesion=@p0 and active=1", p_str_sesion) > 0
         End Function
+
+        Public Function f_int_obtenerCantidadRegistros() As Integer Implements ISesionUsuario.f_int_obtenerCantidadRegistros
+            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from seg_sesion"))
+        End Function
+
+        Public Sub s_depurarSesiones() Implements ISesionUsuario.s_depurarSesiones
+            ConexionBD.f_obj_ejecutar(Nothing, "delete from seg_sesion where active=0")
+        End Sub
 
     End Class
 

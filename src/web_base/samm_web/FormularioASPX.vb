@@ -24,6 +24,14 @@ Namespace samm_web
             If l_str_error <> "" Then Throw New ApplicationException(l_str_error)
         End Sub
 
+        ''' <summary>Cierra la sesión de usuario cuyo registro de seg_sesion tiene el id dado: su usuario deberá ingresar de nuevo.</summary>
+        Public Sub s_cerrarSesionBD(ByVal p_str_sesion As String)
+            Dim l_obj As New seg_sesion(CInt(p_str_sesion), web.f_int_usuarioActual())
+            l_obj.a_bol_active = False
+            Dim l_str_error As String = l_obj.f_strActivar(Nothing)
+            If l_str_error <> "" Then Throw New ApplicationException(l_str_error)
+        End Sub
+
     End Class
 
 End Namespace

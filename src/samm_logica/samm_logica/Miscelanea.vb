@@ -1,0 +1,13 @@
+Namespace samm_logica
+
+    ''' <summary>Utilidades generales de la lógica.</summary>
+    Public Module Miscelanea
+
+        ''' <summary>Los valores de la columna p_str_campo de la tabla, unidos por el separador.</summary>
+        Public Function f_str_campoToComas(ByVal p_dtt As DataTable, ByVal p_str_campo As String, Optional ByVal p_str_separador As String = ",") As String
+            Return String.Join(p_str_separador, p_dtt.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(p_str_campo))))
+        End Function
+
+    End Module
+
+End Namespace

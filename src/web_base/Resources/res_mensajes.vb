@@ -1,0 +1,14 @@
+Namespace Resources
+
+    ''' <summary>Mensajes del recurso global App_GlobalResources/res_mensajes.resx.</summary>
+    Friend Class res_mensajes
+
+        Public Shared ReadOnly Property errorGuardar As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "errorGuardar"))
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
