@@ -320,7 +320,7 @@ Partial Class forms_general_auditoria
             tabla_resultados = f_dtt_Consultar(f_str_filltro)
 
 
-            tabla_resultados.Columns.Add("fechaMovimiento")
+            tabla_resultados.Columns.Add("fechaMovimiento", GetType(Date))
             tabla_resultados.Columns.Add("usuario")
             Select Case rdb_tipoOperacion.SelectedIndex
 
@@ -343,7 +343,7 @@ Partial Class forms_general_auditoria
                             dtr_fila.Item("usuario") = dtr_fila.Item("usuarioModifico")
                         Else
                             dtr_fila.Item("fechaMovimiento") = CDate(dtr_fila.Item("fechaCreacion"))
-                            dtr_fila.Item("usuario") = dtr_fila.Item("usuarioModifico")
+                            dtr_fila.Item("usuario") = dtr_fila.Item("usuarioCreo")
 
                         End If
 
@@ -472,7 +472,7 @@ Partial Class forms_general_auditoria
         identificacion = miBoton.CommandArgument
         mi_sesionactiva = Session.SessionID
         ldtt_sesiones = seg_sesion.f_dttseg_sesiones("sesion='" & mi_sesionactiva & "'", "", "id", f_str_empresaActual("seg_sesion"))
-        If ldtt_sesiones.Rows.Count > 0 AndAlso identificacion <> ldtt_sesiones.Rows(0).Item("id") Then
+        If ldtt_sesiones.Rows.Count > 0 AndAlso CType(gri_sesionActiva.Rows(identificacion).FindControl(("lbl_id_sesion")), Label).Text <> ldtt_sesiones.Rows(0).Item("id") Then
             s_cerrarSesionBD(CType(gri_sesionActiva.Rows(identificacion).FindControl(("lbl_id_sesion")), Label).Text)
             s_consultar()
         End If

@@ -204,7 +204,7 @@ Public Class ayuda_indice_ayuda
         ldtv.RowFilter = "ayuda_codigo='" & Replace(p_str_tabla, "'", "''") & "'"
 
         If ldtv.Count > 0 Then
-            Dim ls_int_id As Integer = ldtv(0)("id_ayuda")
+            Dim ls_int_id As Integer = ldtv(0)("id")
             Dim i As Integer
             ldtv.RowFilter = ""
             For i = ldtv.Count To 1 Step -1
@@ -221,6 +221,7 @@ Public Class ayuda_indice_ayuda
     End Function
     Protected Sub s_enlazarNodo(ByVal sender As Object, ByVal e As TreeNodeEventArgs) Handles trvIndice.TreeNodePopulate
 
+        If m_dtt_arbol Is Nothing Then m_dtt_arbol = gui_ayuda.f_dttgui_ayudas("", "", "", f_str_empresaActual("gui_ayuda"))
         s_crearNodos(e.Node.ChildNodes, e.Node.Value)
 
     End Sub
