@@ -45,12 +45,6 @@ Namespace samm_web
             Return ConfigurationManager.AppSettings("licencia")
         End Function
 
-        ''' <summary>Dirección del sitio (esquema, servidor y aplicación), sin "/" al final.</summary>
-        Public Function f_str_sitioWeb() As String
-            Dim l_req As HttpRequest = HttpContext.Current.Request
-            Return l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath.TrimEnd("/"c)
-        End Function
-
         ''' <summary>Valor de la preferencia p_str_nombre del usuario actual; "" si no la tiene.</summary>
         Public Function f_str_leerPreferencia(ByVal p_str_nombre As String) As String
             Return CStr(If(ConexionBD.f_obj_ejecutar(Nothing, "select valor from seg_preferencia where id_usuario=@p0 and preferencia=@p1 and active=1",
