@@ -24,6 +24,11 @@ Namespace samm_web
             If l_str_error <> "" Then Throw New ApplicationException(l_str_error)
         End Sub
 
+        ''' <summary>Guarda la preferencia p_str_nombre del usuario actual con el valor dado.</summary>
+        Protected Sub s_guardarPreferencia(ByVal p_str_nombre As String, ByVal p_str_valor As String)
+            s_guardaPreferencia(p_str_nombre & ";::;" & p_str_valor, CStr(web.f_int_usuarioActual()))
+        End Sub
+
     End Class
 
 End Namespace

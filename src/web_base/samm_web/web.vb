@@ -34,6 +34,22 @@ Namespace samm_web
             Return CStr(a_obj_sesion("id_empresa"))
         End Function
 
+        ''' <summary>Dirección del sitio (esquema, servidor y raíz de la aplicación), sin "/" al final.</summary>
+        Public Function f_str_sitioWeb() As String
+            Dim l_req As HttpRequest = HttpContext.Current.Request
+            Return l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath.TrimEnd("/"c)
+        End Function
+
+        ''' <summary>Empresa del usuario actual, como texto.</summary>
+        Public Function f_str_empresaUsuario() As String
+            Return f_str_empresaActual()
+        End Function
+
+        ''' <summary>Id del tercero proveedor del usuario actual (seg_usuario.id_tercero, si es proveedor); 0 si no lo es.</summary>
+        Public Function f_int_proveedorAutenticado() As Integer
+            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select t.id from seg_usuario u join ter_tercero t on t.id=u.id_tercero where u.id=@p0 and t.esProveedor=1", f_int_usuarioActual()), 0))
+        End Function
+
         ''' <summary>Texto de la licencia de la instalación (appSettings "licencia" del web.config).</summary>
         Public Function f_str_licencia(ByVal p_bln As Boolean) As String
             Return ConfigurationManager.AppSettings("licencia")

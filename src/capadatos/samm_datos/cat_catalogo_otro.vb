@@ -1,0 +1,24 @@
+Namespace samm_datos
+
+    ''' <summary>Catálogo de gastos (otros), con su costo. (tabla cat_catalogo)</summary>
+    <Serializable>
+    Public Class cat_catalogo_otro
+        Inherits RegistroBD
+
+        Public Property a_dbl_costo As Double
+
+        Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
+            MyBase.New("cat_catalogo", p_int_id, p_int_usuario)
+        End Sub
+
+        Public Sub New(ByVal p_int_usuario As Integer)
+            MyBase.New("cat_catalogo", p_int_usuario)
+        End Sub
+
+        Public Shared Function f_dttcat_catalogo_otros(ByVal p_str_filtro As String, Optional ByVal p_str_orden As String = "", Optional ByVal p_str_columnas As String = "", Optional ByVal p_str_empresa As String = "") As DataTable
+            Return f_dtt_consultar("cat_catalogo_otro", p_str_filtro, p_str_orden, p_str_columnas, p_str_empresa)
+        End Function
+
+    End Class
+
+End Namespace

@@ -1,0 +1,21 @@
+Namespace samm_datos
+
+    ''' <summary>Documento (la cabecera de toda orden, cotización, ...): su estado y el usuario asignado. (tabla doc_documento)</summary>
+    <Serializable>
+    Public Class doc_documento
+        Inherits RegistroBD
+
+        Public Property a_int_id_estado As Integer
+        Public Property a_int_id_usuario_asignado As Integer
+
+        Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
+            MyBase.New("doc_documento", p_int_id, p_int_usuario)
+        End Sub
+
+        Public Sub New(ByVal p_int_usuario As Integer)
+            MyBase.New("doc_documento", p_int_usuario)
+        End Sub
+
+    End Class
+
+End Namespace

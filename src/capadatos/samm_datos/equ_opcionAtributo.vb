@@ -1,0 +1,22 @@
+Namespace samm_datos
+
+    ''' <summary>Opción de un atributo de tipo lista. (tabla equ_opcionAtributo)</summary>
+    <Serializable>
+    Public Class equ_opcionAtributo
+        Inherits RegistroBD
+
+        Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
+            MyBase.New("equ_opcionAtributo", p_int_id, p_int_usuario)
+        End Sub
+
+        Public Sub New(ByVal p_int_usuario As Integer)
+            MyBase.New("equ_opcionAtributo", p_int_usuario)
+        End Sub
+
+        Public Shared Function f_dttequ_opcionAtributos(ByVal p_str_filtro As String, Optional ByVal p_str_orden As String = "", Optional ByVal p_str_columnas As String = "", Optional ByVal p_str_empresa As String = "") As DataTable
+            Return f_dtt_consultar("equ_opcionAtributo", p_str_filtro, p_str_orden, p_str_columnas, p_str_empresa)
+        End Function
+
+    End Class
+
+End Namespace
