@@ -3273,6 +3273,9 @@ Partial Public Class interfaces_servicio_reporte
         If div_tecnicos.Visible AndAlso (a_dtt_tecnicos Is Nothing OrElse a_dtt_tecnicos.Rows.Count = 0) Then
             l_str_mensajes &= "<li>" & f_str_textoDesdeArchivoRecurso("res_mensajes", "tecnicosReporte") & "</li>"
         End If
+        If a_equ_equipo IsNot Nothing AndAlso div_variables.Visible AndAlso samm_logica.Equipo.f_bol_manejaHorometro(a_equ_equipo.a_int_id, False) AndAlso Not IsNumeric(txt_horometro.Text) Then
+            l_str_mensajes &= "<li>" & f_str_textoDesdeArchivoRecurso("res_mensajes", "horometroReporte") & "</li>"
+        End If
         If div_chequeo.Visible Then
             For Each l_grd_fila As GridViewRow In grd_chequeo.Rows
                 If CBool(grd_chequeo.DataKeys(l_grd_fila.RowIndex)("obligatorio")) AndAlso f_str_valorChequeo(l_grd_fila) = "" Then
@@ -3319,6 +3322,7 @@ Partial Public Class interfaces_servicio_reporte
         End If
         If div_evaluacion.Visible Then
             For Each l_dli As DataListItem In dtlDatos.Items
+                If CType(l_dli.FindControl("rbl_respuesta"), RadioButtonList).SelectedValue = "" Then Continue For
                 Dim l_obj_respuesta As New ort_reporteTecnico_evaluacion(f_int_usuarioActual())
                 l_obj_respuesta.a_int_id_reporteTecnico = p_int_idReporteTecnico
                 l_obj_respuesta.a_int_id_pregunta = CInt(CType(l_dli.FindControl("hdd_idPregunta"), HiddenField).Value)
