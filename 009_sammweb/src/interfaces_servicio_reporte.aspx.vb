@@ -3173,6 +3173,12 @@ Partial Public Class interfaces_servicio_reporte
         a_arr_txtDefecto = f_arr_textosDefecto(rbl_defecto, "trabajos")
         a_arr_txtDefectoCom = f_arr_textosDefecto(rbl_defectoCom, "compromisos")
         a_arr_txtDefectoRec = f_arr_textosDefecto(rbl_defectoRec, "recomendaciones")
+        a_dtt_actividades = New DataTable
+        a_dtt_actividades.Columns.Add("actividad")
+        a_dtt_actividades.Columns.Add("id")
+        a_dtt_actividades.Columns.Add("idactividad")
+        a_dtt_actividades.Columns.Add("duracion", GetType(Double))
+        a_dtt_actividades.Columns.Add("inicio", GetType(DateTime))
         If CInt(Request.QueryString("idProgramacion")) > 0 Then validarTiempoProgramacion()
         s_cargarsecciones()
     End Sub
