@@ -88,6 +88,8 @@ Public Class Navegador
 
     Private ReadOnly m_sit As Sitio
     Private ReadOnly m_cookies As New CookieContainer
+    ''' <summary>The User-Agent header sent, if not Nothing.</summary>
+    Public AgenteUsuario As String
 
     Public Sub New(ByVal p_sit As Sitio)
         m_sit = p_sit
@@ -113,6 +115,7 @@ Public Class Navegador
         Dim l_req As HttpWebRequest = CType(WebRequest.Create("http://127.0.0.1:" & m_sit.Puerto & "/" & p_str_ruta), HttpWebRequest)
         l_req.CookieContainer = m_cookies
         l_req.AllowAutoRedirect = False
+        If AgenteUsuario IsNot Nothing Then l_req.UserAgent = AgenteUsuario
         l_req.Timeout = 120000
         If p_str_cuerpo IsNot Nothing Then
             l_req.Method = "POST"
