@@ -145,6 +145,7 @@ Public Class Reporte
         Dim l_nav As Navegador = f_nav_admin()
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "chb_grupo", "chb_grupo=on").Texto
         Assert.Equal("True,", m_sit.Valor("select valor from seg_preferencia where id_usuario=1 and preferencia='tecnicosReporteActvidad_reporte'"))
+        Assert.Matches("id=""chb_grupo"" type=""checkbox"" name=""chb_grupo"" checked=""checked""[\s\S]*<option value=""admin\|1"">", l_nav.Obtener(m_str_ot).Texto)
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_tecnicos", "drp_tecnicos=admin|1").Texto
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_tecnicos", "drp_tecnicos=admin|1").Texto
         Assert.Equal(2, Regex.Matches(l_str, "grd_tecnicos\$ctl\d+\$lnk_quitar&#39;").Count)

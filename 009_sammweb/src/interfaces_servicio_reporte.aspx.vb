@@ -675,12 +675,12 @@ Partial Public Class interfaces_servicio_reporte
         Dim str_urlPath As String
         ' The preference key is the enum name, an underscore and the page file name without its
         ' extension. For /sitio/interfaces_servicio_reporte.aspx the key is
-        ' frm_reporteOT_interfaces_servicio_reporte.
+        ' tecnicosReporteActvidad_interfaces_servicio_reporte, the key chb_grupo_CheckedChanged saves.
         str_urlPath = HttpContext.Current.Request.Url.AbsolutePath
         Dim obj_arr = str_urlPath.Split("/")
         Dim file_nombrePagina = obj_arr(obj_arr.Length() - 1)
         Dim obj_arrPagina = file_nombrePagina.Split(".")
-        Dim file_nombre = enu_preferencias.frm_reporteOT.ToString() + "_" + obj_arrPagina(0)
+        Dim file_nombre = enu_preferencias.tecnicosReporteActvidad.ToString() + "_" + obj_arrPagina(0)
 
         Dim str_valoresPref As String
         str_valoresPref = f_str_leerPreferencia(file_nombre)

@@ -31,7 +31,6 @@ Namespace samm_logica
 
     ''' <summary>Nombres de las preferencias de los usuarios.</summary>
     Public Enum enu_preferencias
-        frm_reporteOT
         tecnicosReporteActvidad
     End Enum
 
