@@ -67,7 +67,8 @@ Public Class Reporte
         Dim l_nav As Navegador = f_nav_admin()
         Dim l_str As String = l_nav.Obtener(m_str_ot).Texto
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "cbl_actividades$1", "cbl_actividades$1=ACT-01").Texto
-        Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"drp_evaluacion=1", "dtlDatos$ctl00$rbl_respuesta=5", "rpt_variables$ctl00$txt_valor=80", "txt_horometro=1510"}).ToArray())
+        Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"drp_evaluacion=1", "dtlDatos$ctl00$rbl_respuesta=5", "rpt_variables$ctl00$txt_valor=80", "txt_horometro=1510",
+                                                                                              "drp_canalServicio=2", "txt_compromisos=Volver el lunes", "chb_recordarCompromiso=on"}).ToArray())
         Assert.Equal(302, l_res.Codigo)
         Assert.Equal("/forms/doc/doc_documento_ot.aspx", l_res.RutaUbicacion)
         Dim l_int_rep As Integer = f_int("select max(id) from ort_reporteTecnico where trabajos='Cambio de aceite del compresor'")
@@ -76,6 +77,8 @@ Public Class Reporte
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_evaluacion where id_reporteTecnico=" & l_int_rep & " and respuesta='5'"))
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_variable where id_reporteTecnico=" & l_int_rep & " and valor='80'"))
         Assert.Equal(1, f_int("select count(*) from equ_lecturaHorometro where id_documento=1 and lectura=1510"))
+        Assert.Equal(2, f_int("select id_canalAtencion from ort_reporteTecnico where id=" & l_int_rep))
+        Assert.Equal(1, f_int("select count(*) from doc_documentoComentario where id_documento=1 and comentario='Volver el lunes'"))
     End Sub
 
     <Fact>
