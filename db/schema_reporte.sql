@@ -1,5 +1,6 @@
 -- Tables and views of the service report (interfaces/servicio/reporte.aspx): work orders, equipment,
--- catalogue, checklists, schedule, the technical report and its sections.
+-- catalogue, checklists, schedule, the technical report and its sections. The tables the mobile pages
+-- create (schema_movil.sql) get the columns the report uses.
 
 alter table seg_usuario add column habilitado bit default 1;
 alter table seg_usuario add column id_cargo int;
@@ -9,16 +10,15 @@ drop view view_seg_usuario;
 create view view_seg_usuario as select t.*, seg_rol.rol as seg_rol_rol, seg_cargo.estecnico as seg_cargo_estecnico
   from seg_usuario t left join seg_rol on seg_rol.id = t.id_rol left join seg_cargo on seg_cargo.id = t.id_cargo;
 
-create table ter_tercero (id integer primary key, tercero varchar(200) collate nocase, esProveedor bit, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
-create table ter_contacto (id integer primary key, id_tercero int, id_usuario int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
-create view view_ter_contacto as select t.* from ter_contacto t;
 
-create table doc_estado (id integer primary key, estado varchar(100) collate nocase, editable bit, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
+alter table ter_tercero add column esProveedor bit default 0;
+alter table doc_estadoTipodocumento add column editable bit default 0;
+alter table doc_documento add column descripcion varchar(1000) collate nocase;
+alter table doc_documento add column id_usuario_asignado int;
+alter table doc_documento add column id_tercero_proveedor int;
+create view view_ter_contacto as select t.* from ter_contacto t;
 create table doc_tipoDocumento (id integer primary key, tipoDocumento varchar(100) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create view view_doc_tipoDocumento as select t.* from doc_tipoDocumento t;
-create table doc_documento (id integer primary key, id_tipoDocumento int, prefijo varchar(20) collate nocase, documento_numero int,
-  descripcion varchar(1000) collate nocase, id_estado int, id_usuario_asignado int, id_equipo int, id_tercero_proveedor int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
-create view view_doc_documento_ot as select t.* from doc_documento t where t.id_tipoDocumento = 1;
 create table doc_itemDocumento (id integer primary key, id_documento int, itemDocumento varchar(200) collate nocase, id_itemDocumento_superior int,
   id_catalogo int, cantidadEjecutado float, cantidadPlaneado float, esUrgente bit, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create table doc_documentoComentario (id integer primary key, id_documento int, documentoComentario varchar(200) collate nocase, comentario varchar(4000) collate nocase,
@@ -29,8 +29,10 @@ create table cat_tipoCatalogo (id integer primary key, tipoCatalogo varchar(100)
 create view view_cat_tipoCatalogo as select t.* from cat_tipoCatalogo t;
 create table cat_subtipoCatalogo (id integer primary key, subtipoCatalogo varchar(100) collate nocase, id_tipoCatalogo int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create view view_cat_subtipoCatalogo as select t.* from cat_subtipoCatalogo t;
-create table cat_catalogo (id integer primary key, catalogo varchar(200) collate nocase, codigoInventario varchar(50) collate nocase, id_subtipoCatalogo int,
-  costo float, manejaHorometro int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
+alter table cat_catalogo add column codigoInventario varchar(50) collate nocase;
+alter table cat_catalogo add column id_subtipoCatalogo int;
+alter table cat_catalogo add column costo float;
+alter table cat_catalogo add column manejaHorometro int;
 create view view_cat_catalogo as select t.* from cat_catalogo t;
 create view view_cat_catalogo_equipo as select t.* from cat_catalogo t;
 create view view_cat_catalogo_otro as select t.*, t.id_subtipoCatalogo as cat_catalogo_otro_id_subTipoCatalogo
@@ -43,8 +45,12 @@ create view view_actividadesReporteUnificado as select i.id_documento, i.id_empr
 create view view_doc_itemDocumento as select t.*, cat_catalogo.id_subtipoCatalogo as cat_catalogo_id_subtipocatalogo
   from doc_itemDocumento t left join cat_catalogo on cat_catalogo.id = t.id_catalogo;
 
-create table equ_equipo (id integer primary key, equipo varchar(200) collate nocase, [id_catalogo.equipo] int, id_equipo_superior int, id_tercero_servicio int,
-  id_estadoEquipo int, horometroActual float, ultimaLectura_fh datetime, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
+alter table equ_equipo add column [id_catalogo.equipo] int;
+alter table equ_equipo add column id_equipo_superior int;
+alter table equ_equipo add column id_tercero_servicio int;
+alter table equ_equipo add column id_estadoEquipo int;
+alter table equ_equipo add column horometroActual float;
+alter table equ_equipo add column ultimaLectura_fh datetime;
 create view view_equ_equipo as select t.* from equ_equipo t;
 create table equ_lecturaHorometro (id integer primary key, id_equipo int, lectura float, lectura_fh datetime, id_tipoTraza int, observacion varchar(200) collate nocase,
   id_documento int, id_estadoEquipo int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
@@ -79,15 +85,28 @@ create table rep_reporte (id integer primary key, reporte varchar(200) collate n
 
 create table ort_canalAtencion (id integer primary key, canalAtencion varchar(100) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create view view_ort_canalAtencion as select t.* from ort_canalAtencion t;
-create table ort_reporteTecnico (id integer primary key, inicio_fh datetime, duracion float, trabajos varchar(4000) collate nocase,
-  recomendaciones varchar(4000) collate nocase, diagnostico varchar(4000) collate nocase, compromisos varchar(4000) collate nocase, codigo varchar(100) collate nocase,
-  comentario varchar(4000) collate nocase, id_programacion int, id_canalAtencion int, oriY varchar(50), oriX varchar(50), fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
-create table ort_programacion (id integer primary key, [id_documento.ot] int, id_usuario int, id_tipoprogramacion int, id_reportetecnico int, id_programacion int,
-  [id_catalogo.actividad] int, desde_fh datetime, hasta_fh datetime, duracion float, programacion varchar(1000) collate nocase, comentario varchar(1000) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
-create view view_ort_programacion as select t.*, u.nombre as seg_usuario_nombre, u.usuario as seg_usuario_usuario, r.trabajos as ort_reportetecnico_trabajos,
-  d.prefijo as doc_documento_ot_prefijo, d.documento_numero as doc_documento_ot_documento_numero, c.catalogo as [cat_catalogo.actividad_catalogo.actividad]
-  from ort_programacion t left join seg_usuario u on u.id = t.id_usuario left join ort_reporteTecnico r on r.id = t.id_reportetecnico
-  left join doc_documento d on d.id = t.[id_documento.ot] left join cat_catalogo c on c.id = t.[id_catalogo.actividad];
+alter table ort_reporteTecnico add column inicio_fh datetime;
+alter table ort_reporteTecnico add column duracion float;
+alter table ort_reporteTecnico add column recomendaciones varchar(4000) collate nocase;
+alter table ort_reporteTecnico add column diagnostico varchar(4000) collate nocase;
+alter table ort_reporteTecnico add column compromisos varchar(4000) collate nocase;
+alter table ort_reporteTecnico add column codigo varchar(100) collate nocase;
+alter table ort_reporteTecnico add column comentario varchar(4000) collate nocase;
+alter table ort_reporteTecnico add column id_programacion int;
+alter table ort_reporteTecnico add column id_canalAtencion int;
+alter table ort_reporteTecnico add column oriY varchar(50);
+alter table ort_reporteTecnico add column oriX varchar(50);
+alter table ort_programacion add column id_programacion int;
+alter table ort_programacion add column hasta_fh datetime;
+alter table ort_programacion add column programacion varchar(1000) collate nocase;
+alter table ort_programacion add column comentario varchar(1000) collate nocase;
+drop view view_ort_programacion;
+create view view_ort_programacion as select t.*,
+  a.catalogo as [cat_catalogo.actividad_catalogo.actividad], a.duracionestimada as [cat_catalogo.actividad_duracionestimada],
+  seg_usuario.nombre as seg_usuario_nombre, seg_usuario.usuario as seg_usuario_usuario, r.trabajos as ort_reportetecnico_trabajos,
+  d.prefijo as doc_documento_ot_prefijo, d.documento_numero as doc_documento_ot_documento_numero
+  from ort_programacion t left join cat_catalogo a on a.id = t.[id_catalogo.actividad] left join seg_usuario on seg_usuario.id = t.id_usuario
+  left join ort_reporteTecnico r on r.id = t.id_reporteTecnico left join doc_documento d on d.id = t.[id_documento.ot];
 create table ort_reporteTecnico_gasto (id integer primary key, id_reporteTecnico int, id_catalogo int, cantidad float, valor float, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create table ort_reporteTecnico_falla (id integer primary key, id_reporteTecnico int, id_falla int, causas varchar(200), efectos varchar(200), fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create table ort_reporteTecnico_evaluacion (id integer primary key, id_reporteTecnico int, id_pregunta int, encuestado varchar(200) collate nocase,

@@ -2,7 +2,7 @@
 <Collection("sitio")>
 Public Class Reporte
 
-    Private Const m_str_ot As String = "interfaces/servicio/reporte.aspx?idot=1"
+    Private Const m_str_ot As String = "interfaces/servicio/reporte.aspx?idot=21"
     Private ReadOnly m_sit As Sitio
 
     Public Sub New(ByVal p_sit As Sitio)
@@ -72,19 +72,19 @@ Public Class Reporte
         Assert.Equal(302, l_res.Codigo)
         Assert.Equal("/forms/doc/doc_documento_ot.aspx", l_res.RutaUbicacion)
         Dim l_int_rep As Integer = f_int("select max(id) from ort_reporteTecnico where trabajos='Cambio de aceite del compresor'")
-        Assert.Equal(1, f_int("select count(*) from ort_programacion where id_reportetecnico=" & l_int_rep & " and [id_documento.ot]=1 and id_usuario=2 and [id_catalogo.actividad]=2"))
-        Assert.Equal("110", m_sit.Valor("select valor from [doc_documento.ot_atributo] where [id_documento.ot]=1 and id_reporteTecnico=" & l_int_rep & " and id_atributo=1"))
+        Assert.Equal(1, f_int("select count(*) from ort_programacion where id_reportetecnico=" & l_int_rep & " and [id_documento.ot]=21 and id_usuario=2 and [id_catalogo.actividad]=22"))
+        Assert.Equal("110", m_sit.Valor("select valor from [doc_documento.ot_atributo] where [id_documento.ot]=21 and id_reporteTecnico=" & l_int_rep & " and id_atributo=1"))
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_evaluacion where id_reporteTecnico=" & l_int_rep & " and respuesta='5'"))
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_variable where id_reporteTecnico=" & l_int_rep & " and valor='80'"))
-        Assert.Equal(1, f_int("select count(*) from equ_lecturaHorometro where id_documento=1 and lectura=1510"))
+        Assert.Equal(1, f_int("select count(*) from equ_lecturaHorometro where id_documento=21 and lectura=1510"))
         Assert.Equal(2, f_int("select id_canalAtencion from ort_reporteTecnico where id=" & l_int_rep))
-        Assert.Equal(1, f_int("select count(*) from doc_documentoComentario where id_documento=1 and comentario='Volver el lunes'"))
+        Assert.Equal(1, f_int("select count(*) from doc_documentoComentario where id_documento=21 and comentario='Volver el lunes'"))
     End Sub
 
     <Fact>
     Public Sub Guardar_deVisita_creaElReporteSinOrdenYVuelveAlCalendario()
         Dim l_nav As Navegador = f_nav_admin()
-        Dim l_str_ruta As String = "interfaces/servicio/reporte.aspx?idProgramacion=2"
+        Dim l_str_ruta As String = "interfaces/servicio/reporte.aspx?idProgramacion=22"
         Dim l_str As String = l_nav.Obtener(l_str_ruta).Texto
         Dim l_res As Respuesta = f_res_enviar(l_nav, l_str_ruta, l_str, "lnk_guardar")
         Assert.Equal("/forms/ort/calendario.aspx", l_res.RutaUbicacion)
@@ -106,13 +106,12 @@ Public Class Reporte
     <Fact>
     Public Sub GuardarYFirmar_enNavegador_abreElFormatoDelReporte()
         Dim l_nav As Navegador = f_nav_admin()
-        l_nav.AgenteUsuario = "Mozilla/5.0 (X11; Linux x86_64)"
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_firmar", m_arr_reporte).Texto
         Assert.Contains("/forms/ort/rep_indicador.aspx?t=ort_reporteTecnico&key=f&r=1&id=" & f_int("select max(id) from ort_reporteTecnico") & "&acep=1", l_str)
     End Sub
 
     <Theory>
-    <InlineData("admin", "interfaces/servicio/reporte.aspx?idot=2", "El estado del documento no permite reportarlo.")>
+    <InlineData("admin", "interfaces/servicio/reporte.aspx?idot=22", "El estado del documento no permite reportarlo.")>
     <InlineData("proveedor", m_str_ot, "Su empresa no presta el servicio de esta orden: no puede reportarla.")>
     Public Sub OrdenCerradaOProveedorAjeno_seRechazaConSuMensaje(ByVal p_str_usuario As String, ByVal p_str_ruta As String, ByVal p_str_mensaje As String)
         Dim l_nav As New Navegador(m_sit)
@@ -172,7 +171,7 @@ Public Class Reporte
     Public Sub GastosFallasYTextos_seCarganDeSusListas()
         Dim l_nav As Navegador = f_nav_admin()
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_subCat", "drp_subCat=3").Texto
-        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_gastos", "drp_gastos=5-GAS-01").Texto
+        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_gastos", "drp_gastos=25-GAS-01").Texto
         Assert.Contains("value=""25000"" name=""grd_gastos$ctl02$txt_valor""", l_str)
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "grd_falla$ctl02$chb_falla", "grd_falla$ctl02$chb_falla=on").Texto
         Assert.Contains("Empaque dañado", l_str)
@@ -185,9 +184,9 @@ Public Class Reporte
     Public Sub Sugeridos_seGuardanComoPendientesDelReporte()
         Dim l_nav As Navegador = f_nav_admin()
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_tipoCatalogo", "drp_documento=4", "drp_tipoCatalogo=2").Texto
-        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "cbl_catalogos$0", "cbl_catalogos$0=6").Texto
+        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "cbl_catalogos$0", "cbl_catalogos$0=26").Texto
         f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"grd_catalogosSug$ctl02$txt_cantidad=3"}).ToArray())
-        Assert.Equal(1, f_int("select count(*) from doc_pendienteDocumento where id_documento=1 and id_tipoDocumento=4 and id_catalogo=6 and cantidad=3 and id_reporteTecnico=(select max(id) from ort_reporteTecnico)"))
+        Assert.Equal(1, f_int("select count(*) from doc_pendienteDocumento where id_documento=21 and id_tipoDocumento=4 and id_catalogo=26 and cantidad=3 and id_reporteTecnico=(select max(id) from ort_reporteTecnico)"))
     End Sub
 
     <Fact>

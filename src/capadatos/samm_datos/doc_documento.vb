@@ -5,7 +5,7 @@ Namespace samm_datos
     Public Class doc_documento
         Inherits RegistroBD
 
-        Public Property a_int_id_estado As Integer
+        Public Property a_int_id_estadoTipodocumento As Integer
         Public Property a_int_id_usuario_asignado As Integer
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)

@@ -5,6 +5,7 @@ Namespace samm_datos
     Public Class ter_tercero
         Inherits RegistroBD
 
+        Public Property a_str_tercero As String
         Public Property a_bol_esProveedor As Boolean
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)

@@ -13,19 +13,9 @@ Namespace samm_logica
     ''' <summary>Reglas de los documentos.</summary>
     Public Class Documento
 
-        ''' <summary>True si el estado del documento permite editarlo (doc_estado.editable).</summary>
+        ''' <summary>True si el estado del documento permite editarlo (doc_estadoTipodocumento.editable).</summary>
         Public Shared Function f_bln_puedeEditar(ByVal p_doc As doc_documento) As Boolean
-            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_estado where id=@p0 and editable=1", p_doc.a_int_id_estado), 0)) > 0
-        End Function
-
-    End Class
-
-    ''' <summary>Utilidades generales.</summary>
-    Public Class Miscelanea
-
-        ''' <summary>Los valores de la columna p_str_campo de la tabla, unidos con p_str_separador.</summary>
-        Public Shared Function f_str_campoToComas(ByVal p_dtt As DataTable, ByVal p_str_campo As String, ByVal p_str_separador As String) As String
-            Return String.Join(p_str_separador, p_dtt.Rows.Cast(Of DataRow).Select(Function(r) r(p_str_campo).ToString()))
+            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_estadoTipodocumento where id=@p0 and editable=1", p_doc.a_int_id_estadoTipodocumento), 0)) > 0
         End Function
 
     End Class
