@@ -8,6 +8,11 @@ Namespace samm_logica
             Return GetType(Aplicacion).Assembly.GetName().Version.ToString()
         End Function
 
+        ''' <summary>Valor del parámetro general p_str_config del módulo dado para la empresa (gen_config); "" si no está.</summary>
+        Public Function f_str_parametroGeneral(ByVal p_str_config As String, ByVal p_str_modulo As String, ByVal p_str_empresa As String) As String
+            Return CStr(If(ConexionBD.f_obj_ejecutar(Nothing, "select valor from gen_config where config=@p0 and modulo=@p1 and id_empresa=@p2 and active=1", p_str_config, p_str_modulo, p_str_empresa), ""))
+        End Function
+
         ''' <summary>
         ''' Restaura (vuelve a activar) el registro p_int_id de la tabla auditada p_str_tabla; la
         ''' modificación queda a nombre de p_int_usuario. Devuelve "" o el texto del error.
