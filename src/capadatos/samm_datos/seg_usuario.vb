@@ -7,6 +7,7 @@ Namespace samm_datos
 
         Public Property a_str_usuario As String
         Public Property a_str_nombre As String
+        Public Property a_int_id_cargo As Integer
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("seg_usuario", p_int_id, p_int_usuario)

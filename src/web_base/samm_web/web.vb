@@ -41,8 +41,53 @@ Namespace samm_web
 
         ''' <summary>Valor de la preferencia p_str_nombre del usuario actual; "" si no la tiene.</summary>
         Public Function f_str_leerPreferencia(ByVal p_str_nombre As String) As String
+            'La cookie del mismo nombre (p. ej. samm_disposicionPantalla, que escribe el botón girar) manda
+            Dim l_cok As HttpCookie = HttpContext.Current.Request.Cookies(p_str_nombre)
+            If l_cok IsNot Nothing Then Return l_cok.Value
             Return CStr(If(ConexionBD.f_obj_ejecutar(Nothing, "select valor from seg_preferencia where id_usuario=@p0 and preferencia=@p1 and active=1",
                                                      f_int_usuarioActual(), p_str_nombre), ""))
+        End Function
+
+
+        ''' <summary>Id de la empresa del usuario, como texto.</summary>
+        Public Function f_str_empresaUsuario() As String
+            Return CStr(a_obj_sesion("id_empresa"))
+        End Function
+
+        ''' <summary>Indica si la empresa actual es hoja del árbol de empresas (ninguna otra cuelga de ella).</summary>
+        Public Function f_bln_empresaActualEsHoja() As Boolean
+            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from gen_empresa where id_empresa=@p0 and id<>@p0 and active=1", f_str_empresaActual())) = 0
+        End Function
+
+        ''' <summary>Indica si el usuario ve los formularios a la derecha de la grilla (samm_disposicionPantalla "0").</summary>
+        Public Function f_bol_formularioHorizontal() As Boolean
+            Return f_str_leerPreferencia("samm_disposicionPantalla") <> "" AndAlso f_str_leerPreferencia("samm_disposicionPantalla") <> "1"
+        End Function
+
+        ''' <summary>Dirección raíz del sitio, sin "/" final.</summary>
+        Public Function f_str_sitioWeb() As String
+            Dim l_req As HttpRequest = HttpContext.Current.Request
+            Return (l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath).TrimEnd("/"c)
+        End Function
+
+        ''' <summary>HTML del control (p. ej. una tabla armada en código).</summary>
+        Public Function f_str_controlToHtmlPlano(ByVal p_ctl As Control, ByVal p_bln As Boolean) As String
+            Using l_esc As New IO.StringWriter(), l_htw As New HtmlTextWriter(l_esc)
+                p_ctl.RenderControl(l_htw)
+                Return l_esc.ToString()
+            End Using
+        End Function
+
+        ''' <summary>Columnas de la grilla de la tabla lógica (gui_columnaGrilla), con el id primero, separadas por comas.</summary>
+        Public Function f_str_columnasGrilla(ByVal p_str_tabla As String, ByVal p_bln_1 As Boolean, ByVal p_bln_2 As Boolean, ByVal p_bln_3 As Boolean) As String
+            Dim l_dtt As DataTable = ConexionBD.f_dtt_consultar("select columna from gui_columnaGrilla where tabla=@p0 and active=1 order by orden", p_str_tabla)
+            Return String.Join(",", {"id"}.Concat(l_dtt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("columna")))))
+        End Function
+
+        ''' <summary>Tercero del usuario actual si su rol es de cliente; 0 si no.</summary>
+        Public Function f_int_clienteAutenticado() As Integer
+            If Not samm_logica.Perfil.f_bool_esCliente(CInt(f_str_rolActual()), f_str_empresaUsuario()) Then Return 0
+            Return samm_logica.Perfil.f_int_terceroAutenticado(f_int_usuarioActual(), f_str_empresaActual())
         End Function
 
     End Module

@@ -1,0 +1,36 @@
+Namespace samm_logica
+
+    ''' <summary>Reglas de los documentos: flujo entre tipos, estados, reporte y edición.</summary>
+    Public Class Documento
+
+        ''' <summary>
+        ''' Indica si se puede crear un documento del tipo dado: sin documento fuente siempre; desde
+        ''' uno, si el flujo (doc_flujodocumento) va de su tipo al tipo dado.
+        ''' </summary>
+        Public Shared Function f_bln_puedeCrear(ByVal p_doc_fuente As doc_documento, ByVal p_enu_tipo As enu_tipoDocumento, ByVal p_str_empresa As String) As Boolean
+            If p_doc_fuente.a_int_id <= 0 Then Return True
+            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_flujodocumento where id_tipoDocumento_origen=@p0 and id_tipoDocumento_destino=@p1 and active=1",
+                                                  p_doc_fuente.a_int_id_tipoDocumento, CInt(p_enu_tipo))) > 0
+        End Function
+
+        ''' <summary>Id del estado de código dado (NUE, APR, CER, CAN) del tipo de documento; 0 si no está.</summary>
+        Public Shared Function f_int_estadoDocumento(ByVal p_str_codigo As String, ByVal p_enu_tipo As enu_tipoDocumento, ByVal p_str_empresa As String) As Integer
+            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select id from doc_estadoTipoDocumento where codigo=@p0 and id_tipoDocumento=@p1 and active=1",
+                                                     p_str_codigo, CInt(p_enu_tipo)), 0))
+        End Function
+
+        ''' <summary>Id del reporte (rep_reporte) con el que se imprime el tipo del documento; 0 si no tiene.</summary>
+        Public Shared Function f_int_obtener_idReporte(ByVal p_int_documento As Integer, ByVal p_int_usuario As Integer, ByVal p_str_empresa As String) As Integer
+            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select r.id from rep_reporte r join doc_documento d on d.id_tipoDocumento=r.id_tipoDocumento where d.id=@p0 and r.active=1",
+                                                     p_int_documento), 0))
+        End Function
+
+        ''' <summary>Un documento se edita mientras no esté cerrado ni cancelado.</summary>
+        Public Shared Function f_bln_puedeEditar(ByVal p_int_documento As Integer) As Boolean
+            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_documento d join doc_estadoTipoDocumento e on e.id=d.id_estadoTipoDocumento" &
+                                                  " where d.id=@p0 and e.codigo in ('CER','CAN')", p_int_documento)) = 0
+        End Function
+
+    End Class
+
+End Namespace

@@ -1,0 +1,14 @@
+Namespace Resources
+
+    ''' <summary>Textos del recurso global App_GlobalResources/res_controles.resx.</summary>
+    Friend Class res_controles
+
+        Public Shared ReadOnly Property eliminar As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "eliminar"))
+            End Get
+        End Property
+
+    End Class
+
+End Namespace

@@ -1,0 +1,14 @@
+Namespace Resources
+
+    ''' <summary>Textos del recurso global App_GlobalResources/res_mensajes.resx.</summary>
+    Friend Class res_mensajes
+
+        Public Shared ReadOnly Property confirmarEliminacion As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "confirmarEliminacion"))
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
