@@ -59,9 +59,9 @@ create view view_doc_documento_gasto as select t.*, e.estadoTipoDocumento as doc
   t.id_documento as doc_documento_gasto_id_documento, q.equipo as equ_equipo_equipo, q.id_tercero as equ_equipo_id_tercero, q.id_tercero_servicio as equ_equipo_id_tercero_servicio,
   t.id_tercero_cliente as doc_documento_ot_id_tercero_cliente, t.id_tercero_proveedor as doc_documento_ot_id_tercero_proveedor, p.tercero as ter_tercero_proveedor
   from doc_documento t left join doc_estadoTipoDocumento e on e.id = t.id_estadoTipoDocumento left join equ_equipo q on q.id = t.id_equipo
-  left join ter_tercero p on p.id = t.id_tercero_proveedor where t.id_tipoDocumento = 2;
+  left join ter_tercero p on p.id = t.id_tercero_proveedor where t.id_tipoDocumento = 2 and t.active = 1;
 create view view_doc_documento_cotizacion as select t.*, e.estadoTipoDocumento as doc_estadoTipoDocumento_estadoTipoDocumento,
   t.id_subtipodocumento as doc_documento_cotizacion_id_subtipodocumento, t.id_tercero_cliente as doc_documento_cotizacion_id_tercero_cliente,
   t.id_tercero_proveedor as doc_documento_cotizacion_id_tercero_proveedor, q.id_tercero as equ_equipo_id_tercero, c.tercero as ter_tercero_cliente
   from doc_documento t left join doc_estadoTipoDocumento e on e.id = t.id_estadoTipoDocumento left join equ_equipo q on q.id = t.id_equipo
-  left join ter_tercero c on c.id = t.id_tercero_cliente where t.id_tipoDocumento = 3;
+  left join ter_tercero c on c.id = t.id_tercero_cliente where t.id_tipoDocumento = 3 and t.active = 1;

@@ -110,7 +110,7 @@ Public Class frm_doc_doc_documento_gasto
         'Estableciendo estado inicial de los botones
         Dim l_seg_seguridad As New Seguridad
         l_seg_seguridad.s_setPermisos(CType(f_str_rolActual(), Integer))
-        m_bln_puedeEliminar = False
+        m_bln_puedeEliminar = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "eliminar")
 
         imbImprimir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "imprimir")
         imbExportar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "exportar")
@@ -668,7 +668,7 @@ Public Class frm_doc_doc_documento_gasto
 
         Tabs.s_habilitarLinks(a_int_idRegistroSeleccionado)
 
-        If m_bln_puedeEliminar Then imbEliminar.Enabled = False Else imbEliminar.Enabled = False
+        If m_bln_puedeEliminar Then imbEliminar.Enabled = True Else imbEliminar.Enabled = False
 
         s_bloquearPorEstado(m_obj_formulario, Me.a_int_idRegistroSeleccionado)
 

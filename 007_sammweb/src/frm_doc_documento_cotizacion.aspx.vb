@@ -166,6 +166,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             s_mostrarTab(Right(m_mvw.Views(m_mvw.ActiveViewIndex).ID, m_mvw.Views(m_mvw.ActiveViewIndex).ID.Length - 4))
         End If
 
+        m_obj_documento = New doc_documento(a_int_idRegistroSeleccionado, web.f_int_usuarioActual)
         s_llenarInformacion()
 
         Me.m_obj_formulario.Focus()
@@ -250,7 +251,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         obj_seguridad.s_setPermisos(CInt(web.f_str_rolActual()))
 
-        m_bln_puedeEliminar = False
+        m_bln_puedeEliminar = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "eliminar")
 
         Me.imbImprimir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "imprimir")
         Me.imbExportar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "exportar")
