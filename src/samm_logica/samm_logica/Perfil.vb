@@ -48,13 +48,4 @@ Namespace samm_logica
 
     End Class
 
-    Public Class Miscelanea
-
-        ''' <summary>Valores de la columna de la tabla, separados por p_str_separador.</summary>
-        Public Shared Function f_str_campoToComas(ByVal p_dtt As DataTable, ByVal p_str_columna As String, ByVal p_str_separador As String) As String
-            Return String.Join(p_str_separador, p_dtt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(p_str_columna))))
-        End Function
-
-    End Class
-
 End Namespace

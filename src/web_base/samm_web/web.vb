@@ -34,6 +34,12 @@ Namespace samm_web
             Return CStr(a_obj_sesion("id_empresa"))
         End Function
 
+        ''' <summary>Dirección del sitio (esquema, servidor y raíz de la aplicación), sin "/" al final.</summary>
+        Public Function f_str_sitioWeb() As String
+            Dim l_req As HttpRequest = HttpContext.Current.Request
+            Return l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath.TrimEnd("/"c)
+        End Function
+
         ''' <summary>Texto de la licencia de la instalación (appSettings "licencia" del web.config).</summary>
         Public Function f_str_licencia(ByVal p_bln As Boolean) As String
             Return ConfigurationManager.AppSettings("licencia")
@@ -62,12 +68,6 @@ Namespace samm_web
         ''' <summary>Indica si el usuario ve los formularios a la derecha de la grilla (samm_disposicionPantalla "0").</summary>
         Public Function f_bol_formularioHorizontal() As Boolean
             Return f_str_leerPreferencia("samm_disposicionPantalla") <> "" AndAlso f_str_leerPreferencia("samm_disposicionPantalla") <> "1"
-        End Function
-
-        ''' <summary>Dirección raíz del sitio, sin "/" final.</summary>
-        Public Function f_str_sitioWeb() As String
-            Dim l_req As HttpRequest = HttpContext.Current.Request
-            Return (l_req.Url.GetLeftPart(UriPartial.Authority) & l_req.ApplicationPath).TrimEnd("/"c)
         End Function
 
         ''' <summary>HTML del control (p. ej. una tabla armada en código).</summary>
