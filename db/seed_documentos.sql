@@ -9,14 +9,14 @@ alter table doc_documento add column documento varchar(200) collate nocase;
 alter table doc_documento add column fecha datetime;
 alter table doc_documento add column trm float default 0;
 alter table doc_documento add column valor float default 0;
-alter table doc_documento add column id_documento int;
+alter table doc_documento add column id_documentoFuente int;
 alter table doc_documento add column id_tercero_proveedor int;
 alter table doc_documento add column id_subtipodocumento int;
 alter table doc_documento add column id_sucursal int;
 alter table doc_documento add column observaciones varchar(2000) collate nocase;
 create view view_doc_documento_gasto as select t.*, e.estadotipodocumento as doc_estadoTipoDocumento_estadoTipoDocumento,
   e.codigo as doc_documento_gasto_doc_estadoTipoDocumento_estadoTipodocumento_codigo, t.id_estadoTipoDocumento as doc_documento_gasto_id_estadoTipodocumento,
-  t.id_documento as doc_documento_gasto_id_documento, q.equipo as equ_equipo_equipo, q.id_tercero as equ_equipo_id_tercero, q.id_tercero_servicio as equ_equipo_id_tercero_servicio,
+  t.id_documentoFuente as doc_documento_gasto_id_documento, q.equipo as equ_equipo_equipo, q.id_tercero as equ_equipo_id_tercero, q.id_tercero_servicio as equ_equipo_id_tercero_servicio,
   t.id_tercero_cliente as doc_documento_ot_id_tercero_cliente, t.id_tercero_proveedor as doc_documento_ot_id_tercero_proveedor, p.tercero as ter_tercero_proveedor
   from doc_documento t left join doc_estadoTipodocumento e on e.id = t.id_estadoTipoDocumento left join equ_equipo q on q.id = t.id_equipo
   left join ter_tercero p on p.id = t.id_tercero_proveedor where t.id_tipoDocumento = 2 and t.active = 1;
@@ -79,7 +79,7 @@ insert into gui_columnaGrilla (tabla, columna, orden, active, id_empresa) values
   ('doc_documento.cotizacion', 'trm', 4, 1, 1), ('doc_documento.cotizacion', 'doc_estadoTipoDocumento_estadoTipoDocumento', 5, 1, 1),
   ('doc_documento.cotizacion', 'ter_tercero_cliente', 6, 1, 1);
 
-insert into doc_documento (id, id_tipoDocumento, documento, fecha, id_estadoTipoDocumento, trm, valor, id_equipo, id_documento, id_tercero_cliente,
+insert into doc_documento (id, id_tipoDocumento, documento, fecha, id_estadoTipoDocumento, trm, valor, id_equipo, id_documentoFuente, id_tercero_cliente,
   id_tercero_proveedor, id_sucursal, observaciones, fechaCreacion, id_usuario_creo, fechaModificacion, id_usuario_modifico, active, id_empresa) values
   (101, 2, 'GAS-0001 Repuestos compresor', '2024-03-01', 21, 0, 350000, 21, null, 1, 21, 1, 'Filtros y correas', '2024-03-01 08:00:00', 1, '2024-03-01 08:00:00', 1, 1, 1),
   (102, 2, 'GAS-0002 Combustible camión', '2024-03-05', 22, 0, 180000, 22, null, 2, 21, 2, '', '2024-03-05 08:00:00', 1, '2024-03-05 08:00:00', 1, 1, 1),

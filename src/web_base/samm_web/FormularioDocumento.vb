@@ -72,7 +72,7 @@ Namespace samm_web
         ''' <summary>Documentos relacionados: el documento del que salió y los que salieron de él (con el equipo, si lo tiene).</summary>
         Public Function f_tbl_linksDoc(ByVal p_int_id As Integer, Optional ByVal p_int_idEquipo As Integer = 0) As Table
             Dim l_tbl As New Table
-            Dim l_dtt As DataTable = ConexionBD.f_dtt_consultar("select id from doc_documento where active=1 and (id=(select id_documento from doc_documento where id=@p0) or id_documento=@p0)", p_int_id)
+            Dim l_dtt As DataTable = ConexionBD.f_dtt_consultar("select id from doc_documento where active=1 and (id=(select id_documentoFuente from doc_documento where id=@p0) or id_documentoFuente=@p0)", p_int_id)
             For Each l_dtr As DataRow In l_dtt.Rows
                 Dim l_tbr As New TableRow
                 Dim l_tbc As New TableCell
