@@ -1,7 +1,13 @@
 Namespace Resources
 
-    ''' <summary>Textos del recurso global App_GlobalResources/res_mensajes.resx.</summary>
+    ''' <summary>Mensajes del recurso global App_GlobalResources/res_mensajes.resx.</summary>
     Friend Class res_mensajes
+
+        Public Shared ReadOnly Property errorGuardar As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "errorGuardar"))
+            End Get
+        End Property
 
         Public Shared ReadOnly Property confirmarEliminacion As String
             Get
