@@ -48,16 +48,22 @@ Public Class Documentos
         Assert.Matches("lbl_cantidad"">\d+ registros<", l_str)
         l_str = l_nav.Obtener(c_str_cotizacion).Texto
         Assert.Contains("COT-0003 Llantas cami&#243;n", l_str)
-        'The technician is a salesperson: only the quotations of his clients (and branch)
-        l_str = f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto
+        'A salesperson (the technician, given that position) sees only the quotations of his clients and branch
+        m_sit.Consultar("update seg_usuario set id_cargo=12 where id=2")
+        Try
+            l_str = f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto
+        Finally
+            m_sit.Consultar("update seg_usuario set id_cargo=1 where id=2")
+        End Try
         Assert.Contains("COT-0001 Mantenimiento compresor", l_str)
         Assert.DoesNotContain("COT-0003", l_str)
+        Assert.Contains("COT-0003", f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto)
     End Sub
 
     <Fact>
     Public Sub Listar_filtraPorLosParametrosDeLaDireccion()
         Dim l_nav As Navegador = f_nav_ingresar("admin")
-        Dim l_str As String = l_nav.Obtener(c_str_gasto & "?est=23").Texto
+        Dim l_str As String = l_nav.Obtener(c_str_gasto & "?est=53").Texto
         Assert.Contains("GAS-0003 Lubricantes", l_str)
         Assert.DoesNotContain("GAS-0002", l_str)
         l_str = l_nav.Obtener(c_str_gasto & "?es=a").Texto
@@ -81,12 +87,12 @@ Public Class Documentos
         l_str = l_nav.Obtener(c_str_cotizacion & "?id=201").Texto
         Assert.Matches("(?s)Nueva.*No\. 201.*COT-0001.*3950,5", f_str_informacion(l_str))
         Assert.Matches("(?s)<div class=""informacionMovil"">.*No\. 201", l_str)
-        Assert.Contains("popup_ventanaNuevo(&#39;doc_documento_cotizacion&#39;,&#39;firma&#39;,null,null,&#39;&amp;qry=r=1|id=201|acep=1&#39;)", l_str)
+        Assert.Contains("popup_ventanaNuevo(&#39;doc_documento_cotizacion&#39;,&#39;firma&#39;,null,null,&#39;&amp;qry=r=11|id=201|acep=1&#39;)", l_str)
     End Sub
 
     <Theory>
-    <InlineData(c_str_gasto, "2", "21")>
-    <InlineData(c_str_cotizacion, "3", "31")>
+    <InlineData(c_str_gasto, "5", "51")>
+    <InlineData(c_str_cotizacion, "2", "31")>
     Public Sub Nuevo_guardaElDocumentoNuevoYLoLista(ByVal p_str_pagina As String, ByVal p_str_tipo As String, ByVal p_str_estado As String)
         Dim l_nav As Navegador = f_nav_ingresar("admin")
         Dim l_str As String = f_str_enviar(l_nav, p_str_pagina, l_nav.Obtener(p_str_pagina).Texto, "imbNuevo")
@@ -117,7 +123,7 @@ Public Class Documentos
         Dim l_nav As Navegador = f_nav_ingresar("admin")
         Dim l_str As String = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion & "?id=203").Texto, "imbDuplicar")
         l_str = f_str_enviar(l_nav, c_str_cotizacion, l_str, "txt_documento=COT-0003 copia", "btn_guardar=Guardar")
-        Assert.Equal("3|31|2400000|2024-03-07 00:00:00", String.Join("|", m_sit.Consultar(
+        Assert.Equal("2|31|2400000|2024-03-07 00:00:00", String.Join("|", m_sit.Consultar(
             "select id_tipoDocumento, id_estadoTipoDocumento, valor, fecha || '' from doc_documento where documento='COT-0003 copia'").Rows(0).ItemArray))
         Assert.Equal("COT-0003 Llantas camión", m_sit.Valor("select documento from doc_documento where id=203"))
         'The technician may not duplicate
@@ -130,9 +136,9 @@ Public Class Documentos
         Dim l_str As String = f_str_enviar(l_nav, c_str_gasto, l_nav.Obtener(c_str_gasto & "?id=101").Texto, "imb_aprobar")
         Assert.Contains("popupInterno_lbl_titulo"">Cambiar el estado del documento<", l_str)
         'Approving offers only the approved state
-        Assert.Matches("(?s)ddl_estado""[^>]*>\s*<option value=""22"">Aprobado</option>\s*</select>", l_str)
-        l_str = f_str_enviar(l_nav, c_str_gasto, l_str, "ddl_estado=22", "btn_aceptar=Aceptar")
-        Assert.Equal(22L, m_sit.Valor("select id_estadoTipoDocumento from doc_documento where id=101"))
+        Assert.Matches("(?s)ddl_estado""[^>]*>\s*<option value=""52"">Aprobado</option>\s*</select>", l_str)
+        l_str = f_str_enviar(l_nav, c_str_gasto, l_str, "ddl_estado=52", "btn_aceptar=Aceptar")
+        Assert.Equal(52L, m_sit.Valor("select id_estadoTipoDocumento from doc_documento where id=101"))
         Assert.Matches("(?s)Aprobado.*No\. 101", f_str_informacion(l_str))
         Assert.Contains("barraHerramientas$imb_cerrar", l_str)
         'Cotizacion: the generic state change, any state of its type

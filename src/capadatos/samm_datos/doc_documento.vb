@@ -1,6 +1,6 @@
 Namespace samm_datos
 
-    ''' <summary>Registro de la tabla doc_documento (todo documento; su tipo en id_tipoDocumento).</summary>
+    ''' <summary>Documento (la cabecera de toda orden, cotización, ...): su estado y el usuario asignado. (tabla doc_documento)</summary>
     <Serializable>
     Public Class doc_documento
         Inherits RegistroBD
@@ -16,6 +16,7 @@ Namespace samm_datos
         Public Property a_int_id_tercero_proveedor As Integer
         Public Property a_int_id_sucursal As Integer
         Public Property a_str_observaciones As String
+        Public Property a_int_id_usuario_asignado As Integer
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("doc_documento", p_int_id, p_int_usuario)

@@ -25,10 +25,14 @@ Namespace samm_logica
                                                      p_int_documento), 0))
         End Function
 
-        ''' <summary>Un documento se edita mientras no esté cerrado ni cancelado.</summary>
+        ''' <summary>True si el estado del documento de id dado permite editarlo.</summary>
         Public Shared Function f_bln_puedeEditar(ByVal p_int_documento As Integer) As Boolean
-            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_documento d join doc_estadoTipoDocumento e on e.id=d.id_estadoTipoDocumento" &
-                                                  " where d.id=@p0 and e.codigo in ('CER','CAN')", p_int_documento)) = 0
+            Return f_bln_puedeEditar(New doc_documento(p_int_documento, -1))
+        End Function
+
+        ''' <summary>True si el estado del documento permite editarlo (doc_estadoTipodocumento.editable).</summary>
+        Public Shared Function f_bln_puedeEditar(ByVal p_doc As doc_documento) As Boolean
+            Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_estadoTipodocumento where id=@p0 and editable=1", p_doc.a_int_id_estadoTipodocumento), 0)) > 0
         End Function
 
     End Class

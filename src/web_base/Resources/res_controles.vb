@@ -9,6 +9,12 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property seleccioneLista As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "seleccioneLista"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace
