@@ -127,7 +127,7 @@ Public Class Documentos
             "select id_tipoDocumento, id_estadoTipoDocumento, valor, fecha || '' from doc_documento where documento='COT-0003 copia'").Rows(0).ItemArray))
         Assert.Equal("COT-0003 Llantas camión", m_sit.Valor("select documento from doc_documento where id=203"))
         'The technician may not duplicate
-        Assert.Matches("imbDuplicar""[^>]*class=""aspNetDisabled""", f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto)
+        Assert.Matches("imbDuplicar""[^>]*class=""[^""]*aspNetDisabled", f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto)
     End Sub
 
     <Fact>

@@ -87,6 +87,7 @@ Namespace samm_controles
                 Dim l_imb As New controles.BotonImagen
                 l_imb.ID = "imb_" & l_str_comando
                 l_imb.ImageUrl = "~/images/botones/" & l_str_comando & ".gif"
+                l_imb.CssClass = "boton"
                 l_imb.AlternateText = CStr(l_dtr("funcionalidad"))
                 l_imb.ToolTip = l_imb.AlternateText
                 l_imb.CommandArgument = l_str_comando & "|" & CStr(l_dtr("nombreControl"))

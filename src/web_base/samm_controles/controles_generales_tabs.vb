@@ -26,7 +26,7 @@ Namespace samm_controles
             Set(ByVal value As String)
                 ViewState("a_str_tabActivo") = value
                 For Each l_lnk As LinkButton In a_arr_links
-                    l_lnk.CssClass = If(CStr(l_lnk.CommandArgument) = value, "tab tabActivo", "tab")
+                    l_lnk.CssClass = If(CStr(l_lnk.CommandArgument) = value, "lnk_tab activo", "lnk_tab")
                 Next
             End Set
         End Property
@@ -43,7 +43,7 @@ Namespace samm_controles
                 l_lnk.ID = "lnk_" & CStr(l_dtr("nombreControl"))
                 l_lnk.CommandArgument = CStr(l_dtr("nombreControl"))
                 l_lnk.Text = samm_web.web.f_str_textoDesdeArchivoRecurso("res_etiquetas", "tab_" & CStr(l_dtr("nombreControl")))
-                l_lnk.CssClass = "tab"
+                l_lnk.CssClass = "lnk_tab"
                 AddHandler l_lnk.Click, AddressOf s_lnk_Click
                 plh_tabs.Controls.Add(l_lnk)
             Next
