@@ -5,6 +5,8 @@ Namespace samm_datos
     Public Class cat_subtipoCatalogo
         Inherits RegistroBD
 
+        Public Property a_str_subtipoCatalogo As String
+
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("cat_subtipoCatalogo", p_int_id, p_int_usuario)
         End Sub

@@ -1,6 +1,6 @@
 Namespace samm_logica
 
-    ''' <summary>Operaciones generales de la aplicación.</summary>
+    ''' <summary>Operaciones generales de la aplicación y sus parámetros (gen_config).</summary>
     Public Module Aplicacion
 
         ''' <summary>Versión de la aplicación (la de este ensamblado).</summary>
@@ -25,6 +25,24 @@ Namespace samm_logica
             If l_obj_registro Is Nothing OrElse l_obj_registro.a_int_id = 0 Then Return CStr(Web.HttpContext.GetGlobalResourceObject("res_mensajes", "registroNoEncontrado"))
             l_obj_registro.a_bol_active = True
             Return l_obj_registro.f_strActivar(Nothing)
+        End Function
+
+        ''' <summary>Indica si los registros de la tabla son de cada empresa (toda tabla lleva id_empresa).</summary>
+        Public Function f_bol_tablaMultiempresa(ByVal p_str_tabla As String) As Boolean
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Prefijo "top N " de las columnas de una consulta de grilla: los registros que la grilla
+        ''' muestra hasta su página actual, y al menos 50.
+        ''' </summary>
+        Public Function f_str_topBusquedas(ByVal p_str_filtro As String, ByVal p_int_registros As Integer) As String
+            Return "top " & Math.Max(50, p_int_registros) & " "
+        End Function
+
+        ''' <summary>Indica si el registro es de los que trae la aplicación (tiene uid): no se elimina.</summary>
+        Public Function f_bln_registroPorDefecto(ByVal p_str_uid As String) As Boolean
+            Return Not String.IsNullOrEmpty(p_str_uid)
         End Function
 
         ''' <summary>Un registro de cualquier tabla auditada.</summary>

@@ -32,6 +32,8 @@ Namespace samm_logica
     ''' <summary>Nombres de las preferencias de los usuarios.</summary>
     Public Enum enu_preferencias
         tecnicosReporteActvidad
+        usarReportesDeSAMM
+        pdf_reportes
     End Enum
 
     ''' <summary>Origen de una lectura de horómetro.</summary>
@@ -42,9 +44,31 @@ Namespace samm_logica
     ''' <summary>Tipos de documento (doc_tipoDocumento.id).</summary>
     Public Enum enu_tipoDocumento
         ot = 1
+        ordenTrabajo = ot
         cotizacion = 2
         solicitud = 3
         requisicion = 4
+        documentoGasto = 5
+    End Enum
+
+    ''' <summary>
+    ''' Estados de un formulario (formularioASCX). Las páginas nombran el mismo estado de varias
+    ''' formas: buscar = lista, creando = nuevo.
+    ''' </summary>
+    Public Enum enu_estadoFormulario
+        buscar = 0
+        lista = buscar
+        creando = 1
+        nuevo = creando
+        editar = 2
+        duplicar = 3
+    End Enum
+
+    ''' <summary>Tipos de funcionalidad (gui_funcionalidad.id_tipoFuncionalidad).</summary>
+    Public Enum enu_tipoFuncionalidad
+        menu = 1
+        comando = 2
+        tab = 3
     End Enum
 
     ''' <summary>Tipos de catálogo (cat_tipoCatalogo.id).</summary>

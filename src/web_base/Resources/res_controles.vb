@@ -3,6 +3,12 @@ Namespace Resources
     ''' <summary>Textos del recurso global App_GlobalResources/res_controles.resx.</summary>
     Friend Class res_controles
 
+        Public Shared ReadOnly Property eliminar As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "eliminar"))
+            End Get
+        End Property
+
         Public Shared ReadOnly Property seleccioneLista As String
             Get
                 Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "seleccioneLista"))

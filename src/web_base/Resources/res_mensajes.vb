@@ -9,6 +9,12 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property confirmarEliminacion As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "confirmarEliminacion"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace
