@@ -48,7 +48,7 @@ insert into doc_estadoTipodocumento (id, id_tipoDocumento, codigo, estadotipodoc
   (51, 5, 'NUE', 'Nuevo', 1, 1, 1), (52, 5, 'APR', 'Aprobado', 1, 1, 1), (53, 5, 'CER', 'Cerrado', 0, 1, 1), (54, 5, 'CAN', 'Cancelado', 0, 1, 1),
   (31, 2, 'NUE', 'Nueva', 1, 1, 1), (32, 2, 'APR', 'Aprobada', 1, 1, 1), (33, 2, 'CER', 'Cerrada', 0, 1, 1), (34, 2, 'CAN', 'Cancelada', 0, 1, 1);
 insert into doc_flujodocumento (id, id_tipoDocumento_origen, id_tipoDocumento_destino, active, id_empresa) values (1, 1, 5, 1, 1), (2, 1, 2, 1, 1);
-insert into rep_reporte (id, reporte, rdl, id_tipoDocumento, active, id_empresa) values (11, 'Cotización', 'formatos/Cotizacion', 2, 1, 1);
+insert into rep_reporte (id, reporte, rdl, tabla, detalle, id_tipoDocumento, active, id_empresa) values (11, 'Cotización', 'formatos/Cotizacion', 'doc_documento_cotizacion', 'doc_itemDocumento', 2, 1, 1);
 
 -- Functionalities: the pages are the menu's tab functionalities 3 (gasto) and 4 (cotizacion); the
 -- work-order one, whose commands the gasto page hides by state; the toolbar commands
