@@ -675,8 +675,8 @@ namespace obtetor {
         protected void imbGuardar_Click(object sender, System.Web.UI.ImageClickEventArgs e) {
             // Creation and duplication both insert a new record, so they share the save path;
             // Edicion only refreshes the grid here and saves nothing in this handler.
-            if (((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.Creacion) 
-                        || (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.Duplicar))) {
+            if (((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.creando) 
+                        || (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar))) {
                 this.s_guardarFormulario();
                 // An empty message label is the success signal: s_guardarFormulario is expected to
                 // leave a text there on failure, and then the parent grid and toolbar are left
@@ -688,7 +688,7 @@ namespace obtetor {
                 }
             }
             else {
-                if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.Edicion)) {
+                if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
                     // In edit mode the grid is refreshed with the current filter from
                     // f_str_obtenerFiltro rather than with a_str_argumento, so the list keeps the
                     // user's search after the edit.
@@ -839,7 +839,7 @@ namespace obtetor {
             // In edit mode the subtype no longer writes into the prefix box and the priority
             // neither fills the limit hour nor posts back, so changing these lookups cannot
             // rewrite values of an existing document.
-            if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.Edicion)) {
+            if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
                 this.bus_subtipoDocumento.a_str_clientIDTxtPrefijo = "";
                 this.bus_prioridadDocumento.a_str_clientIDTxtHoraLimite = "";
                 this.bus_prioridadDocumento.a_bol_postBack = false;

@@ -34,7 +34,7 @@ namespace obtetor
 
 			// The branches are checked one after another, not as else-if. Each sets the complete
 			// style of every field for its own mode.
-			if (this.a_enu_estadoFormulario == enu_estadoFormulario.eliminar)
+			if (this.a_enu_estadoFormulario == enu_estadoFormulario.seleccionado)
 			{
 
 				s_ocultarControlesBusqueda();
@@ -90,7 +90,7 @@ namespace obtetor
 				bus_subtipoDocumento.a_bol_postBack = false;
 			}
 
-			if (this.a_enu_estadoFormulario == enu_estadoFormulario.cargarAuditoria)
+			if (this.a_enu_estadoFormulario == enu_estadoFormulario.buscar)
 			{
 
 				// The handler is emptied so Enter in search mode does not trigger the save button.
@@ -172,11 +172,11 @@ namespace obtetor
 				bus_subtipoDocumento.s_enlazar();
 			}
 
-			if (this.a_enu_estadoFormulario == enu_estadoFormulario.turnar ||
-					 this.a_enu_estadoFormulario == enu_estadoFormulario.modificar)
+			if (this.a_enu_estadoFormulario == enu_estadoFormulario.creando ||
+					 this.a_enu_estadoFormulario == enu_estadoFormulario.editar)
 			{
 
-				if (this.a_enu_estadoFormulario == enu_estadoFormulario.modificar)
+				if (this.a_enu_estadoFormulario == enu_estadoFormulario.editar)
 				{
 					// In modify mode the due date is recalculated from the selected priority on
 					// every state change. The base date is the document's own date unless it holds

@@ -7,13 +7,13 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 using capadatos;
-using capadatos.fenvovel_datos;
-using fenvovel_web;
+using capadatos.samm_datos;
+using samm_web;
 using System.Security.Cryptography;
 
 namespace obtetor
 {
-    public partial class controles_seg_doc_documento_entrada : fenvovel_web.formularioASCX
+    public partial class controles_seg_doc_documento_entrada : samm_web.formularioASCX
     {
         #region METODOS
 
@@ -72,11 +72,11 @@ namespace obtetor
             // role's active subtypes only when the role has at least one active entry for document
             // type 5. A role with no entries sees every subtype of that type, so an empty
             // permission table widens the list rather than emptying it.
-            DataTable activos = seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos("active = 1 and id_perfil = " + fenvovel_web.web.f_str_rolActual() + " and " +
-                " id_subtipoDocumento in (select id from doc_subtipoDocumento where id_tipoDocumento = " + Convert.ToString(5) + ")", "", "", fenvovel_web.web.f_str_empresaActual());
+            DataTable activos = seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos("active = 1 and id_perfil = " + samm_web.web.f_str_rolActual() + " and " +
+                " id_subtipoDocumento in (select id from doc_subtipoDocumento where id_tipoDocumento = " + Convert.ToString(5) + ")", "", "", samm_web.web.f_str_empresaActual());
             if (activos.Rows.Count > 0)
             {
-                this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5) + " and id in (select id_subtipoDocumento from seg_perfil_subtipodocumento where id_perfil = " + fenvovel_web.web.f_str_rolActual() + " and active = 1) ";
+                this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5) + " and id in (select id_subtipoDocumento from seg_perfil_subtipodocumento where id_perfil = " + samm_web.web.f_str_rolActual() + " and active = 1) ";
             }
             else { this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5); }
             this.bus_prioridadDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5);
@@ -89,7 +89,7 @@ namespace obtetor
             // In search mode the prefix and limit-hour targets are cleared so choosing a subtype
             // or priority does not write into those boxes, and the priority picker posts back
             // instead.
-            if (this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.BUSCAR)
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)
             {
                 this.bus_subtipoDocumento.a_str_clientIDTxtPrefijo = "";
                 this.bus_prioridadDocumento.a_str_clientIDTxtHoraLimite = "";
@@ -97,13 +97,13 @@ namespace obtetor
             }
             this.bus_tercero_proveedor.a_str_filtros = "esProveedor=1";
             this.bus_sucursal.a_bol_recursivoTodoelArbol = false;
-            this.lbl_esPorAjuste.Text = fenvovel_web.web.f_str_textoDesdeArchivoRecurso("res_metadata", "doc_documento_entrada_esporajuste");
+            this.lbl_esPorAjuste.Text = samm_web.web.f_str_textoDesdeArchivoRecurso("res_metadata", "doc_documento_entrada_esporajuste");
             // Control state must be applied after the filters above are set, because the search
             // branch of s_cambiarEstadoControles rebinds the subtype picker using them.
             s_cambiarEstadoControles();
             // Child users get a contact filter applied. For other users any temporary contact
             // filter is cleared.
-            Boolean usuarioHijo = fenvovel_logica.Aplicacion.f_bol_usuarioHijo(web.f_int_usuarioActual());
+            Boolean usuarioHijo = samm_logica.Aplicacion.f_bol_usuarioHijo(web.f_int_usuarioActual());
             if (usuarioHijo)
             {
                 s_filtroContacto("");
@@ -125,7 +125,7 @@ namespace obtetor
             // The base class runs first so the styles set below take precedence over whatever it
             // applies.
             base.s_cambiarEstadoControles();
-            if (this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.SELECCIONO)
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.seleccionado)
             {
                 this.s_ocultarControlesBusqueda();
                 s_quitarPropiedadesEdicion();
@@ -177,7 +177,7 @@ namespace obtetor
                 this.bus_subtipoDocumento.a_bol_postBack = false;
                 this.rbl_esPorAjuste.CssClass = "rbl_blo";
             }
-            if (this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.BUSCAR)
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)
             {
                 // Clearing the Enter-key handler stops the save button from reacting to Enter
                 // while searching.
@@ -234,24 +234,24 @@ namespace obtetor
                 // Search mode rebuilds the same role-based subtype filter as initialization
                 // because s_limpiarControles above clears the pickers, and the picker is rebound
                 // right after so the list reflects the filter.
-                DataTable activos = seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos("active = 1 and id_perfil = " + fenvovel_web.web.f_str_rolActual() + " and " +
-                    " id_subtipoDocumento in (select id from doc_subtipoDocumento where id_tipoDocumento = " + Convert.ToString(5) + ")", "", "", fenvovel_web.web.f_str_empresaActual());
+                DataTable activos = seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos("active = 1 and id_perfil = " + samm_web.web.f_str_rolActual() + " and " +
+                    " id_subtipoDocumento in (select id from doc_subtipoDocumento where id_tipoDocumento = " + Convert.ToString(5) + ")", "", "", samm_web.web.f_str_empresaActual());
                 if (activos.Rows.Count > 0)
                 {
-                    this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5) + " and id in (select id_subtipoDocumento from seg_perfil_subtipodocumento where id_perfil = " + fenvovel_web.web.f_str_rolActual() + " and active = 1) ";
+                    this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5) + " and id in (select id_subtipoDocumento from seg_perfil_subtipodocumento where id_perfil = " + samm_web.web.f_str_rolActual() + " and active = 1) ";
                 }
                 else { this.bus_subtipoDocumento.a_str_filtros = "id_tipoDocumento=" + Convert.ToString(5); }
                 this.bus_subtipoDocumento.s_enlazar();
             }
-            if (this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.NUEVO |
-                this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.EDITAR)
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.creando |
+                this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar)
             {
-                if (this.a_enu_estadoFormulario == fenvovel_logica.enu_estadoFormulario.EDITAR)
+                if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar)
                 {
                     // The deadline is derived from the selected priority and the document date. A
                     // document date equal to 1900-01-01 or DateTime.MinValue counts as unset, and
                     // then the configured current date is used as the base instead.
-                    this.fec_fechaLimite_fh.FechaSeleccionada = fenvovel_logica.Documento.f_dat_fechaLimite(bus_prioridadDocumento.ValorSeleccionado, ((this.fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1) &
+                    this.fec_fechaLimite_fh.FechaSeleccionada = samm_logica.Documento.f_dat_fechaLimite(bus_prioridadDocumento.ValorSeleccionado, ((this.fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1) &
                                                                  this.fec_fecha_fh.FechaSeleccionada != DateTime.MinValue) ? this.fec_fecha_fh.FechaSeleccionada : web.f_dta_fechaConfigurada()), new equ_equipo(-1));
                     // The copy of the document date is kept alongside the visible date so the
                     // client-side recalculation can compare the old and new values when the user
@@ -332,10 +332,10 @@ namespace obtetor
                 if (this.bus_subtipoDocumento.ValorSeleccionado > 0)
                 {
                     DataTable pribl = doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos(
-                        "id_subtipoDocumento = " + Convert.ToString(this.bus_subtipoDocumento.ValorSeleccionado), "", "", fenvovel_web.web.f_str_empresaActual());
+                        "id_subtipoDocumento = " + Convert.ToString(this.bus_subtipoDocumento.ValorSeleccionado), "", "", samm_web.web.f_str_empresaActual());
                     if (pribl.Rows.Count > 0)
                     {
-                        this.bus_prioridadDocumento.a_str_filtroTemporal = " id in (" + fenvovel_logica.Miscelanea.f_str_campoToComas(pribl, "id_prioridadDocumento", ",") + " )";
+                        this.bus_prioridadDocumento.a_str_filtroTemporal = " id in (" + samm_logica.Miscelanea.f_str_campoToComas(pribl, "id_prioridadDocumento", ",") + " )";
                     }
                     this.bus_prioridadDocumento.s_enlazar();
                 }

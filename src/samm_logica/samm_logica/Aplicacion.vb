@@ -45,6 +45,11 @@ Namespace samm_logica
             Return Not String.IsNullOrEmpty(p_str_uid)
         End Function
 
+        ''' <summary>Indica si el usuario es contacto de un tercero (ter_contacto activo): solo ve los contactos de ese tercero.</summary>
+        Public Function f_bol_usuarioHijo(ByVal p_int_usuario As Integer) As Boolean
+            Return CInt(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from ter_contacto where id_usuario=@p0 and active=1", p_int_usuario)) > 0
+        End Function
+
         ''' <summary>Un registro de cualquier tabla auditada.</summary>
         Private Class RegistroAuditado
             Inherits RegistroBD

@@ -35,6 +35,14 @@ Namespace samm_logica
             Return CInt(If(ConexionBD.f_obj_ejecutar(Nothing, "select count(*) from doc_estadoTipodocumento where id=@p0 and editable=1", p_doc.a_int_id_estadoTipodocumento), 0)) > 0
         End Function
 
+        ''' <summary>
+        ''' Fecha límite de un documento: la fecha dada más las horas de su prioridad
+        ''' (doc_prioridadDocumento.horas); sin prioridad, la misma fecha.
+        ''' </summary>
+        Public Shared Function f_dat_fechaLimite(ByVal p_int_prioridad As Integer, ByVal p_dat_fecha As Date, ByVal p_equ_equipo As equ_equipo) As Date
+            Return p_dat_fecha.AddHours(CDbl(If(ConexionBD.f_obj_ejecutar(Nothing, "select horas from doc_prioridadDocumento where id=@p0", p_int_prioridad), 0)))
+        End Function
+
     End Class
 
 End Namespace

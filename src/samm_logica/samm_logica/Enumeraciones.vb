@@ -53,7 +53,7 @@ Namespace samm_logica
 
     ''' <summary>
     ''' Estados de un formulario (formularioASCX). Las páginas nombran el mismo estado de varias
-    ''' formas: buscar = lista, creando = nuevo.
+    ''' formas: buscar = lista, creando = nuevo; seleccionado muestra el registro sin editarlo.
     ''' </summary>
     Public Enum enu_estadoFormulario
         buscar = 0
@@ -62,6 +62,7 @@ Namespace samm_logica
         nuevo = creando
         editar = 2
         duplicar = 3
+        seleccionado = 4
     End Enum
 
     ''' <summary>Tipos de funcionalidad (gui_funcionalidad.id_tipoFuncionalidad).</summary>

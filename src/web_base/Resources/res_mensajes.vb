@@ -15,6 +15,12 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property camposObligatorios As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "camposObligatorios"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace

@@ -52,10 +52,20 @@ Namespace samm_web
             End Set
         End Property
 
+        ''' <summary>Argumento que el formulario devuelve a la página con "guardarRegistro".</summary>
+        Public Property a_str_argumento As String
+
         ''' <summary>Tabla del formulario: el nombre de su archivo.</summary>
-        Protected ReadOnly Property a_str_tabla As String
+        Protected Overridable ReadOnly Property a_str_tabla As String
             Get
                 Return IO.Path.GetFileNameWithoutExtension(AppRelativeVirtualPath)
+            End Get
+        End Property
+
+        ''' <summary>Etiqueta donde el formulario muestra el resultado de guardar.</summary>
+        Protected Overridable ReadOnly Property a_lbl_mensaje As Label
+            Get
+                Return lbl_error
             End Get
         End Property
 
@@ -65,16 +75,48 @@ Namespace samm_web
             End Get
         End Property
 
+        ''' <summary>Campos de lista (bus_&lt;columna sin id_&gt;), fecha (fec_) y opciones (rbl_) del formulario.</summary>
+        Private ReadOnly Property a_arr_camposControl As IEnumerable(Of Control)
+            Get
+                Return f_arr_campos(Me).Where(Function(c) TypeOf c Is samm_controles.controles_busquedaAvanzada OrElse
+                                                  TypeOf c Is samm_controles.controles_general_fechaAvanzada OrElse TypeOf c Is RadioButtonList)
+            End Get
+        End Property
+
+        ''' <summary>Controles del formulario, sin entrar en los de sus controles de usuario.</summary>
         Private Function f_arr_campos(ByVal p_ctl As Control) As IEnumerable(Of Control)
-            Return p_ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(f_arr_campos(c)))
+            Return p_ctl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(If(TypeOf c Is UserControl, {}, f_arr_campos(c))))
         End Function
 
-        ''' <summary>Columna del campo: su ID sin el prefijo.</summary>
+        ''' <summary>Columna del campo: su ID sin el prefijo (las listas bus_x guardan id_x).</summary>
         Private Shared Function f_str_columna(ByVal p_ctl As Control) As String
-            Return p_ctl.ID.Substring(p_ctl.ID.IndexOf("_"c) + 1)
+            Return If(TypeOf p_ctl Is samm_controles.controles_busquedaAvanzada, "id_", "") & p_ctl.ID.Substring(p_ctl.ID.IndexOf("_"c) + 1)
         End Function
 
-        Private Function f_obj_registro(ByVal p_int_id As Integer) As RegistroBD
+        ''' <summary>Valor de un campo de lista, fecha u opciones (Nothing si está vacío).</summary>
+        Private Shared Function f_obj_valorControl(ByVal p_ctl As Control) As Object
+            If TypeOf p_ctl Is samm_controles.controles_busquedaAvanzada Then
+                Dim l_int As Integer = CType(p_ctl, samm_controles.controles_busquedaAvanzada).ValorSeleccionado
+                Return If(l_int > 0, CObj(l_int), Nothing)
+            ElseIf TypeOf p_ctl Is samm_controles.controles_general_fechaAvanzada Then
+                Dim l_dat As Date = CType(p_ctl, samm_controles.controles_general_fechaAvanzada).FechaSeleccionada
+                Return If(l_dat = Date.MinValue, Nothing, CObj(l_dat))
+            End If
+            Dim l_str As String = CType(p_ctl, RadioButtonList).SelectedValue
+            Return If(l_str = "", Nothing, CObj(l_str = "1"))
+        End Function
+
+        Private Shared Sub s_valorControl(ByVal p_ctl As Control, ByVal p_obj As Object)
+            If TypeOf p_ctl Is samm_controles.controles_busquedaAvanzada Then
+                CType(p_ctl, samm_controles.controles_busquedaAvanzada).ValorSeleccionado = CInt(If(p_obj, 0))
+            ElseIf TypeOf p_ctl Is samm_controles.controles_general_fechaAvanzada Then
+                CType(p_ctl, samm_controles.controles_general_fechaAvanzada).FechaSeleccionada = CDate(If(p_obj, Date.MinValue))
+            Else
+                CType(p_ctl, RadioButtonList).SelectedValue = If(CBool(If(p_obj, False)), "1", "0")
+            End If
+        End Sub
+
+        Protected Function f_obj_registro(ByVal p_int_id As Integer) As RegistroBD
             Dim l_typ As Type = GetType(RegistroBD).Assembly.GetType("capadatos.samm_datos." & a_str_tabla, True)
             Return CType(Activator.CreateInstance(l_typ, p_int_id, web.f_int_usuarioActual()), RegistroBD)
         End Function
@@ -87,7 +129,7 @@ Namespace samm_web
         ''' <summary>Muestra el registro de id dado; con 0 limpia los campos, salvo al duplicar (que parte de los del registro).</summary>
         Public Sub s_enlazar(ByVal p_id As Integer)
             a_int_idRegistroSeleccionado = p_id
-            lbl_error.Text = ""
+            a_lbl_mensaje.Text = ""
             If p_id <= 0 Then
                 If a_enu_estadoFormulario <> samm_logica.enu_estadoFormulario.duplicar Then s_limpiarControles()
                 s_cambiarEstadoControles()
@@ -105,6 +147,10 @@ Namespace samm_web
                 Else
                     CType(l_ctl, TextBox).Text = CStr(If(l_obj_valor, ""))
                 End If
+            Next
+            For Each l_ctl As Control In a_arr_camposControl
+                Dim l_pro As Reflection.PropertyInfo = f_pro_propiedad(l_obj, f_str_columna(l_ctl))
+                If l_pro IsNot Nothing Then s_valorControl(l_ctl, l_pro.GetValue(l_obj, Nothing))
             Next
             a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.editar
         End Sub
@@ -124,7 +170,93 @@ Namespace samm_web
 
         ''' <summary>Deja los campos listos para escribir un criterio de búsqueda.</summary>
         Public Sub s_mostrarControlesBusqueda()
-            a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscar
+            If a_enu_estadoFormulario <> samm_logica.enu_estadoFormulario.buscar Then a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscar
+            s_verControlesBusqueda(True)
+        End Sub
+
+        ''' <summary>Oculta los campos que solo sirven para buscar (x_bus, x_busDesde, x_busA).</summary>
+        Public Sub s_ocultarControlesBusqueda()
+            s_verControlesBusqueda(False)
+        End Sub
+
+        Private Sub s_verControlesBusqueda(ByVal p_bln As Boolean)
+            For Each l_ctl As Control In f_arr_campos(Me).Where(Function(c) c.ID IsNot Nothing AndAlso (c.ID.EndsWith("_bus") OrElse c.ID.EndsWith("_busDesde") OrElse c.ID.EndsWith("_busA")))
+                l_ctl.Visible = p_bln
+            Next
+        End Sub
+
+        ''' <summary>Apaga la validación de los campos obligatorios (al ver o buscar).</summary>
+        Public Sub s_quitarPropiedadesEdicion()
+            For Each l_val As BaseValidator In f_arr_campos(Me).OfType(Of BaseValidator)()
+                l_val.Enabled = False
+            Next
+        End Sub
+
+        ''' <summary>Enciende la validación de los campos obligatorios (al crear o editar).</summary>
+        Public Sub s_controlesEdicion()
+            For Each l_val As BaseValidator In f_arr_campos(Me).OfType(Of BaseValidator)()
+                l_val.Enabled = True
+            Next
+        End Sub
+
+        ''' <summary>Los validadores de campos obligatorios dicen el nombre del campo (el texto de su etiqueta lbl_&lt;columna&gt;).</summary>
+        Public Sub camposRequeridosObligatorios()
+            For Each l_rfv As RequiredFieldValidator In f_arr_campos(Me).OfType(Of RequiredFieldValidator)()
+                Dim l_lbl As Label = TryCast(FindControl("lbl_" & f_str_columna(l_rfv)), Label)
+                If l_lbl IsNot Nothing AndAlso l_rfv.ErrorMessage = "" Then l_rfv.ErrorMessage = l_lbl.Text
+            Next
+        End Sub
+
+        ''' <summary>La fecha de cierre (fec_fechaCierre_ff) solo se ve al ver o buscar, no al crear o editar.</summary>
+        Public Sub s_esconderCampoFechaCierre()
+            Dim l_bln As Boolean = a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscar OrElse a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.seleccionado
+            For Each l_str As String In {"fec_fechaCierre_ff", "lbl_fechaCierre_ff"}
+                If FindControl(l_str) IsNot Nothing Then FindControl(l_str).Visible = l_bln
+            Next
+        End Sub
+
+        ''' <summary>Un documento cuyo estado no deja editarlo se muestra solo para ver.</summary>
+        Public Sub s_estrategiaDocumento()
+            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.editar AndAlso Not samm_logica.Documento.f_bln_puedeEditar(a_int_idRegistroSeleccionado) Then
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.seleccionado
+            End If
+        End Sub
+
+        ''' <summary>Ayuda de los campos: cada uno muestra como ToolTip el texto de su etiqueta.</summary>
+        Public Sub establecerToolTipAyuda()
+            s_toolTipAyuda(True)
+        End Sub
+
+        Public Sub quitarToolTipAyuda()
+            s_toolTipAyuda(False)
+        End Sub
+
+        Private Sub s_toolTipAyuda(ByVal p_bln As Boolean)
+            For Each l_lbl As Label In f_arr_campos(Me).OfType(Of Label)().Where(Function(l) l.ID IsNot Nothing AndAlso l.ID.StartsWith("lbl_"))
+                Dim l_str_columna As String = l_lbl.ID.Substring(4)
+                For Each l_ctl As Control In {FindControl("txt_" & l_str_columna), FindControl("bus_" & l_str_columna.Replace("id_", "")), FindControl("fec_" & l_str_columna), FindControl("rbl_" & l_str_columna)}
+                    If TypeOf l_ctl Is WebControl Then CType(l_ctl, WebControl).ToolTip = If(p_bln, l_lbl.Text, "")
+                    If TypeOf l_ctl Is UserControl Then CType(l_ctl, UserControl).Attributes("title") = If(p_bln, l_lbl.Text, "")
+                Next
+            Next
+        End Sub
+
+        ''' <summary>La lista de contactos (busContactos) muestra solo los del tercero del que el usuario es contacto.</summary>
+        Public Sub s_filtroContacto(ByVal p_str_filtro As String)
+            Dim l_bus As samm_controles.controles_busquedaContactos = TryCast(FindControl("busContactos"), samm_controles.controles_busquedaContactos)
+            If l_bus Is Nothing Then Return
+            l_bus.a_str_filtroTemporal = "c.id_tercero in (select id_tercero from ter_contacto where id_usuario = " & web.f_int_usuarioActual() & " and active = 1)" & If(p_str_filtro = "", "", " and " & p_str_filtro)
+            l_bus.s_enlazar()
+        End Sub
+
+        ''' <summary>Pone el foco en el elemento de ClientID dado.</summary>
+        Public Sub SetFocus(ByVal p_str_clientID As String)
+            Page.SetFocus(p_str_clientID)
+        End Sub
+
+        ''' <summary>Avisa a la página que se guardó un registro o que filtre su grilla.</summary>
+        Protected Sub OnActualizaGrilla(ByVal e As CommandEventArgs)
+            RaiseEvent ActualizaGrilla(Me, e)
         End Sub
 
         ''' <summary>Habilita los campos y el botón guardar según el estado y los permisos.</summary>
@@ -132,7 +264,7 @@ Namespace samm_web
             Dim l_enu As samm_logica.enu_estadoFormulario = a_enu_estadoFormulario
             Dim l_bln_guarda As Boolean = ((l_enu = samm_logica.enu_estadoFormulario.creando OrElse l_enu = samm_logica.enu_estadoFormulario.duplicar) AndAlso a_bln_puedeCrear) OrElse
                                           (l_enu = samm_logica.enu_estadoFormulario.editar AndAlso a_bln_puedeEditar AndAlso Not a_bln_bloqueado)
-            btn_guardar.Visible = l_bln_guarda
+            If btn_guardar IsNot Nothing Then btn_guardar.Visible = l_bln_guarda
             For Each l_ctl As WebControl In a_arr_campos.Cast(Of WebControl)
                 l_ctl.Enabled = l_bln_guarda OrElse l_enu = samm_logica.enu_estadoFormulario.buscar
             Next
@@ -148,11 +280,21 @@ Namespace samm_web
                     l_lst.Add(f_str_columna(l_ctl) & " like '%" & CType(l_ctl, TextBox).Text.Trim().Replace("'", "''") & "%'")
                 End If
             Next
+            For Each l_ctl As Control In a_arr_camposControl.Where(Function(c) c.Visible)
+                Dim l_obj As Object = f_obj_valorControl(l_ctl)
+                If TypeOf l_obj Is Date Then
+                    l_lst.Add(f_str_columna(l_ctl) & " >= '" & CDate(l_obj).ToString("yyyy-MM-dd") & "' and " & f_str_columna(l_ctl) & " < '" & CDate(l_obj).AddDays(1).ToString("yyyy-MM-dd") & "'")
+                ElseIf l_obj IsNot Nothing Then
+                    l_lst.Add(f_str_columna(l_ctl) & "=" & If(TypeOf l_obj Is Boolean, If(CBool(l_obj), "1", "0"), CStr(l_obj)))
+                End If
+            Next
             Return String.Join(" and ", l_lst)
         End Function
 
         ''' <summary>Guarda el registro: nuevo al crear o duplicar, si no el actual; luego avisa a la página.</summary>
         Public Sub s_guardarFormulario()
+            Page.Validate()
+            If Not Page.IsValid Then Return
             Dim l_bln_nuevo As Boolean = a_enu_estadoFormulario <> samm_logica.enu_estadoFormulario.editar
             Dim l_obj As RegistroBD = f_obj_registro(If(l_bln_nuevo, 0, a_int_idRegistroSeleccionado))
             Try
@@ -169,12 +311,18 @@ Namespace samm_web
                     End If
                     l_pro.SetValue(l_obj, l_obj_valor, Nothing)
                 Next
+                For Each l_ctl As Control In a_arr_camposControl
+                    Dim l_pro As Reflection.PropertyInfo = f_pro_propiedad(l_obj, f_str_columna(l_ctl))
+                    If l_pro Is Nothing OrElse (TypeOf l_ctl Is samm_controles.controles_busquedaAvanzada AndAlso CType(l_ctl, samm_controles.controles_busquedaAvanzada).a_bol_deshabilitar) Then Continue For
+                    Dim l_obj_valor As Object = f_obj_valorControl(l_ctl)
+                    l_pro.SetValue(l_obj, If(l_obj_valor Is Nothing, Activator.CreateInstance(l_pro.PropertyType), l_obj_valor), Nothing)
+                Next
             Catch ex As InvalidCastException
-                lbl_error.Text = ex.Message
+                a_lbl_mensaje.Text = ex.Message
                 Return
             End Try
             Dim l_str_error As String = If(l_bln_nuevo, l_obj.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(a_str_tabla), Nothing), l_obj.f_strActualizar(Nothing))
-            lbl_error.Text = l_str_error
+            a_lbl_mensaje.Text = l_str_error
             If l_str_error <> "" Then Return
             a_int_idRegistroSeleccionado = l_obj.a_int_id
             a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.editar

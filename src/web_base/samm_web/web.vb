@@ -34,6 +34,11 @@ Namespace samm_web
             Return CStr(a_obj_sesion("id_empresa"))
         End Function
 
+        ''' <summary>Fecha y hora actuales con las que la aplicación fecha los documentos.</summary>
+        Public Function f_dta_fechaConfigurada() As Date
+            Return Date.Now
+        End Function
+
         ''' <summary>Dirección del sitio (esquema, servidor y raíz de la aplicación), sin "/" al final.</summary>
         Public Function f_str_sitioWeb() As String
             Dim l_req As HttpRequest = HttpContext.Current.Request
