@@ -54,3 +54,9 @@ insert into doc_documento (id, id_tipoDocumento, id_subtipoDocumento, prefijo, d
   (612, 6, 602, 'DEV', 1, 'Devolución correas', null, 'Correas defectuosas', 'Ana Gómez', 63, '2024-04-05 10:00:00', '2024-04-10 10:00:00', 45000, 40000, 11, 1, 61, 0, '2024-04-05 10:00:00', 1, '2024-04-05 10:00:00', 1, 1, 1),
   (511, 5, 501, 'ENT', 1, null, 'Compra lubricantes', 'Lubricantes para flota', 'Luis Mora', 52, '2024-04-02 09:00:00', '2024-04-05 09:00:00', 80000, 80000, 0, 1, 51, 0, '2024-04-02 09:00:00', 1, '2024-04-02 09:00:00', 1, 1, 1),
   (512, 5, 502, 'AJU', 1, null, 'Ajuste de inventario', 'Conteo físico', 'Luis Mora', 52, '2024-04-06 09:00:00', '2024-04-09 09:00:00', 5000, 5000, 0, 1, 51, 1, '2024-04-06 09:00:00', 1, '2024-04-06 09:00:00', 1, 1, 1);
+
+-- Menu entries of the host page for both roles.
+insert into gui_funcionalidad (id, funcionalidad, id_funcionalidad, id_tipoFuncionalidad, nombreControl, esmenu, ruta, color, orden, active, id_empresa) values
+  (61, 'Documentos de salida', 0, 1, 'documento_salida', 1, '/forms/seg/documento.aspx?c=documento_salida', '2e8b57', 9, 1, 1),
+  (62, 'Documentos de entrada', 0, 1, 'documento_entrada', 1, '/forms/seg/documento.aspx?c=documento_entrada', '2e8b57', 10, 1, 1);
+insert into seg_permiso (id_rol, id_funcionalidad, active, id_empresa) values (1, 61, 1, 1), (1, 62, 1, 1), (2, 61, 1, 1), (2, 62, 1, 1);

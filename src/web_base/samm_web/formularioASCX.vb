@@ -199,11 +199,11 @@ Namespace samm_web
             Next
         End Sub
 
-        ''' <summary>Los validadores de campos obligatorios dicen el nombre del campo (el texto de su etiqueta lbl_&lt;columna&gt;).</summary>
+        ''' <summary>Marca como obligatorias (clase lbl_obligatorio) las etiquetas lbl_&lt;columna&gt; de los campos con validador rfv_&lt;columna&gt;.</summary>
         Public Sub camposRequeridosObligatorios()
             For Each l_rfv As RequiredFieldValidator In f_arr_campos(Me).OfType(Of RequiredFieldValidator)()
                 Dim l_lbl As Label = TryCast(FindControl("lbl_" & f_str_columna(l_rfv)), Label)
-                If l_lbl IsNot Nothing AndAlso l_rfv.ErrorMessage = "" Then l_rfv.ErrorMessage = l_lbl.Text
+                If l_lbl IsNot Nothing Then l_lbl.CssClass = "lbl_obligatorio"
             Next
         End Sub
 
@@ -280,7 +280,8 @@ Namespace samm_web
                     l_lst.Add(f_str_columna(l_ctl) & " like '%" & CType(l_ctl, TextBox).Text.Trim().Replace("'", "''") & "%'")
                 End If
             Next
-            For Each l_ctl As Control In a_arr_camposControl.Where(Function(c) c.Visible)
+            Dim l_obj_registro As RegistroBD = f_obj_registro(0)
+            For Each l_ctl As Control In a_arr_camposControl.Where(Function(c) c.Visible AndAlso f_pro_propiedad(l_obj_registro, f_str_columna(c)) IsNot Nothing)
                 Dim l_obj As Object = f_obj_valorControl(l_ctl)
                 If TypeOf l_obj Is Date Then
                     l_lst.Add(f_str_columna(l_ctl) & " >= '" & CDate(l_obj).ToString("yyyy-MM-dd") & "' and " & f_str_columna(l_ctl) & " < '" & CDate(l_obj).AddDays(1).ToString("yyyy-MM-dd") & "'")
