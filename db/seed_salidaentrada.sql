@@ -19,7 +19,6 @@ alter table doc_documento add column fecha_fh datetime;
 alter table doc_documento add column fechaSugerida_fh datetime;
 alter table doc_documento add column fechaCierre_ff datetime;
 alter table doc_documento add column fechaLimite_fh datetime;
-alter table doc_documento add column id_documento int;
 alter table doc_documento add column id_prioridadDocumento int;
 alter table doc_documento add column id_moneda int;
 alter table doc_documento add column id_motivoestado int;

@@ -29,7 +29,6 @@ Namespace samm_datos
         Public Property a_dat_fechaCierre_ff As Date
         Public Property a_dat_fechaLimite_fh As Date
         Public Property a_int_id_subtipoDocumento As Integer
-        Public Property a_int_id_documento As Integer
         Public Property a_int_id_prioridadDocumento As Integer
         Public Property a_int_id_moneda As Integer
         Public Property a_int_id_motivoestado As Integer
