@@ -673,8 +673,8 @@ namespace obtetor {
         }
 
         protected void imbGuardar_Click(object sender, System.Web.UI.ImageClickEventArgs e) {
-            // Creation and duplication both insert a new record, so they share the save path;
-            // Edicion only refreshes the grid here and saves nothing in this handler.
+            // Creating and editing save the record, so they share the save path; searching only
+            // refreshes the grid here and saves nothing in this handler.
             if (((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.creando) 
                         || (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar))) {
                 this.s_guardarFormulario();
@@ -689,9 +689,8 @@ namespace obtetor {
             }
             else {
                 if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
-                    // In edit mode the grid is refreshed with the current filter from
-                    // f_str_obtenerFiltro rather than with a_str_argumento, so the list keeps the
-                    // user's search after the edit.
+                    // In search mode the grid is refreshed with the filter from f_str_obtenerFiltro
+                    // (the search fields) rather than with a_str_argumento.
                     this.OnActualizaGrilla(new System.Web.UI.WebControls.CommandEventArgs("ActualizaGrilla", this.f_str_obtenerFiltro()));
                 }
             }
@@ -710,7 +709,7 @@ namespace obtetor {
         /// <summary>
         /// Sets labels, decimal-key filters, lookup filters and control states on the first load.
         /// camposRequeridosObligatorios runs first and s_cambiarEstadoControles near the end, after
-        /// filters and the Edicion overrides are set.
+        /// filters and the search-mode overrides are set.
         /// </summary>
         public void s_inicializarControles() {
             
@@ -836,9 +835,9 @@ namespace obtetor {
 
             //@*Se define el textbox fecha limite que tiene asociado el control de prioridad documento*@
             this.bus_prioridadDocumento.a_str_clientIDTxtFechaLimite = this.fec_fechaLimite_fh.ClientIDFecha;
-            // In edit mode the subtype no longer writes into the prefix box and the priority
-            // neither fills the limit hour nor posts back, so changing these lookups cannot
-            // rewrite values of an existing document.
+            // In search mode the subtype no longer writes into the prefix box and the priority
+            // neither fills the limit hour nor posts back, so choosing a search criterion does not
+            // write into those boxes.
             if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
                 this.bus_subtipoDocumento.a_str_clientIDTxtPrefijo = "";
                 this.bus_prioridadDocumento.a_str_clientIDTxtHoraLimite = "";
@@ -852,7 +851,7 @@ namespace obtetor {
             // it.
             this.bus_sucursal.a_bol_recursivoTodoelArbol = false;
             
-            // Runs after all filters and the Edicion overrides so that enabling or disabling
+            // Runs after all filters and the search-mode overrides so that enabling or disabling
             // controls sees their final setup.
             this.s_cambiarEstadoControles();
             

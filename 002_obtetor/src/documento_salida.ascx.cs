@@ -76,7 +76,7 @@ namespace obtetor
 				bus_moneda.CssClass = "_blo";
 				busContactos.CssClass = "_blo";
 				bus_estadoTipoDocumento.CssClass = "_blo";
-				// In delete mode the state selector is disabled along with the blocked styling.
+				// In view mode the state selector is disabled along with the blocked styling.
 				// Search mode sets it back to enabled.
 				bus_estadoTipoDocumento.a_bol_deshabilitar = true;
 				bus_motivoestado.CssClass = "_blo";
@@ -178,7 +178,7 @@ namespace obtetor
 
 				if (this.a_enu_estadoFormulario == enu_estadoFormulario.editar)
 				{
-					// In modify mode the due date is recalculated from the selected priority on
+					// In edit mode the due date is recalculated from the selected priority on
 					// every state change. The base date is the document's own date unless it holds
 					// the fixed binary sentinel or DateTime.MinValue, which s_limpiarControles
 					// sets; in those cases the configured date from web.f_dta_fechaConfigurada is
@@ -295,7 +295,7 @@ namespace obtetor
 			txt_costo.Text = "";
 			txt_rentabilidad.Text = "";
 			txt_trm.Text = "";
-			// DateTime.MinValue is the empty value for date pickers. The modify branch treats it
+			// DateTime.MinValue is the empty value for date pickers. The edit branch treats it
 			// as having no date and falls back to the configured date.
 			fec_fecha_fh.FechaSeleccionada = DateTime.MinValue;
 			fec_fechaSugerida_fh.FechaSeleccionada = DateTime.MinValue;

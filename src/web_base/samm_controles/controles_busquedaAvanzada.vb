@@ -167,8 +167,8 @@ Namespace samm_controles
 
         ''' <summary>
         ''' Avisa la elección; pasa el prefijo del registro elegido y la fecha límite de su prioridad
-        ''' (desde hoy) a las cajas dadas, y vuelve a aplicar el estado del formulario (con a_bol_postBack,
-        ''' o tras la fecha límite: al editar, el formulario la calcula desde la fecha del documento).
+        ''' (desde hoy) a las cajas dadas, y al crear o editar vuelve a aplicar el estado del formulario (con
+        ''' a_bol_postBack, o tras la fecha límite: al editar, el formulario la calcula desde la fecha del documento).
         ''' </summary>
         Protected Sub drd_lista_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles drd_lista.SelectedIndexChanged
             If a_str_clientIDTxtPrefijo <> "" Then
@@ -186,8 +186,9 @@ Namespace samm_controles
                 l_txt = f_txt_caja(a_str_clientIDTxtHoraLimite)
                 If l_txt IsNot Nothing Then l_txt.Text = l_dat.ToString("HH:mm")
             End If
-            If (a_bol_postBack OrElse a_str_clientIDTxtFechaLimite <> "") AndAlso TypeOf NamingContainer Is samm_web.formularioASCX Then
-                Dim l_frm As samm_web.formularioASCX = CType(NamingContainer, samm_web.formularioASCX)
+            Dim l_frm As samm_web.formularioASCX = TryCast(NamingContainer, samm_web.formularioASCX)
+            If (a_bol_postBack OrElse a_str_clientIDTxtFechaLimite <> "") AndAlso l_frm IsNot Nothing AndAlso
+               (l_frm.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.creando OrElse l_frm.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.editar) Then
                 l_frm.a_enu_estadoFormulario = l_frm.a_enu_estadoFormulario
             End If
             RaiseEvent seleccionar(Me, e)
