@@ -149,6 +149,15 @@ Public Class SalidaEntrada
         Assert.Contains("txt_formulario_blo", l_str_asunto)
     End Sub
 
+    <Fact>
+    Public Sub Grilla_laFilaElegidaAbreSuRegistro()
+        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_str_ruta As String = c_str_host & "documento_salida"
+        Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
+        l_str = l_nav.Postback(l_str_ruta, l_str, "__EVENTTARGET=ctl00$cph_grilla$griPrincipal$gdv_grilla", "__EVENTARGUMENT=Select$" & Array.IndexOf(f_arr_grilla(l_str), "612")).Texto
+        Assert.Equal("Correas defectuosas", f_str_valor(l_str, "txt_asunto"))
+    End Sub
+
     <Theory>
     <InlineData("documento_salida", "611", "61", "01/04/2024", "12:00", "2024-04-01 12:00:00")>
     <InlineData("documento_entrada", "511", "51", "02/04/2024", "17:00", "2024-04-02 17:00:00")>
