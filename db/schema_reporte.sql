@@ -46,14 +46,12 @@ create view view_doc_itemDocumento as select t.*, cat_catalogo.id_subtipoCatalog
   from doc_itemDocumento t left join cat_catalogo on cat_catalogo.id = t.id_catalogo;
 
 alter table equ_equipo add column [id_catalogo.equipo] int;
-alter table equ_equipo add column id_equipo_superior int;
+alter table equ_equipo add column id_equipo int;
 alter table equ_equipo add column id_tercero_servicio int;
 alter table equ_equipo add column id_estadoEquipo int;
 alter table equ_equipo add column horometroActual float;
 alter table equ_equipo add column ultimaLectura_fh datetime;
 create view view_equ_equipo as select t.* from equ_equipo t;
-create table equ_lecturaHorometro (id integer primary key, id_equipo int, lectura float, lectura_fh datetime, id_tipoTraza int, observacion varchar(200) collate nocase,
-  id_documento int, id_estadoEquipo int, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create table equ_variable (id integer primary key, [id_catalogo.equipo] int, variable varchar(100) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create view view_equ_variable as select t.* from equ_variable t;
 create table equ_falla (id integer primary key, falla varchar(200) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);

@@ -76,7 +76,7 @@ Public Class Reporte
         Assert.Equal("110", m_sit.Valor("select valor from [doc_documento.ot_atributo] where [id_documento.ot]=21 and id_reporteTecnico=" & l_int_rep & " and id_atributo=1"))
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_evaluacion where id_reporteTecnico=" & l_int_rep & " and respuesta='5'"))
         Assert.Equal(1, f_int("select count(*) from ort_reporteTecnico_variable where id_reporteTecnico=" & l_int_rep & " and valor='80'"))
-        Assert.Equal(1, f_int("select count(*) from equ_lecturaHorometro where id_documento=21 and lectura=1510"))
+        Assert.Equal(1, f_int("select count(*) from equ_trazabilidad where id_documento=21 and horometro=1510 and id_tipoTrazabilidad=1"))
         Assert.Equal(2, f_int("select id_canalAtencion from ort_reporteTecnico where id=" & l_int_rep))
         Assert.Equal(1, f_int("select count(*) from doc_documentoComentario where id_documento=21 and comentario='Volver el lunes'"))
     End Sub

@@ -102,14 +102,16 @@ Partial Class controles_doc_pop_componente
         'se carga el objeto equipo para validar su horómetro
 
         loc_equipo = New equ_equipo(Me.a_int_idEquipo, web.f_int_usuarioActual())
+        ' Sin horómetro (caja oculta) se conserva la lectura actual.
+        Dim l_dbl_horometro As Double = If(Me.txt_horometro.Visible, CType(Me.txt_horometro.Text, Double), loc_equipo.a_dbl_horometroActual)
 
         ' The new reading must be strictly greater than the stored one; an equal value is
         ' rejected. The text is parsed with the current culture.
-        If CType(Me.txt_horometro.Text, Double) > loc_equipo.a_dbl_horometroActual Then
+        If Not Me.txt_horometro.Visible OrElse l_dbl_horometro > loc_equipo.a_dbl_horometroActual Then
 
             ' Set to the chosen equipment on mount, or to 0 on dismount.
             loc_equipo.a_int_id_equipo = p_int_idEquipo
-            loc_equipo.a_dbl_horometroActual = CType(Me.txt_horometro.Text, Double)
+            loc_equipo.a_dbl_horometroActual = l_dbl_horometro
             loc_equipo.a_dat_ultimaLectura_fh = Me.fec_fecha.FechaSeleccionada
             loc_mensaje = loc_equipo.f_strActualizar(Nothing)
 

@@ -93,7 +93,7 @@ Partial Class controles_equ_inc_horometroEquipo
                 ' An empty returned string means the reading was saved. Only then does the control
                 ' return to search mode and rebind. Otherwise the message stays visible and the
                 ' entered values are kept.
-                lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, IIf(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr)
+                lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr)
                 If lblmensaje.Text = "" Then
                     s_controlesBuscar(True)
                     s_bindGrilla()
@@ -104,7 +104,7 @@ Partial Class controles_equ_inc_horometroEquipo
         Else
             ' a_int_indiceSeleccionado holds the trace id taken from lbl_id, not a grid row index.
             ' The record's existing document id is passed along with it.
-            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_indiceSeleccionado, IIf(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_indiceSeleccionado, -1).a_int_id_documento)
+            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_indiceSeleccionado, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_indiceSeleccionado, -1).a_int_id_documento)
             If lblmensaje.Text = "" Then
                 s_controlesBuscar(True)
                 s_bindGrilla()
@@ -240,7 +240,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
         'Escoje el estado de los botones de eliminar dependiendo de si fue seleccionado alguno que sea eliminable.
         If grd_horometro.Rows.Count > 1 Then
-            btnEliminar.Enabled = Not CType(sender.Rows(e.NewSelectedIndex).FindControl("imbEliminar"), Image).Visible
+            btnEliminar.Enabled = btnEliminar.Enabled AndAlso Not CType(sender.Rows(e.NewSelectedIndex).FindControl("imbEliminar"), Image).Visible
         Else
             ' When the current page has only one row, deleting is never enabled.
             btnEliminar.Enabled = False

@@ -5,6 +5,8 @@ Namespace samm_datos
     Public Class cat_catalogo_equipo
         Inherits RegistroBD
 
+        Public Property a_bol_manejaHorometro As Boolean
+
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("cat_catalogo", p_int_id, p_int_usuario)
         End Sub

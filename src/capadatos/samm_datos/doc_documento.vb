@@ -17,6 +17,8 @@ Namespace samm_datos
         Public Property a_int_id_sucursal As Integer
         Public Property a_str_observaciones As String
         Public Property a_int_id_usuario_asignado As Integer
+        Public Property a_str_prefijo As String
+        Public Property a_int_documento_numero As Integer
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("doc_documento", p_int_id, p_int_usuario)

@@ -11,6 +11,7 @@ Namespace samm_datos
         Public Property a_int_id_tercero_cliente As Integer
         Public Property a_int_id_equipo As Integer
         Public Property a_int_id_tercero_proveedor As Integer
+        Public Property a_dat_fecha_fh As Date
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("doc_documento", p_int_id, p_int_usuario)

@@ -11,6 +11,10 @@ Namespace samm_datos
         Public Property a_int_id_estadoEquipo As Integer
         Public Property a_dbl_horometroActual As Double
         Public Property a_dat_ultimaLectura_fh As Date
+        Public Property a_int_id_equipo As Integer
+        Public Property a_str_equipo_serial As String
+        Public Property a_int_id_sucursal As Integer
+        Public Property a_int_id_tercero As Integer
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("equ_equipo", p_int_id, p_int_usuario)

@@ -17,6 +17,7 @@ Namespace samm_datos
         Public Property a_int_id_canalAtencion As Integer
         Public Property a_str_oriY As String
         Public Property a_str_oriX As String
+        Public Property a_str_numero As String
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New("ort_reporteTecnico", p_int_id, p_int_usuario)

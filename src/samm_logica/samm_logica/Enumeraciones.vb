@@ -5,6 +5,7 @@ Namespace samm_logica
         interfaceReporte
         rep_creacion
         cantidadRegistrosLista
+        cerca_inicio_dia_evento_ots
     End Enum
 
     ''' <summary>Secciones del reporte técnico que se configuran en el parámetro interfaceReporte (el 3 es la lista de chequeo).</summary>
@@ -36,9 +37,10 @@ Namespace samm_logica
         pdf_reportes
     End Enum
 
-    ''' <summary>Origen de una lectura de horómetro.</summary>
+    ''' <summary>Origen de una traza de equipo (equ_trazabilidad.id_tipoTrazabilidad; 0: montaje de componente).</summary>
     Public Enum enu_tipoTraza
         ort = 1
+        actualizar_horometro_ofr = 2
     End Enum
 
     ''' <summary>Tipos de documento (doc_tipoDocumento.id).</summary>

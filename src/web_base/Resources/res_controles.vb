@@ -15,6 +15,18 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property desde As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "desde"))
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property a As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_controles", "a"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace

@@ -15,6 +15,18 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property actualizacionSatisfactoria As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "actualizacionSatisfactoria"))
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property horometroInvalido As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_mensajes", "horometroInvalido"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace

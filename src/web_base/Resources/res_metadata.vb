@@ -21,6 +21,12 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property dis_evento_evento As String
+            Get
+                Return CStr(HttpContext.GetGlobalResourceObject("res_metadata", "dis_evento_evento"))
+            End Get
+        End Property
+
     End Class
 
 End Namespace

@@ -95,6 +95,12 @@ Namespace samm_web
             Return samm_logica.Perfil.f_int_terceroAutenticado(f_int_usuarioActual(), f_str_empresaActual())
         End Function
 
+
+        ''' <summary>Registros por página de las grillas de la aplicación.</summary>
+        Public Function f_int_numeroRegistrosGrilla() As Integer
+            Return 10
+        End Function
+
     End Module
 
 End Namespace
