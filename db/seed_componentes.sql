@@ -13,7 +13,8 @@ create view view_cat_catalogo_bodega as select t.*, c.id_subtipoCatalogo as cat_
 create view view_doc_documento_catalogo_tempario as select t.*, c.catalogo as [cat_catalogo.tempario_catalogo.tempario]
   from [doc_documento_catalogo.tempario] t left join cat_catalogo c on c.id = t.[id_catalogo.tempario];
 create view view_equ_trazabilidad as select t.*, c.Nciclo as equ_cicloHorometro_Nciclo, e.equipo as equ_equipo_equipo
-  from equ_trazabilidad t left join equ_cicloHorometro c on c.id = t.id_cicloHorometro left join equ_equipo e on e.id = t.id_equipo;
+  from equ_trazabilidad t left join equ_cicloHorometro c on c.id = t.id_cicloHorometro left join equ_equipo e on e.id = t.id_equipo
+  where t.active = 1;
 
 -- Then the rows. Inventory: quotation 203 (seed_documentos) gets an item whose catalogue has stock
 -- in a warehouse and one whose catalogue has none (id_bodega 0), and three temparios, one inactive;
@@ -36,15 +37,16 @@ insert into gui_funcionalidad (id, funcionalidad, nombreControl, nombreComando, 
   (802, 'Asignar temparios', 'pop_asignaTempario', 'asignaTempario', 4, 2, 0, null, null, 5, 1, 1);
 
 -- Equipment: 801 (with hour meter, reading 500) and 802 (without) are those of work orders 801 and
--- 802; 803 has readings in two cycles (one from a technical report, one from an event); 804 is a
--- duplicate of 803 with a document and a reading, to merge. On the traces the administrator may
+-- 802; 803 has readings in two cycles (one from a technical report, one from an event); 804 (with
+-- a document, a cycle and a reading) and 805 are duplicates to merge. On the traces the administrator may
 -- do everything, the technician only add.
 insert into equ_estadoEquipo (id, estadoEquipo, active, id_empresa) values (1, 'Operativo', 1, 1), (2, 'En reparación', 1, 1);
 insert into equ_equipo (id, equipo, equipo_serial, [id_catalogo.equipo], id_sucursal, id_estadoEquipo, horometroActual, ultimaLectura_fh, active, id_empresa) values
   (801, 'Motor generador G-1', 'Motor generador G-1 (S/N MG-881)', 801, 1, 1, 500, '2024-05-01 08:00:00', 1, 1),
   (802, 'Bomba B-7', 'Bomba B-7 (S/N B7-12)', 802, 1, 1, 0, null, 1, 1),
   (803, 'Planta eléctrica P-2', 'Planta eléctrica P-2 (S/N PE-2)', 801, 1, 1, 2120, '2024-06-20 08:00:00', 1, 1),
-  (804, 'Planta P-2 (duplicada)', 'Planta P-2', 801, 1, 1, 90, '2024-01-10 08:00:00', 1, 1);
+  (804, 'Planta P-2 (duplicada)', 'Planta P-2', 801, 1, 1, 90, '2024-01-10 08:00:00', 1, 1),
+  (805, 'Bomba B-7 (catálogo repetido)', 'Bomba B-7', 802, 1, 1, 0, null, 1, 1);
 insert into doc_documento (id, prefijo, documento_numero, descripcion, id_equipo, fecha_fh, fechaCreacion, active, id_empresa) values
   (801, 'OT', 1801, 'Montaje del motor en la planta', 801, '2024-06-10 08:00:00', '2024-06-10 08:00:00', 1, 1),
   (802, 'OT', 1802, 'Montaje de la bomba', 802, '2024-06-11 08:00:00', '2024-06-11 08:00:00', 1, 1),
