@@ -167,6 +167,10 @@ Public Class Componentes
         Dim l_str_ciclo As String = f_str_enviar(l_nav, c_str_horometro, l_str, "__EVENTTARGET=ctl_tab$bus_cicloHorometro$drd_lista", "bus_cicloHorometro$drd_lista=801")
         Assert.Contains(">10/01/2023 08:00<", l_str_ciclo)
         Assert.DoesNotContain(">10/05/2024 08:00<", l_str_ciclo)
+        'Search by range of readings and dates: 1000 and 1500 of 2023 (1200 is of 2024)
+        Dim l_str_rango As String = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=1000", "txtHorometro_bus=1500", "fecFecha_bus$txt_fecha=31/12/2023", "btiAceptar")
+        Assert.Equal(2, Regex.Matches(l_str_rango, "Select\$\d+[^>]*>\d\d/").Count)
+        Assert.Matches(f_str_fila("10/03/2023 08:00", "1500", "1"), l_str_rango)
         'New reading: into the current cycle, and the equipment's current reading
         l_str = f_str_enviar(l_nav, c_str_horometro, l_str, "btnNuevo")
         l_str = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=2400", "fecFecha$txt_fecha=01/08/2024", "fecFecha$txt_hora=07:00", "btiAceptar")
