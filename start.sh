@@ -39,6 +39,7 @@ http {
   scgi_temp_path $TRABAJO/scgi;
   server {
     listen 127.0.0.1:$PUERTO;
+    charset utf-8;
     root $RAIZ/web;
     location / {
       fastcgi_pass 127.0.0.1:$PUERTO_FCGI;

@@ -14,7 +14,9 @@ Public Class Inicio
         Dim l_int_antes As Long = CLng(m_sit.Valor("select count(*) from seg_sesion where id_usuario=1 and active=1"))
         Dim l_res As Respuesta = l_nav.Ingresar("admin", "admin")
         Assert.Equal(302, l_res.Codigo)
-        Assert.Contains("Bienvenido Administrador del sistema", l_nav.Obtener("default.aspx").Texto)
+        Dim l_res_inicio As Respuesta = l_nav.Obtener("default.aspx")
+        Assert.Contains("Bienvenido Administrador del sistema", l_res_inicio.Texto)
+        Assert.Equal("text/html; charset=utf-8", l_res_inicio.Tipo)
         Assert.Equal(l_int_antes + 1, CLng(m_sit.Valor("select count(*) from seg_sesion where id_usuario=1 and active=1")))
     End Sub
 

@@ -69,6 +69,7 @@ End Class
 Public Class Respuesta
     Public Codigo As Integer
     Public Ubicacion As String
+    Public Tipo As String
     Public Bytes As Byte()
     ''' <summary>The path that Location leads to.</summary>
     Public ReadOnly Property RutaUbicacion As String
@@ -134,7 +135,7 @@ Public Class Navegador
         Using l_rsp
             Dim l_mem As New MemoryStream
             l_rsp.GetResponseStream().CopyTo(l_mem)
-            Return New Respuesta With {.Codigo = CInt(l_rsp.StatusCode), .Ubicacion = l_rsp.Headers("Location"), .Bytes = l_mem.ToArray()}
+            Return New Respuesta With {.Codigo = CInt(l_rsp.StatusCode), .Ubicacion = l_rsp.Headers("Location"), .Tipo = l_rsp.ContentType, .Bytes = l_mem.ToArray()}
         End Using
     End Function
 
