@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Base de las clases de datos de capadatos.samm_datos: un registro de una tabla.
 ''' Cada propiedad a_&lt;tipo&gt;_&lt;columna&gt; de la clase hija es una columna de la tabla (un "." del
