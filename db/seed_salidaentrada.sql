@@ -15,7 +15,6 @@ alter table doc_documento add column iva float default 0;
 alter table doc_documento add column total float default 0;
 alter table doc_documento add column costo float default 0;
 alter table doc_documento add column rentabilidad float default 0;
-alter table doc_documento add column fecha_fh datetime;
 alter table doc_documento add column fechaSugerida_fh datetime;
 alter table doc_documento add column fechaCierre_ff datetime;
 alter table doc_documento add column fechaLimite_fh datetime;

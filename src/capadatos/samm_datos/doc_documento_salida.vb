@@ -16,8 +16,6 @@ Namespace samm_datos
         Public Property a_int_id_usuario_recibe As Integer
         Public Property a_int_id_tercero_transportador As Integer
         Public Property a_str_documento_codigo As String
-        Public Property a_str_prefijo As String
-        Public Property a_int_documento_numero As Integer
         Public Property a_dbl_subtotal As Double
         Public Property a_dbl_descuento As Double
         Public Property a_dbl_iva As Double
