@@ -175,7 +175,7 @@ Public Class SalidaEntrada
     End Sub
 
     <Theory>
-    <InlineData("documento_salida", "611", "txt_asunto=correas", "612")>
+    <InlineData("documento_salida", "612", "txt_total=50000&txt_total_bus=130000", "611")>
     <InlineData("documento_entrada", "511", "rbl_esPorAjuste=1&txt_solicitante=Luis", "512")>
     Public Sub Buscar_limpiaLosCamposYListaLosQueCumplen(ByVal p_str_form As String, ByVal p_str_id As String, ByVal p_str_campo As String, ByVal p_str_encontrado As String)
         Dim l_nav As Navegador = f_nav_ingresar("admin")

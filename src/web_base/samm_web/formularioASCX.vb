@@ -270,14 +270,24 @@ Namespace samm_web
             Next
         End Sub
 
-        ''' <summary>Filtro SQL con los campos llenos (texto: contiene; casilla: marcada).</summary>
+        ''' <summary>
+        ''' Filtro SQL con los campos llenos (texto: contiene; casilla: marcada; x y x_bus: de x a x_bus;
+        ''' lista: ese registro; fecha: ese día).
+        ''' </summary>
         Public Function f_str_obtenerFiltro() As String
             Dim l_lst As New List(Of String)
             For Each l_ctl As Control In a_arr_campos
                 If TypeOf l_ctl Is CheckBox Then
                     If CType(l_ctl, CheckBox).Checked Then l_lst.Add(f_str_columna(l_ctl) & "=1")
                 ElseIf CType(l_ctl, TextBox).Text.Trim() <> "" Then
-                    l_lst.Add(f_str_columna(l_ctl) & " like '%" & CType(l_ctl, TextBox).Text.Trim().Replace("'", "''") & "%'")
+                    Dim l_txt_hasta As TextBox = TryCast(FindControl(l_ctl.ID & "_bus"), TextBox)
+                    If l_ctl.ID.EndsWith("_bus") Then
+                        l_lst.Add(f_str_columna(l_ctl).Substring(0, f_str_columna(l_ctl).Length - 4) & " <= " & f_str_numero(CType(l_ctl, TextBox).Text))
+                    ElseIf l_txt_hasta IsNot Nothing AndAlso l_txt_hasta.Visible Then
+                        l_lst.Add(f_str_columna(l_ctl) & " >= " & f_str_numero(CType(l_ctl, TextBox).Text))
+                    Else
+                        l_lst.Add(f_str_columna(l_ctl) & " like '%" & CType(l_ctl, TextBox).Text.Trim().Replace("'", "''") & "%'")
+                    End If
                 End If
             Next
             Dim l_obj_registro As RegistroBD = f_obj_registro(0)
@@ -290,6 +300,13 @@ Namespace samm_web
                 End If
             Next
             Return String.Join(" and ", l_lst)
+        End Function
+
+        ''' <summary>El número escrito (en la cultura del usuario) como literal SQL; 0 si no es un número.</summary>
+        Private Shared Function f_str_numero(ByVal p_str As String) As String
+            Dim l_dbl As Double
+            Double.TryParse(p_str.Trim(), l_dbl)
+            Return l_dbl.ToString(Globalization.CultureInfo.InvariantCulture)
         End Function
 
         ''' <summary>Guarda el registro: nuevo al crear o duplicar, si no el actual; luego avisa a la página.</summary>
