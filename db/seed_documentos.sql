@@ -21,7 +21,7 @@ create view view_doc_documento_gasto as select t.*, e.estadotipodocumento as doc
   t.id_documentoFuente as doc_documento_gasto_id_documento, q.equipo as equ_equipo_equipo, q.id_tercero as equ_equipo_id_tercero, q.id_tercero_servicio as equ_equipo_id_tercero_servicio,
   t.id_tercero_cliente as doc_documento_ot_id_tercero_cliente, t.id_tercero_proveedor as doc_documento_ot_id_tercero_proveedor, p.tercero as ter_tercero_proveedor
   from doc_documento t left join doc_estadoTipodocumento e on e.id = t.id_estadoTipoDocumento left join equ_equipo q on q.id = t.id_equipo
-  left join ter_tercero p on p.id = t.id_tercero_proveedor where t.id_tipoDocumento = 5 and t.active = 1;
+  left join ter_tercero p on p.id = t.id_tercero_proveedor where t.id_tipoDocumento = 7 and t.active = 1;
 create view view_doc_documento_cotizacion as select t.*, e.estadotipodocumento as doc_estadoTipoDocumento_estadoTipoDocumento,
   t.id_subtipodocumento as doc_documento_cotizacion_id_subtipodocumento, t.id_tercero_cliente as doc_documento_cotizacion_id_tercero_cliente,
   t.id_tercero_proveedor as doc_documento_cotizacion_id_tercero_proveedor, q.id_tercero as equ_equipo_id_tercero, c.tercero as ter_tercero_cliente
@@ -35,7 +35,7 @@ create view view_ter_contacto_sucursal as select t.*, c.id_usuario as ter_contac
 -- commands, permissions, grid columns, parameters, job positions (the salesperson's position is
 -- given to a user by seed_reporte.sql's update of all users' id_cargo, so no user gets one here),
 -- equipment of clients, and a few gasto and cotizacion documents (provider: seed_reporte's 21).
-insert into doc_tipoDocumento (id, tipoDocumento, active, id_empresa) values (5, 'Documento de gasto', 1, 1);
+insert into doc_tipoDocumento (id, tipoDocumento, active, id_empresa) values (7, 'Documento de gasto', 1, 1);
 insert into seg_cargo (id, cargo, esAdministrativo, esComercial, active, id_empresa) values (11, 'Coordinador administrativo', 1, 0, 1, 1), (12, 'Asesor comercial', 0, 1, 1, 1);
 insert into gen_config (id, modulo, config, valor, eid, active, id_empresa) values
   (701, 'documentos', 'CotClientesAsociados', '1', 1, 1, 1), (702, 'documentos', 'UsarHilosConversacion', 'True', 2, 1, 1);
@@ -45,9 +45,9 @@ insert into equ_equipo (id, equipo, id_tercero, id_tercero_servicio, active, id_
 
 insert into doc_estadoTipodocumento (id, id_tipoDocumento, codigo, estadotipodocumento, editable, active, id_empresa) values
   (11, 1, 'NUE', 'Nueva', 1, 1, 1), (12, 1, 'APR', 'Aprobada', 1, 1, 1), (13, 1, 'CER', 'Cerrada', 0, 1, 1), (14, 1, 'CAN', 'Cancelada', 0, 1, 1),
-  (51, 5, 'NUE', 'Nuevo', 1, 1, 1), (52, 5, 'APR', 'Aprobado', 1, 1, 1), (53, 5, 'CER', 'Cerrado', 0, 1, 1), (54, 5, 'CAN', 'Cancelado', 0, 1, 1),
+  (51, 7, 'NUE', 'Nuevo', 1, 1, 1), (52, 7, 'APR', 'Aprobado', 1, 1, 1), (53, 7, 'CER', 'Cerrado', 0, 1, 1), (54, 7, 'CAN', 'Cancelado', 0, 1, 1),
   (31, 2, 'NUE', 'Nueva', 1, 1, 1), (32, 2, 'APR', 'Aprobada', 1, 1, 1), (33, 2, 'CER', 'Cerrada', 0, 1, 1), (34, 2, 'CAN', 'Cancelada', 0, 1, 1);
-insert into doc_flujodocumento (id, id_tipoDocumento_origen, id_tipoDocumento_destino, active, id_empresa) values (1, 1, 5, 1, 1), (2, 1, 2, 1, 1);
+insert into doc_flujodocumento (id, id_tipoDocumento_origen, id_tipoDocumento_destino, active, id_empresa) values (1, 1, 7, 1, 1), (2, 1, 2, 1, 1);
 insert into rep_reporte (id, reporte, rdl, tabla, detalle, id_tipoDocumento, active, id_empresa) values (11, 'Cotización', 'formatos/Cotizacion', 'doc_documento_cotizacion', 'doc_itemDocumento', 2, 1, 1);
 
 -- Functionalities: the pages are the menu's tab functionalities 3 (gasto) and 4 (cotizacion); the
@@ -85,9 +85,9 @@ insert into gui_columnaGrilla (tabla, columna, orden, active, id_empresa) values
 
 insert into doc_documento (id, id_tipoDocumento, documento, fecha, id_estadoTipoDocumento, trm, valor, id_equipo, id_documentoFuente, id_tercero_cliente,
   id_tercero_proveedor, id_sucursal, observaciones, fechaCreacion, id_usuario_creo, fechaModificacion, id_usuario_modifico, active, id_empresa) values
-  (101, 5, 'GAS-0001 Repuestos compresor', '2024-03-01', 51, 0, 350000, 41, null, 1, 21, 1, 'Filtros y correas', '2024-03-01 08:00:00', 1, '2024-03-01 08:00:00', 1, 1, 1),
-  (102, 5, 'GAS-0002 Combustible camión', '2024-03-05', 52, 0, 180000, 42, null, 2, 21, 2, '', '2024-03-05 08:00:00', 1, '2024-03-05 08:00:00', 1, 1, 1),
-  (103, 5, 'GAS-0003 Lubricantes', '2024-02-10', 53, 0, 95000, 41, null, 1, 21, 1, '', '2024-02-10 08:00:00', 1, '2024-02-10 08:00:00', 1, 1, 1),
+  (101, 7, 'GAS-0001 Repuestos compresor', '2024-03-01', 51, 0, 350000, 41, null, 1, 21, 1, 'Filtros y correas', '2024-03-01 08:00:00', 1, '2024-03-01 08:00:00', 1, 1, 1),
+  (102, 7, 'GAS-0002 Combustible camión', '2024-03-05', 52, 0, 180000, 42, null, 2, 21, 2, '', '2024-03-05 08:00:00', 1, '2024-03-05 08:00:00', 1, 1, 1),
+  (103, 7, 'GAS-0003 Lubricantes', '2024-02-10', 53, 0, 95000, 41, null, 1, 21, 1, '', '2024-02-10 08:00:00', 1, '2024-02-10 08:00:00', 1, 1, 1),
   (201, 2, 'COT-0001 Mantenimiento compresor', '2024-03-02', 31, 3950.5, 1200000, 41, null, 1, null, 1, '', '2024-03-02 08:00:00', 1, '2024-03-02 08:00:00', 1, 1, 1),
   (202, 2, 'COT-0002 Overhaul compresor', '2024-03-06', 32, 0, 8500000, 41, null, 1, null, 1, '', '2024-03-06 08:00:00', 1, '2024-03-06 08:00:00', 1, 1, 1),
   (203, 2, 'COT-0003 Llantas camión', '2024-03-07', 31, 0, 2400000, 42, null, 2, null, 2, '', '2024-03-07 08:00:00', 1, '2024-03-07 08:00:00', 1, 1, 1);

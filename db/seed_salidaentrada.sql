@@ -26,9 +26,10 @@ create view view_doc_documento as select t.* from doc_documento t;
 create view view_doc_documento_salida as select t.* from doc_documento t where t.id_tipoDocumento = 6;
 create view view_doc_documento_entrada as select t.* from doc_documento t where t.id_tipoDocumento = 5;
 
-insert into doc_tipoDocumento (id, tipoDocumento, active, id_empresa) values (6, 'Documento de salida', 1, 1);
+insert into doc_tipoDocumento (id, tipoDocumento, active, id_empresa) values (6, 'Documento de salida', 1, 1), (5, 'Documento de entrada', 1, 1);
 insert into doc_estadoTipodocumento (id, id_tipoDocumento, codigo, estadotipodocumento, editable, active, id_empresa) values
-  (61, 6, 'NUE', 'Nuevo', 1, 1, 1), (62, 6, 'APR', 'Aprobado', 1, 1, 1), (63, 6, 'CER', 'Cerrado', 0, 1, 1);
+  (61, 6, 'NUE', 'Nuevo', 1, 1, 1), (62, 6, 'APR', 'Aprobado', 1, 1, 1), (63, 6, 'CER', 'Cerrado', 0, 1, 1),
+  (55, 5, 'NUE', 'Nuevo', 1, 1, 1), (56, 5, 'APR', 'Aprobado', 1, 1, 1), (57, 5, 'CER', 'Cerrado', 0, 1, 1);
 update ter_tercero set esTransportador = 1 where id = 22;
 insert into ter_sucursal (id, sucursal, id_tercero, active, id_empresa) values (1, 'Sede principal', 1, 1, 1), (2, 'Sede norte', 2, 1, 1);
 insert into gen_moneda (id, moneda, active, id_empresa) values (1, 'Peso colombiano', 1, 1), (2, 'Dólar', 1, 1);
@@ -50,8 +51,8 @@ insert into doc_documento (id, id_tipoDocumento, id_subtipoDocumento, prefijo, d
   fechaCreacion, id_usuario_creo, fechaModificacion, id_usuario_modifico, active, id_empresa) values
   (611, 6, 601, 'REM', 1, 'Remisión repuestos', null, 'Envío de filtros', 'Carlos Ruiz', 62, '2024-04-01 08:00:00', '2024-04-03 08:00:00', 120000, 90000, 25, 1, 61, 0, '2024-04-01 08:00:00', 1, '2024-04-01 08:00:00', 1, 1, 1),
   (612, 6, 602, 'DEV', 1, 'Devolución correas', null, 'Correas defectuosas', 'Ana Gómez', 63, '2024-04-05 10:00:00', '2024-04-10 10:00:00', 45000, 40000, 11, 1, 61, 0, '2024-04-05 10:00:00', 1, '2024-04-05 10:00:00', 1, 1, 1),
-  (511, 5, 501, 'ENT', 1, null, 'Compra lubricantes', 'Lubricantes para flota', 'Luis Mora', 52, '2024-04-02 09:00:00', '2024-04-05 09:00:00', 80000, 80000, 0, 1, 51, 0, '2024-04-02 09:00:00', 1, '2024-04-02 09:00:00', 1, 1, 1),
-  (512, 5, 502, 'AJU', 1, null, 'Ajuste de inventario', 'Conteo físico', 'Luis Mora', 52, '2024-04-06 09:00:00', '2024-04-09 09:00:00', 5000, 5000, 0, 1, 51, 1, '2024-04-06 09:00:00', 1, '2024-04-06 09:00:00', 1, 1, 1);
+  (511, 5, 501, 'ENT', 1, null, 'Compra lubricantes', 'Lubricantes para flota', 'Luis Mora', 52, '2024-04-02 09:00:00', '2024-04-05 09:00:00', 80000, 80000, 0, 1, 55, 0, '2024-04-02 09:00:00', 1, '2024-04-02 09:00:00', 1, 1, 1),
+  (512, 5, 502, 'AJU', 1, null, 'Ajuste de inventario', 'Conteo físico', 'Luis Mora', 52, '2024-04-06 09:00:00', '2024-04-09 09:00:00', 5000, 5000, 0, 1, 55, 1, '2024-04-06 09:00:00', 1, '2024-04-06 09:00:00', 1, 1, 1);
 
 -- Menu entries of the host page for both roles.
 insert into gui_funcionalidad (id, funcionalidad, id_funcionalidad, id_tipoFuncionalidad, nombreControl, esmenu, ruta, color, orden, active, id_empresa) values

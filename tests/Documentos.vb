@@ -91,7 +91,7 @@ Public Class Documentos
     End Sub
 
     <Theory>
-    <InlineData(c_str_gasto, "5", "51")>
+    <InlineData(c_str_gasto, "7", "51")>
     <InlineData(c_str_cotizacion, "2", "31")>
     Public Sub Nuevo_guardaElDocumentoNuevoYLoLista(ByVal p_str_pagina As String, ByVal p_str_tipo As String, ByVal p_str_estado As String)
         Dim l_nav As Navegador = f_nav_ingresar("admin")

@@ -50,7 +50,7 @@ Namespace samm_logica
         cotizacion = 2
         solicitud = 3
         requisicion = 4
-        documentoGasto = 5
+        documentoGasto = 7
     End Enum
 
     ''' <summary>

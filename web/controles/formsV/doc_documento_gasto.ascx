@@ -1,5 +1,5 @@
 <%@ Control Language="C#" AutoEventWireup="false" Inherits="samm_web.formularioASCX" %>
-<asp:HiddenField ID="hid_id_tipoDocumento" runat="server" Value="5" />
+<asp:HiddenField ID="hid_id_tipoDocumento" runat="server" Value="7" />
 <asp:HiddenField ID="hid_id_estadoTipoDocumento" runat="server" Value="51" />
 <table class="formulario">
     <tr><td><asp:Literal runat="server" Text="<%$ Resources:res_etiquetas, documento %>" /></td><td><asp:TextBox ID="txt_documento" runat="server" /></td></tr>

@@ -41,5 +41,5 @@
 <controles:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/images/botones/guardar.gif" AlternateText="<%$ Resources:res_controles, guardar %>" OnClick="imbGuardar_Click" />
 <asp:HiddenField ID="hddEstadoFormulario" runat="server" />
 <asp:HiddenField ID="hid_id_tipoDocumento" runat="server" Value="5" />
-<asp:HiddenField ID="hid_id_estadoTipoDocumento" runat="server" Value="51" />
+<asp:HiddenField ID="hid_id_estadoTipoDocumento" runat="server" Value="55" />
 <uc:bocadillo ID="Bocadillo" runat="server" />
