@@ -18,15 +18,9 @@ Public Class Auditoria
                               c_str_cph & "txt_descripcion=" & p_str_descripcion, c_str_cph & "bti_aceptar.x=1", c_str_cph & "bti_aceptar.y=1")
     End Function
 
-    Private Function f_nav_admin() As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar("admin", "admin")
-        Return l_nav
-    End Function
-
     <Fact>
     Public Sub Busqueda_muestraElRegistroQueOtroTrabajoAcabaDeCrear()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         l_nav.Postback("ayuda/indice_ayuda.aspx", l_nav.Obtener("ayuda/indice_ayuda.aspx").Texto, c_str_cph & "txt_ayuda=Pregunta auditada",
                        c_str_cph & "btn_agregarPregunta.x=1", c_str_cph & "btn_agregarPregunta.y=1")
         Dim l_str As String = f_res_buscar(l_nav, "gui_ayuda", "Adiciones", "01/01/2020", "31/12/2099", "auditada").Texto
@@ -40,7 +34,7 @@ Public Class Auditoria
     <InlineData("Eliminaciones", "Eliminaciones</td><td>Auxiliar de bodega", "Adiciones<|Ediciones<|Supervisor de planta<")>
     <InlineData("Todos", "Adiciones</td><td>Supervisor de planta|Ediciones</td><td>Supervisor de planta|Eliminaciones</td><td>Auxiliar de bodega", "")>
     Public Sub Busqueda_laOperacionFiltraAdicionesEdicionesOEliminaciones(ByVal p_str_operacion As String, ByVal p_str_estan As String, ByVal p_str_noEstan As String)
-        Dim l_str As String = f_res_buscar(f_nav_admin(), "Todas", p_str_operacion, "01/03/2026", "30/11/2026").Texto
+        Dim l_str As String = f_res_buscar(m_sit.f_nav_ingresado("admin"), "Todas", p_str_operacion, "01/03/2026", "30/11/2026").Texto
         l_str = l_str.Substring(l_str.IndexOf("grd_resultados"))
         For Each l_str_fila As String In p_str_estan.Split("|"c)
             Assert.Contains(l_str_fila, l_str)
@@ -52,7 +46,7 @@ Public Class Auditoria
 
     <Fact>
     Public Sub Busqueda_conRangoDeFechasAlReves_daElMensajeDeLaPagina()
-        Dim l_str As String = f_res_buscar(f_nav_admin(), "Todas", "Todos", "30/11/2026", "01/03/2026").Texto
+        Dim l_str As String = f_res_buscar(m_sit.f_nav_ingresado("admin"), "Todas", "Todos", "30/11/2026", "01/03/2026").Texto
         Assert.Contains("No hay registros que cumplan la búsqueda.", l_str)
         Assert.DoesNotContain("img_restaurar", l_str)
     End Sub
@@ -61,7 +55,7 @@ Public Class Auditoria
     Public Sub Restaurar_reactivaElRegistroYLoQuitaDeLasEliminaciones()
         m_sit.Consultar("insert into seg_rol (id, rol, fechaCreacion, id_usuario_creo, fechaModificacion, id_usuario_modifico, active, id_empresa) " &
                         "values (91, 'Rol retirado', '2026-06-01 00:00:00', 1, '2026-06-02 00:00:00', 2, 0, 1)")
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_res_buscar(l_nav, "seg_rol", "Eliminaciones", "01/01/2026", "31/12/2099").Texto
         Dim l_str_boton As String = Regex.Match(l_str, "<td>Rol retirado</td><td>91</td><td>\s*<input type=""image"" name=""([^""]+)""").Groups(1).Value
         l_str = l_nav.Postback(c_str_pagina, l_str, c_str_cph & "drd_tablas=seg_rol", c_str_cph & "rdb_tipoOperacion=Eliminaciones", c_str_cph & "rdb_tipoBusqueda=1",
@@ -84,7 +78,7 @@ Public Class Auditoria
 
     <Fact>
     Public Sub SesionesActivas_listaLasSesionesAbiertasYCuentaLosRegistros()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_pagina).Texto
         Assert.Contains("Número de registros de sesión: " & CLng(m_sit.Valor("select count(*) from seg_sesion")), l_str)
         l_str = f_str_sesiones(l_nav, l_str, c_str_cph & "bti_aceptar.x=1", c_str_cph & "bti_aceptar.y=1")
@@ -97,7 +91,7 @@ Public Class Auditoria
         Dim l_nav_tecnico As New Navegador(m_sit)
         l_nav_tecnico.Ingresar("tecnico", "tecnico")
         Dim l_int_tecnico As Long = CLng(m_sit.Valor("select max(id) from seg_sesion where id_usuario=2 and active=1"))
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_int_propia As Long = CLng(m_sit.Valor("select max(id) from seg_sesion where id_usuario=1 and active=1"))
         Dim l_str As String = f_str_sesiones(l_nav, l_nav.Obtener(c_str_pagina).Texto, c_str_cph & "bti_aceptar.x=1", c_str_cph & "bti_aceptar.y=1")
         Dim l_str_propia As String = f_str_botonCerrar(l_str, l_int_propia)
@@ -113,7 +107,7 @@ Public Class Auditoria
 
     <Fact>
     Public Sub Depurar_borraLasSesionesCerradasYLoDice()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Assert.NotEqual(0L, CLng(m_sit.Valor("select count(*) from seg_sesion where active=0")))
         Dim l_lng_abiertas As Long = CLng(m_sit.Valor("select count(*) from seg_sesion where active=1"))
         Dim l_str As String = l_nav.Postback(c_str_pagina, l_nav.Obtener(c_str_pagina).Texto, "__EVENTTARGET=" & c_str_cph & "lnk_depurar").Texto

@@ -10,12 +10,6 @@ Public Class Ayuda
         m_sit = p_sit
     End Sub
 
-    Private Function f_nav_tecnico() As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar("tecnico", "tecnico")
-        Return l_nav
-    End Function
-
     ''' <summary>The help address of the site for the page p_str (under ayuda/es-CO/).</summary>
     Private Function f_str_ayuda(ByVal p_str As String) As String
         Return "http://127.0.0.1:" & m_sit.Puerto & "/ayuda/es-CO/" & p_str
@@ -23,7 +17,7 @@ Public Class Ayuda
 
     <Fact>
     Public Sub Arbol_seDespliegaDosNivelesYCadaTemaAbreSuPagina()
-        Dim l_nav As Navegador = f_nav_tecnico()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
         Dim l_str As String = l_nav.Obtener(c_str_pagina).Texto
         Assert.Contains("href=""" & f_str_ayuda("mantenimiento.html#mantenimiento") & """ target=""ifrContenido"">Mantenimiento</a>", l_str)
         l_str = l_nav.Postback(c_str_pagina, l_str, "__EVENTTARGET=" & c_str_cph & "trvIndice", "__EVENTARGUMENT=ec|0_1").Texto
@@ -41,7 +35,7 @@ Public Class Ayuda
     <InlineData("seguridad", "seguridad.html#seguridad")>
     <InlineData("noExiste", "inicio.html")>
     Public Sub EnlaceDirecto_abreLaPaginaDelTemaSuperiorEnSuAncla(ByVal p_str_frm As String, ByVal p_str_pagina As String)
-        Assert.Matches("<iframe[^>]*src=""" & Regex.Escape(f_str_ayuda(p_str_pagina)) & """", f_nav_tecnico().Obtener(c_str_pagina & "?frm=" & p_str_frm).Texto)
+        Assert.Matches("<iframe[^>]*src=""" & Regex.Escape(f_str_ayuda(p_str_pagina)) & """", m_sit.f_nav_ingresado("tecnico").Obtener(c_str_pagina & "?frm=" & p_str_frm).Texto)
     End Sub
 
     <Theory>
@@ -50,7 +44,7 @@ Public Class Ayuda
     <InlineData("""orden de trabajo""", "mantenimiento.html#mto_ordenes", "documentos.html")>
     <InlineData("""trabajo orden""", "", "ayuda/es-CO/")>
     Public Sub Busqueda_porPalabrasOFraseListaLosTemasQueLaContienen(ByVal p_str_bus As String, ByVal p_str_estan As String, ByVal p_str_noEsta As String)
-        Dim l_str As String = f_nav_tecnico().Obtener(c_str_pagina & "?bus=" & Uri.EscapeDataString(p_str_bus)).Texto
+        Dim l_str As String = m_sit.f_nav_ingresado("tecnico").Obtener(c_str_pagina & "?bus=" & Uri.EscapeDataString(p_str_bus)).Texto
         l_str = l_str.Substring(l_str.IndexOf("ctl00_cph_general_grid"), l_str.IndexOf("ctl00_cph_general_divPagina") - l_str.IndexOf("ctl00_cph_general_grid"))
         For Each l_str_enlace As String In p_str_estan.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Contains("href=""" & f_str_ayuda(l_str_enlace), l_str)
@@ -61,7 +55,7 @@ Public Class Ayuda
 
     <Fact>
     Public Sub AgregarPregunta_quedaEnElArbolYEnGuiAyuda()
-        Dim l_nav As Navegador = f_nav_tecnico()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
         Dim l_str As String = l_nav.Postback(c_str_pagina, l_nav.Obtener(c_str_pagina).Texto, c_str_cph & "txt_ayuda=¿Dónde veo el horómetro?",
                                              c_str_cph & "btn_agregarPregunta.x=1", c_str_cph & "btn_agregarPregunta.y=1").Texto
         Assert.Contains(">¿Dónde veo el horómetro?</a>", l_str)
@@ -73,7 +67,7 @@ Public Class Ayuda
 
     <Fact>
     Public Sub Pestanas_muestranArbolBusquedaOEnlaces()
-        Dim l_nav As Navegador = f_nav_tecnico()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
         Dim l_str As String = l_nav.Obtener(c_str_pagina).Texto
         Assert.Matches("divarbol"" style=""display:;?""[\s\S]*divbuscar"" style=""display:none;", l_str)
         l_str = l_nav.Postback(c_str_pagina, l_str, "__EVENTTARGET=" & c_str_cph & "tbp$lnk_noticia|3").Texto

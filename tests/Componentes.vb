@@ -14,12 +14,6 @@ Public Class Componentes
         m_sit = p_sit
     End Sub
 
-    Private Function f_nav_ingresar(ByVal p_str_usuario As String) As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar(p_str_usuario, p_str_usuario)
-        Return l_nav
-    End Function
-
     ''' <summary>Posts the page back: "suffix=value" fields under their full names, "suffix" alone a click on that image button, "__X=v" as is.</summary>
     Private Shared Function f_str_enviar(ByVal p_nav As Navegador, ByVal p_str_ruta As String, ByVal p_str_html As String, ByVal ParamArray p_arr() As String) As String
         Dim l_arr As String() = p_arr.SelectMany(Function(c)
@@ -45,7 +39,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub CalcularInventario_descuentaLaExistenciaYPasaLaCantidadDePlaneadaAEjecutado()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_dbl_existencia As Double = f_dbl("select existencia from cat_catalogo_bodega where id=801")
         Dim l_dbl_planeado As Double = f_dbl("select cantidadPlaneado from doc_itemDocumento where id=801")
         Dim l_dbl_ejecutado As Double = f_dbl("select cantidadEjecutado from doc_itemDocumento where id=801")
@@ -62,7 +56,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub CalcularInventario_negativaMayorQueLaPlaneadaOSinBodega_noCambianNada()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Const c_str_estado As String = "select group_concat(cantidadEjecutado || '/' || cantidadPlaneado) from doc_itemDocumento where id in (801, 802)"
         Dim l_str_items As String = CStr(m_sit.Valor(c_str_estado))
         Dim l_dbl_existencia As Double = f_dbl("select existencia from cat_catalogo_bodega where id=801")
@@ -76,7 +70,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub AsignaTempario_guardaLosMarcadosActivosYLosDemasInactivos()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         m_sit.Consultar("update [doc_documento_catalogo.tempario] set active = (id <> 803) where id_documento=203")
         Dim l_str As String = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion).Texto, "imb_asignaTempario")
         Assert.Matches("(?s)checked=""checked"" value=""801"".*Cambio de aceite \(0,5 h\).*checked=""checked"" value=""802"".*Alineación.*name=""[^""]*cbl_\$2"" value=""803"".*Balanceo", l_str)
@@ -87,7 +81,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub Componente_montaElEquipoDeLaOrdenEnOtroYLoDesmonta_conLaLecturaYSuTraza()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Const c_str_ruta As String = "forms/general/componente.aspx?c=doc/pop_componente.ascx&p=801"
         Dim l_dbl_actual As Double = f_dbl("select horometroActual from equ_equipo where id=801")
         Dim l_str As String = l_nav.Obtener(c_str_ruta).Texto
@@ -104,7 +98,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub Componente_lecturaNoMayorQueLaActual_seRechaza_ySinHorometroSeMonta()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = "forms/general/componente.aspx?c=doc/pop_componente.ascx&p=801"
         Dim l_dbl_actual As Double = f_dbl("select horometroActual from equ_equipo where id=801")
         Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, l_nav.Obtener(l_str_ruta).Texto, "bus_equipo$drd_lista=21", "txt_horometro=" & l_dbl_actual, "bti_montar")
@@ -120,7 +114,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub UnificarEquipos_pasaLoDelOrigenAlElegidoYDesactivaElOrigen_enLasDosVentanas()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = "forms/general/componente.aspx?c=equ/pop_unificarEquipos.ascx&p=804"
         Dim l_str As String = l_nav.Obtener(l_str_ruta).Texto
         Assert.Contains("Planta P-2 (duplicada)", l_str)
@@ -157,7 +151,7 @@ Public Class Componentes
 
     <Fact>
     Public Sub HorometroEquipo_listaPorCiclo_agregaEditaYEliminaLecturas()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_horometro).Texto
         Assert.Matches("(?s)" & f_str_fila("15/06/2024 02:30", "2120", "2") & ".*Evento.*" & f_str_fila("10/01/2024 08:00", "100", "2"), l_str)
         Assert.DoesNotContain(">10/01/2023 08:00<", l_str)
@@ -190,13 +184,13 @@ Public Class Componentes
 
     <Fact>
     Public Sub HorometroEquipo_lecturaVaciaSeRechaza_yElTecnicoSoloAgrega()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_obj_cantidad As Object = m_sit.Valor("select count(*) from equ_trazabilidad where id_equipo=803")
         Dim l_str As String = f_str_enviar(l_nav, c_str_horometro, l_nav.Obtener(c_str_horometro).Texto, "btnNuevo")
         l_str = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=", "fecFecha$txt_fecha=01/09/2024", "fecFecha$txt_hora=07:00", "btiAceptar")
         Assert.Contains("Digite la lectura del horómetro del equipo.", l_str)
         Assert.Equal(l_obj_cantidad, m_sit.Valor("select count(*) from equ_trazabilidad where id_equipo=803"))
-        l_nav = f_nav_ingresar("tecnico")
+        l_nav = m_sit.f_nav_ingresado("tecnico")
         l_str = l_nav.Obtener(c_str_horometro).Texto
         Assert.False(f_bol_inhabilitado(l_str, "btnNuevo"))
         l_str = f_str_seleccionar(l_nav, l_str, "10/04/2024 08:00")

@@ -11,12 +11,6 @@ Public Class Documentos
         m_sit = p_sit
     End Sub
 
-    Private Function f_nav_ingresar(ByVal p_str_usuario As String) As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar(p_str_usuario, p_str_usuario)
-        Return l_nav
-    End Function
-
     ''' <summary>The page's fields "suffix=value" under their full names; "suffix" alone is a click on that image button.</summary>
     Private Shared Function f_arr_campos(ByVal p_str_html As String, ByVal p_arr() As String) As String()
         Return p_arr.SelectMany(Function(c)
@@ -41,7 +35,7 @@ Public Class Documentos
 
     <Fact>
     Public Sub Listar_muestraLosDocumentosDelTipoConSuCantidad_yLaCotizacionSoloLosClientesDelAsesor()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto).Texto
         Assert.Contains("<td>GAS-0003 Lubricantes</td>", l_str)
         Assert.DoesNotContain("COT-0001", l_str)
@@ -51,18 +45,18 @@ Public Class Documentos
         'A salesperson (the technician, given that position) sees only the quotations of his clients and branch
         m_sit.Consultar("update seg_usuario set id_cargo=12 where id=2")
         Try
-            l_str = f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto
+            l_str = m_sit.f_nav_ingresado("tecnico").Obtener(c_str_cotizacion).Texto
         Finally
             m_sit.Consultar("update seg_usuario set id_cargo=1 where id=2")
         End Try
         Assert.Contains("COT-0001 Mantenimiento compresor", l_str)
         Assert.DoesNotContain("COT-0003", l_str)
-        Assert.Contains("COT-0003", f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto)
+        Assert.Contains("COT-0003", m_sit.f_nav_ingresado("tecnico").Obtener(c_str_cotizacion).Texto)
     End Sub
 
     <Fact>
     Public Sub Listar_filtraPorLosParametrosDeLaDireccion()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto & "?est=53").Texto
         Assert.Contains("GAS-0003 Lubricantes", l_str)
         Assert.DoesNotContain("GAS-0002", l_str)
@@ -75,7 +69,7 @@ Public Class Documentos
 
     <Fact>
     Public Sub Abrir_llenaLaInformacionLasPestanasYLaBarraSegunElEstado()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto & "?id=102").Texto
         Assert.Matches("(?s)Aprobado.*No\. 102.*GAS-0002 Combustible", f_str_informacion(l_str))
         Assert.Contains("id=""ctl00_cph_general_Tabs_lnk_doc_documento_gasto""", l_str)
@@ -94,7 +88,7 @@ Public Class Documentos
     <InlineData(c_str_gasto, "7", "51")>
     <InlineData(c_str_cotizacion, "2", "31")>
     Public Sub Nuevo_guardaElDocumentoNuevoYLoLista(ByVal p_str_pagina As String, ByVal p_str_tipo As String, ByVal p_str_estado As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_enviar(l_nav, p_str_pagina, l_nav.Obtener(p_str_pagina).Texto, "imbNuevo")
         Dim l_str_documento As String = "NUEVO-" & p_str_tipo & " prueba"
         l_str = f_str_enviar(l_nav, p_str_pagina, l_str, "txt_documento=" & l_str_documento, "txt_fecha=2024-04-01", "txt_valor=12345", "btn_guardar=Guardar")
@@ -107,7 +101,7 @@ Public Class Documentos
 
     <Fact>
     Public Sub Buscar_filtraLaGrillaConLosCamposYDiceCuandoNoHayNada()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto).Texto
         l_str = f_str_enviar(l_nav, c_str_gasto, l_str, "txt_documento=Lubri", "imbBuscar")
         Assert.Contains("GAS-0003 Lubricantes", l_str)
@@ -120,19 +114,19 @@ Public Class Documentos
 
     <Fact>
     Public Sub Duplicar_guardaUnDocumentoNuevoConLosDatosDelElegido()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion & "?id=203").Texto, "imbDuplicar")
         l_str = f_str_enviar(l_nav, c_str_cotizacion, l_str, "txt_documento=COT-0003 copia", "btn_guardar=Guardar")
         Assert.Equal("2|31|2400000|2024-03-07 00:00:00", String.Join("|", m_sit.Consultar(
             "select id_tipoDocumento, id_estadoTipoDocumento, valor, fecha || '' from doc_documento where documento='COT-0003 copia'").Rows(0).ItemArray))
         Assert.Equal("COT-0003 Llantas camión", m_sit.Valor("select documento from doc_documento where id=203"))
         'The technician may not duplicate
-        Assert.Matches("imbDuplicar""[^>]*class=""[^""]*aspNetDisabled", f_nav_ingresar("tecnico").Obtener(c_str_cotizacion).Texto)
+        Assert.Matches("imbDuplicar""[^>]*class=""[^""]*aspNetDisabled", m_sit.f_nav_ingresado("tecnico").Obtener(c_str_cotizacion).Texto)
     End Sub
 
     <Fact>
     Public Sub Aprobar_abreElCambioDeEstadoYElNuevoEstadoSeVeEnLaInformacion()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_enviar(l_nav, c_str_gasto, l_nav.Obtener(c_str_gasto & "?id=101").Texto, "imb_aprobar")
         Assert.Contains("popupInterno_lbl_titulo"">Cambiar el estado del documento<", l_str)
         'Approving offers only the approved state
@@ -152,7 +146,7 @@ Public Class Documentos
     <InlineData(c_str_gasto, "GAS-0001")>
     <InlineData(c_str_cotizacion, "COT-0001")>
     Public Sub BusquedaAvanzada_filtraLaGrillaYMuestraElFiltro(ByVal p_str_pagina As String, ByVal p_str_documento As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_enviar(l_nav, p_str_pagina, l_nav.Obtener(p_str_pagina).Texto, "imb_buscar")
         Assert.Contains("popupInterno_lbl_titulo"">Búsqueda avanzada<", l_str)
         l_str = f_str_enviar(l_nav, p_str_pagina, l_str, "txt_desde=2024-03-01", "txt_hasta=2024-03-02", "btn_aceptar=Aceptar")
@@ -165,12 +159,12 @@ Public Class Documentos
     <InlineData(c_str_gasto)>
     <InlineData(c_str_cotizacion)>
     Public Sub Eliminar_trasConfirmarDesactivaElDocumento_yElTecnicoNoPuede(ByVal p_str_pagina As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_enviar(l_nav, p_str_pagina, l_nav.Obtener(p_str_pagina).Texto, "imbNuevo")
         l_str = f_str_enviar(l_nav, p_str_pagina, l_str, "txt_documento=BORRAR " & p_str_pagina, "btn_guardar=Guardar")
         Dim l_int_id As Long = CLng(m_sit.Valor("select id from doc_documento where documento='BORRAR " & p_str_pagina & "'"))
-        Assert.DoesNotMatch("imbEliminar""[^>]*aspNetDisabled", f_nav_ingresar("admin").Obtener(p_str_pagina & "?id=" & l_int_id).Texto)
-        Assert.Matches("imbEliminar""[^>]*aspNetDisabled", f_nav_ingresar("tecnico").Obtener(p_str_pagina & "?id=" & l_int_id).Texto)
+        Assert.DoesNotMatch("imbEliminar""[^>]*aspNetDisabled", m_sit.f_nav_ingresado("admin").Obtener(p_str_pagina & "?id=" & l_int_id).Texto)
+        Assert.Matches("imbEliminar""[^>]*aspNetDisabled", m_sit.f_nav_ingresado("tecnico").Obtener(p_str_pagina & "?id=" & l_int_id).Texto)
         l_str = f_str_enviar(l_nav, p_str_pagina, l_str, "imbEliminar")
         Assert.Contains("<span id=""ctl00_cph_barraHerramientas_popupInterno_lbl_confirmar"">¿Desea eliminar el registro?</span>", l_str)
         l_str = f_str_enviar(l_nav, p_str_pagina, l_str, "popupInterno$btn_aceptar=Aceptar")
@@ -180,7 +174,7 @@ Public Class Documentos
 
     <Fact>
     Public Sub Girar_cambiaLaDisposicionDeLaPantallaYVuelve()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto).Texto
         Assert.Contains("class=""formulario""", l_str)
         Dim l_res As Respuesta = l_nav.Postback(c_str_gasto, l_str, f_arr_campos(l_str, {"imbGirar"}))
@@ -194,7 +188,7 @@ Public Class Documentos
 
     <Fact>
     Public Sub EnlacesDelCliente_seArmanConLaTablaYElFiltro_yLaFuncionExiste()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto & "?qry=" & Uri.EscapeDataString("documento like '%Lub%'")).Texto
         Assert.Contains("exportarDatos.aspx?tbl=doc_documento_gasto&amp;f=documento like alt_491Lubalt_492", l_str)
         Assert.Contains("popup_ventanaNuevo(&#39;doc_documento_gasto&#39;,&#39;col&#39;);return false;", l_str)

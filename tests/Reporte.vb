@@ -41,19 +41,13 @@ Public Class Reporte
     Private Shared ReadOnly m_arr_reporte As String() = {"txt_horaInicio=08:00", "txt_horaFin=10:00", "txt_trabajos=Cambio de aceite del compresor",
                                                            "grd_chequeo$ctl02$txt_valor=110", "txt_horometro=1500"}
 
-    Private Function f_nav_admin() As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar("admin", "admin")
-        Return l_nav
-    End Function
-
     Private Function f_int(ByVal p_str_sql As String) As Integer
         Return CInt(m_sit.Valor(p_str_sql))
     End Function
 
     <Fact>
     Public Sub Inicio_muestraEncabezadoSeccionesTecnicosDelDiaYListaDeChequeo()
-        Dim l_str As String = f_nav_admin().Obtener(m_str_ot).Texto
+        Dim l_str As String = m_sit.f_nav_ingresado("admin").Obtener(m_str_ot).Texto
         Assert.Contains("OT-1001", l_str)
         Assert.Contains("Compresor planta 1", l_str)
         Assert.Contains("T&#233;cnico de servicio", Regex.Match(l_str, "id=""grd_tecnicos"".*?</table>", RegexOptions.Singleline).Value)
@@ -64,7 +58,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Guardar_deOrden_creaElReporteConSusSeccionesYVuelveALaOrden()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(m_str_ot).Texto
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "cbl_actividades$1", "cbl_actividades$1=ACT-01").Texto
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"drp_evaluacion=1", "dtlDatos$ctl00$rbl_respuesta=5", "rpt_variables$ctl00$txt_valor=80", "txt_horometro=1510",
@@ -83,7 +77,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Guardar_deVisita_creaElReporteSinOrdenYVuelveAlCalendario()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = "interfaces/servicio/reporte.aspx?idProgramacion=22"
         Dim l_str As String = l_nav.Obtener(l_str_ruta).Texto
         Dim l_res As Respuesta = f_res_enviar(l_nav, l_str_ruta, l_str, "lnk_guardar")
@@ -95,7 +89,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub GuardarYFirmar_enAndroid_devuelveElEnlaceDeLaAplicacionDeFirma()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         l_nav.AgenteUsuario = "Mozilla/5.0 (Linux; Android 12)"
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_firmar", m_arr_reporte)
         Dim l_int_rep As Integer = f_int("select max(id) from ort_reporteTecnico")
@@ -105,7 +99,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub GuardarYFirmar_enNavegador_abreElFormatoDelReporte()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_firmar", m_arr_reporte).Texto
         Assert.Contains("/forms/ort/rep_indicador.aspx?t=ort_reporteTecnico&key=f&r=1&id=" & f_int("select max(id) from ort_reporteTecnico") & "&acep=1", l_str)
     End Sub
@@ -124,7 +118,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Guardar_conDatosIncompletos_muestraLosMensajesYNoGuarda()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_int_antes As Integer = f_int("select count(*) from ort_reporteTecnico")
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_guardar", "txt_horaInicio=10:00", "txt_horaFin=09:00", "txt_trabajos=", "grd_chequeo$ctl02$txt_valor=")
         Assert.Equal(200, l_res.Codigo)
@@ -134,7 +128,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Guardar_conActividadesMasLargasQueElServicio_noGuarda()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_int_antes As Integer = f_int("select count(*) from ort_reporteTecnico")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "cbl_actividades$1", "cbl_actividades$1=ACT-01", "txt_horaInicio=08:00").Texto
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"grd_tiempos$ctl02$txt_finActividad=" & Date.Now.ToString("dd/MM/yyyy") & " 11:00"}).ToArray())
@@ -144,7 +138,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Tecnicos_seAgreganDelGrupoSinRepetirYSeQuitan()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "chb_grupo", "chb_grupo=on").Texto
         Assert.Equal("True,", m_sit.Valor("select valor from seg_preferencia where id_usuario=1 and preferencia='tecnicosReporteActvidad_reporte'"))
         Assert.Matches("id=""chb_grupo"" type=""checkbox"" name=""chb_grupo"" checked=""checked""[\s\S]*<option value=""admin\|1"">", l_nav.Obtener(m_str_ot).Texto)
@@ -159,7 +153,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Actividades_seMarcanYSusTiemposSeAjustan()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_dia As String = Date.Now.ToString("dd/MM/yyyy")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "cbl_actividades$2", "cbl_actividades$2=ACT-02", "txt_horaInicio=08:00").Texto
         Assert.Contains("value=""" & l_str_dia & " 09:00"" name=""grd_tiempos$ctl02$txt_finActividad""", l_str)
@@ -169,7 +163,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub GastosFallasYTextos_seCarganDeSusListas()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_subCat", "drp_subCat=3").Texto
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_gastos", "drp_gastos=25-GAS-01").Texto
         Assert.Contains("value=""25000"" name=""grd_gastos$ctl02$txt_valor""", l_str)
@@ -182,7 +176,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Sugeridos_seGuardanComoPendientesDelReporte()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_tipoCatalogo", "drp_documento=4", "drp_tipoCatalogo=2").Texto
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "cbl_catalogos$0", "cbl_catalogos$0=26").Texto
         f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"grd_catalogosSug$ctl02$txt_cantidad=3"}).ToArray())
@@ -191,7 +185,7 @@ Public Class Reporte
 
     <Fact>
     Public Sub Cancelar_vuelveALaOrden()
-        Dim l_nav As Navegador = f_nav_admin()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_cancela")
         Assert.Equal("/forms/doc/doc_documento_ot.aspx", l_res.RutaUbicacion)
     End Sub

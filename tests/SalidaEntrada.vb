@@ -12,12 +12,6 @@ Public Class SalidaEntrada
         m_sit = p_sit
     End Sub
 
-    Private Function f_nav_ingresar(ByVal p_str_usuario As String) As Navegador
-        Dim l_nav As New Navegador(m_sit)
-        l_nav.Ingresar(p_str_usuario, p_str_usuario)
-        Return l_nav
-    End Function
-
     Private Shared Function f_str_obtener(ByVal p_nav As Navegador, ByVal p_str_ruta As String) As String
         Dim l_res As Respuesta = p_nav.Obtener(p_str_ruta)
         Assert.Equal(200, l_res.Codigo)
@@ -85,7 +79,7 @@ Public Class SalidaEntrada
     <InlineData("documento_entrada", "5", "501", "ENT", "51", 8)>
     Public Sub Crear_conSubtipoPrioridadPrefijoYFechaLimite(ByVal p_str_form As String, ByVal p_str_tipo As String, ByVal p_str_subtipo As String,
                                                              ByVal p_str_prefijo As String, ByVal p_str_prioridad As String, ByVal p_int_horas As Integer)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & p_str_form & "&e=creando"
         Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
         Assert.Contains("js/Documento/Documentos.js", l_str)
@@ -105,7 +99,7 @@ Public Class SalidaEntrada
 
     <Fact>
     Public Sub Crear_enEntradaGuardaSiEsPorAjuste()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & "documento_entrada&e=creando"
         Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
         Assert.Contains(">Por ajuste<", l_str)
@@ -117,7 +111,7 @@ Public Class SalidaEntrada
     <InlineData("documento_salida")>
     <InlineData("documento_entrada")>
     Public Sub Crear_sinCampoObligatorioMuestraElResumenYNoGuarda(ByVal p_str_form As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & p_str_form & "&e=creando"
         Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "txt_asunto=Sin total " & p_str_form, "txt_costo=1", "txt_rentabilidad=0", "txt_trm=1", "imbGuardar")
         Dim l_str_resumen As String = Regex.Match(l_str, "(?s)id=""[^""]*_vlsFormulario"".*?</div>").Value
@@ -133,7 +127,7 @@ Public Class SalidaEntrada
     <InlineData("documento_entrada", "admin", "501|502")>
     <InlineData("documento_entrada", "tecnico", "501")>
     Public Sub Subtipos_soloLosDelRolSiTieneAlguno(ByVal p_str_form As String, ByVal p_str_usuario As String, ByVal p_str_subtipos As String)
-        Dim l_nav As Navegador = f_nav_ingresar(p_str_usuario)
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado(p_str_usuario)
         Assert.Equal(p_str_subtipos, String.Join("|", f_arr_opciones(f_str_obtener(l_nav, c_str_host & p_str_form & "&e=creando"), "bus_subtipoDocumento")))
     End Sub
 
@@ -141,7 +135,7 @@ Public Class SalidaEntrada
     <InlineData("documento_salida", "612", "Correas defectuosas")>
     <InlineData("documento_entrada", "512", "Conteo físico")>
     Public Sub Ver_muestraElRegistroSinDejarEditarlo(ByVal p_str_form As String, ByVal p_str_id As String, ByVal p_str_asunto As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = f_str_obtener(l_nav, c_str_host & p_str_form & "&e=seleccionado&id=" & p_str_id)
         Dim l_str_asunto As String = f_str_campo(l_str, "txt_asunto")
         Assert.Equal(p_str_asunto, f_str_valor(l_str, "txt_asunto"))
@@ -151,7 +145,7 @@ Public Class SalidaEntrada
 
     <Fact>
     Public Sub Grilla_laFilaElegidaAbreSuRegistro()
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & "documento_salida"
         Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
         l_str = l_nav.Postback(l_str_ruta, l_str, "__EVENTTARGET=ctl00$cph_grilla$griPrincipal$gdv_grilla", "__EVENTARGUMENT=Select$" & Array.IndexOf(f_arr_grilla(l_str), "612")).Texto
@@ -163,7 +157,7 @@ Public Class SalidaEntrada
     <InlineData("documento_entrada", "511", "51", "02/04/2024", "17:00", "2024-04-02 17:00:00")>
     Public Sub Editar_recalculaLaFechaLimiteYGuarda(ByVal p_str_form As String, ByVal p_str_id As String, ByVal p_str_prioridad As String,
                                                    ByVal p_str_fecha As String, ByVal p_str_hora As String, ByVal p_str_limite As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & p_str_form & "&e=editar&id=" & p_str_id
         Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
         Assert.Contains("recalcularFechaLimite(", f_str_campo(l_str, "fec_fecha_fh_txt_fecha"))
@@ -178,7 +172,7 @@ Public Class SalidaEntrada
     <InlineData("documento_salida", "612", "txt_total=50000&txt_total_bus=130000", "611")>
     <InlineData("documento_entrada", "511", "rbl_esPorAjuste=1&txt_solicitante=Luis", "512")>
     Public Sub Buscar_limpiaLosCamposYListaLosQueCumplen(ByVal p_str_form As String, ByVal p_str_id As String, ByVal p_str_campo As String, ByVal p_str_encontrado As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & p_str_form & "&e=buscar&id=" & p_str_id
         Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
         Assert.Equal("", f_str_valor(l_str, "txt_asunto"))
@@ -190,7 +184,7 @@ Public Class SalidaEntrada
     <InlineData("documento_salida")>
     <InlineData("documento_entrada")>
     Public Sub Ayuda_poneYQuitaLaAyudaDeLosCampos(ByVal p_str_form As String)
-        Dim l_nav As Navegador = f_nav_ingresar("admin")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = c_str_host & p_str_form & "&e=buscar"
         Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "__EVENTTARGET=chb_ayudaCampo", "chb_ayudaCampo=on")
         Assert.Contains("title=""Asunto""", f_str_campo(l_str, "txt_asunto"))

@@ -41,6 +41,13 @@ Public Class Sitio
         Return l_int
     End Function
 
+    ''' <summary>A browser signed in as the seeded user p_str_usuario (its password is the user name).</summary>
+    Public Function f_nav_ingresado(ByVal p_str_usuario As String) As Navegador
+        Dim l_nav As New Navegador(Me)
+        l_nav.Ingresar(p_str_usuario, p_str_usuario)
+        Return l_nav
+    End Function
+
     ''' <summary>Rows of a query on the site's database.</summary>
     Public Function Consultar(ByVal p_str_sql As String) As DataTable
         Using l_cnn As New SqliteConnection("Data Source=" & Path.Combine(Raiz, "web/App_Data/samm.db"))
