@@ -77,4 +77,18 @@ Public Class Ayuda
         Assert.Matches("<iframe[^>]*src=""http://soporte.example/posv/version.aspx\?v=[\d.]+""", l_str)
     End Sub
 
+    <Fact>
+    Public Sub BuscarOPreguntarVacio_muestraElMensajeDelValidadorYNoGuarda()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
+        Dim l_str As String = l_nav.Obtener(c_str_pagina).Texto
+        Dim l_obj_cantidad As Object = m_sit.Valor("select count(*) from gui_ayuda")
+        For Each l_str_campo As String In {"txt_buscar", "txt_ayuda"}
+            Dim l_str_boton As String = c_str_cph & If(l_str_campo = "txt_buscar", "btn_buscar", "btn_agregarPregunta")
+            Dim l_res As Respuesta = l_nav.Postback(c_str_pagina, l_str, c_str_cph & l_str_campo & "=", l_str_boton & ".x=1", l_str_boton & ".y=1")
+            Assert.Equal(200, l_res.Codigo)
+            Assert.Matches("RequiredFieldValidator\d"" style=""color:Red;"">Escriba un texto.<", l_res.Texto)
+        Next
+        Assert.Equal(l_obj_cantidad, m_sit.Valor("select count(*) from gui_ayuda"))
+    End Sub
+
 End Class

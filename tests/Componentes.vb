@@ -113,6 +113,18 @@ Public Class Componentes
     End Sub
 
     <Fact>
+    Public Sub Componente_sinLectura_muestraElMensajeDelValidadorYNoMontaNiDesmonta()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Const c_str_ruta As String = "forms/general/componente.aspx?c=doc/pop_componente.ascx&p=801"
+        Dim l_obj_antes As Object = m_sit.Valor("select id_equipo || '|' || horometroActual from equ_equipo where id=801")
+        Dim l_str As String = l_nav.Obtener(c_str_ruta).Texto
+        For Each l_str_boton As String In {"bti_montar", "bti_desmontar"}
+            Assert.Contains("<li>Digite la lectura del horómetro del equipo.</li>", f_str_enviar(l_nav, c_str_ruta, l_str, "bus_equipo$drd_lista=803", "txt_horometro=", l_str_boton))
+        Next
+        Assert.Equal(l_obj_antes, m_sit.Valor("select id_equipo || '|' || horometroActual from equ_equipo where id=801"))
+    End Sub
+
+    <Fact>
     Public Sub UnificarEquipos_pasaLoDelOrigenAlElegidoYDesactivaElOrigen_enLasDosVentanas()
         Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_ruta As String = "forms/general/componente.aspx?c=equ/pop_unificarEquipos.ascx&p=804"
@@ -189,6 +201,8 @@ Public Class Componentes
         Dim l_str As String = f_str_enviar(l_nav, c_str_horometro, l_nav.Obtener(c_str_horometro).Texto, "btnNuevo")
         l_str = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=", "fecFecha$txt_fecha=01/09/2024", "fecFecha$txt_hora=07:00", "btiAceptar")
         Assert.Contains("Digite la lectura del horómetro del equipo.", l_str)
+        l_str = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=2600", "fecFecha$txt_fecha=", "fecFecha$txt_hora=", "btiAceptar")
+        Assert.Contains("rfv_fecha"" style=""color:Red;"">La fecha es obligatoria.<", l_str)
         Assert.Equal(l_obj_cantidad, m_sit.Valor("select count(*) from equ_trazabilidad where id_equipo=803"))
         l_nav = m_sit.f_nav_ingresado("tecnico")
         l_str = l_nav.Obtener(c_str_horometro).Texto

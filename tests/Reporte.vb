@@ -123,6 +123,9 @@ Public Class Reporte
         Dim l_res As Respuesta = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_guardar", "txt_horaInicio=10:00", "txt_horaFin=09:00", "txt_trabajos=", "grd_chequeo$ctl02$txt_valor=")
         Assert.Equal(200, l_res.Codigo)
         Assert.Contains("<li>No se pudo calcular la duración: revise las fechas de inicio y fin.</li><li>Describa los trabajos realizados.</li><li>Digite la lectura del horómetro del equipo.</li><li>Falta el valor obligatorio: Presión de trabajo (psi)</li>", l_res.Texto)
+        l_res = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "lnk_guardar", m_arr_reporte.Concat({"grd_chequeo$ctl02$txt_valor=abc"}).ToArray())
+        Assert.Equal(200, l_res.Codigo)
+        Assert.Contains("rev_numerico_0"" style=""color:Red;"">*<", l_res.Texto)
         Assert.Equal(l_int_antes, f_int("select count(*) from ort_reporteTecnico"))
     End Sub
 

@@ -30,12 +30,12 @@ Partial Class controles_doc_pop_componente
 #Region "métodos del formulario"
 
     Protected Sub bti_montar_Click(sender As Object, e As System.Web.UI.ImageClickEventArgs) Handles bti_montar.Click
-        s_actualizarEquipo(CType(bus_equipo.ValorSeleccionado, Integer))
+        If Page.IsValid Then s_actualizarEquipo(CType(bus_equipo.ValorSeleccionado, Integer))
     End Sub
 
     Protected Sub bti_desmontar_Click(sender As Object, e As System.Web.UI.ImageClickEventArgs) Handles bti_desmontar.Click
         ' Passing 0 as the equipment id is the dismount case.
-        s_actualizarEquipo(0)
+        If Page.IsValid Then s_actualizarEquipo(0)
     End Sub
 
 #End Region

@@ -84,6 +84,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
     Protected Sub btiAceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btiAceptar.Click
         lblmensaje.Text = ""
+        If Not Page.IsValid Then Return
         If a_int_indiceSeleccionado = -1 Then
             ' Label1's text doubles as the mode flag. s_controlesNuevo, s_controlesBuscar and
             ' s_controlesEditar set it, so any change to those resource texts or labels changes

@@ -1676,7 +1676,7 @@ Partial Public Class interfaces_servicio_reporte
             ' Each check returns "" on success or an HTML list of messages. The time adjustment
             ' runs only after validations pass.
             Dim t_str As String = f_str_validaciones()
-            If t_str = "" Then
+            If t_str = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
                 t_str = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
@@ -1699,7 +1699,7 @@ Partial Public Class interfaces_servicio_reporte
             lnk_guardar.ValidationGroup = "atr"
             loaderG.Attributes.Add("style", "display:none")
             Dim t_str As String = f_str_validaciones()
-            If t_str = "" Then
+            If t_str = "" AndAlso Page.IsValid Then
                 t_str = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
                 If t_str = "" Then
@@ -1830,7 +1830,7 @@ Partial Public Class interfaces_servicio_reporte
     Protected Sub lnl_firmar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnk_firmar.Click
         If Request.QueryString("idot") <> Nothing Then
             Dim str_respuesta As String = f_str_validaciones()
-            If str_respuesta = "" Then
+            If str_respuesta = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
@@ -1868,7 +1868,7 @@ Partial Public Class interfaces_servicio_reporte
             End If
         ElseIf Request.QueryString("idProgramacion") <> Nothing Then
             Dim str_respuesta As String = f_str_validaciones()
-            If str_respuesta = "" Then
+            If str_respuesta = "" AndAlso Page.IsValid Then
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
                     Dim array_respuesta As ArrayList = s_crearreporte_firmaDedesProgramacion()

@@ -288,11 +288,11 @@ Public Class ayuda_indice_ayuda
         Return ls_link
     End Function
     Protected Sub btn_buscar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btn_buscar.Click
-        s_buscarPalabraClave(txt_buscar.Text)
+        If Page.IsValid Then s_buscarPalabraClave(txt_buscar.Text)
     End Sub
 
     Protected Sub btn_agregarPregunta_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btn_agregarPregunta.Click
-        s_guardarFormulario()
+        If Page.IsValid Then s_guardarFormulario()
     End Sub
     Sub s_guardarFormulario()
 
