@@ -9,7 +9,7 @@ insert into gui_funcionalidad (id, funcionalidad, id_funcionalidad, id_tipoFunci
   (5, 'Reporte de servicio', 0, 1, 'reporte', 1, '/interfaces/servicio/reporte.aspx', 'cd853f', 5, 1, 1),
   (6, 'Firma', 0, 1, 'firma', 1, '/forms/general/firma.aspx', 'cd853f', 6, 1, 1),
   (7, 'Solicitudes (móvil)', 0, 1, 'sols', 1, '/mob/app/sols.aspx', '8b008b', 7, 1, 1),
-  (8, 'Ayuda', 0, 1, 'indice_ayuda', 1, '/ayuda/indice_ayuda.aspx', '808080', 8, 1, 1);
+  (8, 'Ayuda', 0, 1, 'ayuda', 1, '/ayuda/indice/ayuda.aspx', '808080', 8, 1, 1);
 insert into seg_permiso (id_rol, id_funcionalidad, active, id_empresa) values
   (1, 1, 1, 1), (1, 2, 1, 1), (1, 3, 1, 1), (1, 4, 1, 1), (1, 5, 1, 1), (1, 6, 1, 1), (1, 7, 1, 1), (1, 8, 1, 1),
   (2, 1, 1, 1), (2, 5, 1, 1), (2, 6, 1, 1), (2, 7, 1, 1), (2, 8, 1, 1);

@@ -21,7 +21,7 @@ Public Class Auditoria
     <Fact>
     Public Sub Busqueda_muestraElRegistroQueOtroTrabajoAcabaDeCrear()
         Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
-        l_nav.Postback("ayuda/indice_ayuda.aspx", l_nav.Obtener("ayuda/indice_ayuda.aspx").Texto, c_str_cph & "txt_ayuda=Pregunta auditada",
+        l_nav.Postback("ayuda/indice/ayuda.aspx", l_nav.Obtener("ayuda/indice/ayuda.aspx").Texto, c_str_cph & "txt_ayuda=Pregunta auditada",
                        c_str_cph & "btn_agregarPregunta.x=1", c_str_cph & "btn_agregarPregunta.y=1")
         Dim l_str As String = f_res_buscar(l_nav, "gui_ayuda", "Adiciones", "01/01/2020", "31/12/2099", "auditada").Texto
         Assert.Matches(">Administrador del sistema</td><td>Ayuda</td><td>Adiciones</td><td>Pregunta auditada</td>", l_str)

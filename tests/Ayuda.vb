@@ -1,8 +1,8 @@
-''' <summary>The help index ayuda/indice_ayuda.aspx: tree, deep links, search, new questions, tabs (part 010).</summary>
+''' <summary>The help index ayuda/indice/ayuda.aspx: tree, deep links, search, new questions, tabs (part 010).</summary>
 <Collection("sitio")>
 Public Class Ayuda
 
-    Private Const c_str_pagina As String = "ayuda/indice_ayuda.aspx"
+    Private Const c_str_pagina As String = "ayuda/indice/ayuda.aspx"
     Private Const c_str_cph As String = "ctl00$cph_general$"
     Private ReadOnly m_sit As Sitio
 
@@ -36,6 +36,18 @@ Public Class Ayuda
     <InlineData("noExiste", "inicio.html")>
     Public Sub EnlaceDirecto_abreLaPaginaDelTemaSuperiorEnSuAncla(ByVal p_str_frm As String, ByVal p_str_pagina As String)
         Assert.Matches("<iframe[^>]*src=""" & Regex.Escape(f_str_ayuda(p_str_pagina)) & """", m_sit.f_nav_ingresado("tecnico").Obtener(c_str_pagina & "?frm=" & p_str_frm).Texto)
+    End Sub
+
+    <Fact>
+    Public Sub BotonAyudaDeLosDocumentosYMenu_abrenElIndice()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        For Each l_str_pagina As String In {"doc_documento_gasto.aspx", "doc_documento_cotizacion.aspx"}
+            Dim l_str As String = Regex.Match(l_nav.Obtener("forms/doc/" & l_str_pagina).Texto, "window.open\(&#39;http://[^/]+/([^&]+?) &#39;").Groups(1).Value
+            Assert.Equal(c_str_pagina & "?frm=" & l_str_pagina, l_str)
+            Assert.Matches("<iframe[^>]*src=""" & Regex.Escape(f_str_ayuda("inicio.html")) & """", l_nav.Obtener(l_str).Texto)
+        Next
+        Dim l_str_menu As String = Regex.Match(l_nav.Obtener("default.aspx").Texto, "href=""/([^""]+)"">Ayuda</a>").Groups(1).Value
+        Assert.Equal("/" & c_str_pagina, l_nav.Obtener(Web.HttpUtility.HtmlDecode(l_str_menu)).RutaUbicacion)
     End Sub
 
     <Theory>

@@ -142,6 +142,39 @@ Public Class Documentos
         Assert.Matches("(?s)Cerrada.*No\. 202", f_str_informacion(l_str))
     End Sub
 
+    <Fact>
+    Public Sub CotizacionNueva_cambiaDeEstadoConLosDeSuTipo_yCerradaQuedaBloqueada()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str As String = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion).Texto, "imbNuevo")
+        l_str = f_str_enviar(l_nav, c_str_cotizacion, f_str_enviar(l_nav, c_str_cotizacion, l_str, "txt_documento=COT-ESTADO", "btn_guardar=Guardar"), "imb_cerrar")
+        Assert.Matches("(?s)ddl_estado.*>Nueva<.*>Aprobada<.*>Cerrada<.*>Cancelada</option>\s*</select>", l_str)
+        l_str = f_str_enviar(l_nav, c_str_cotizacion, l_str, "ddl_estado=32", "btn_aceptar=Aceptar")
+        Assert.Equal(32L, m_sit.Valor("select id_estadoTipoDocumento from doc_documento where documento='COT-ESTADO'"))
+        Assert.Matches("(?s)Aprobada.*COT-ESTADO", f_str_informacion(l_str))
+        l_str = f_str_enviar(l_nav, c_str_cotizacion, f_str_enviar(l_nav, c_str_cotizacion, l_str, "imb_cerrar"), "ddl_estado=33", "btn_aceptar=Aceptar")
+        Assert.Matches("txt_documento""[^>]*disabled", l_str)
+        Assert.DoesNotContain("btn_guardar", l_str)
+    End Sub
+
+    <Fact>
+    Public Sub CotizacionDelAsesor_seLeListaSiEsDeSuClienteYSucursal()
+        Dim l_str As String
+        m_sit.Consultar("update seg_usuario set id_cargo=12 where id=2")
+        Try
+            Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
+            For Each l_str_sucursal As String In {"1", "2"}
+                l_str = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion).Texto, "imbNuevo")
+                f_str_enviar(l_nav, c_str_cotizacion, l_str, "txt_documento=COT-ASESOR " & l_str_sucursal, "bus_tercero_cliente$drd_lista=1", "bus_sucursal$drd_lista=" & l_str_sucursal, "btn_guardar=Guardar")
+            Next
+            l_str = l_nav.Obtener(c_str_cotizacion).Texto
+        Finally
+            m_sit.Consultar("update seg_usuario set id_cargo=1 where id=2")
+        End Try
+        Assert.Equal("1-1,1-2", m_sit.Valor("select group_concat(id_tercero_cliente || '-' || id_sucursal) from doc_documento where documento like 'COT-ASESOR %'"))
+        Assert.Contains("<td>COT-ASESOR 1</td>", l_str)
+        Assert.DoesNotContain("COT-ASESOR 2", l_str)
+    End Sub
+
     <Theory>
     <InlineData(c_str_gasto, "GAS-0001")>
     <InlineData(c_str_cotizacion, "COT-0001")>

@@ -48,6 +48,18 @@ Public Class Firma
     End Sub
 
     <Fact>
+    Public Sub ReportePdf_ponePaginasQueMuestranTodasSusLineas()
+        Dim l_res As Respuesta = m_sit.f_nav_ingresado("admin").Obtener("forms/rep/exportarReporte.aspx?r=11&id=201&exportPDF=1")
+        Dim l_str As String = Text.Encoding.GetEncoding(28591).GetString(l_res.Bytes)
+        Dim l_col As MatchCollection = Regex.Matches(l_str, "(\d+) TL \d+ (\d+) Td\n((?:.*Tj T\*\n)*)")
+        Assert.True(l_col.Count > 1)
+        For Each l_mat As Match In l_col
+            Assert.InRange(CInt(l_mat.Groups(2).Value) - CInt(l_mat.Groups(1).Value) * (Regex.Matches(l_mat.Groups(3).Value, "Tj T\*").Count - 1), 40, 842)
+        Next
+        Assert.Contains("| Mano de obra |", l_str)
+    End Sub
+
+    <Fact>
     Public Sub Reporte_desconocido_daElMensajeDelControl()
         Dim l_nav As New Navegador(m_sit)
         l_nav.Ingresar("admin", "admin")

@@ -14,7 +14,7 @@ namespace Informes
 {
     public static class Renderizador
     {
-        private const int LineasPorPagina = 60;
+        private const int LineasPorPagina = 55;
 
         public static byte[] Renderizar(string formato, string titulo, DataTable registro, DataTable filas)
         {
@@ -57,7 +57,7 @@ namespace Informes
             return lineas;
         }
 
-        // A PDF 1.4 of Helvetica text lines, LineasPorPagina lines a page.
+        // A PDF 1.4 of Helvetica text lines, LineasPorPagina lines a page (from y 800 down by 14 pt: the last at y 44).
         private static byte[] Pdf(List<string> lineas)
         {
             var paginas = new List<List<string>>();

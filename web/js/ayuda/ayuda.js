@@ -1,4 +1,4 @@
-// Help centre (ayuda/indice_ayuda.aspx): fits the element of the given id to the window height.
+// Help centre (ayuda/indice/ayuda.aspx): fits the element of the given id to the window height.
 function redimensionarIframe(id) {
     var elemento = document.getElementById(id);
     if (!elemento) return;
