@@ -53,6 +53,18 @@ Public Class Movil
         Assert.Equal({"3 2 2", "4 1.75 2", "5 2 2", "6 1.75 2"}, l_dtt.Rows.Cast(Of DataRow).Select(Function(r) String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", r(0), r(1), r(2))).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub Tiempos_deUnReporteHechoEnLaPaginaDeReporte_seGuardan()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ayer As String = Date.Today.AddDays(-1).ToString("dd/MM/yyyy")
+        Dim l_str_ruta As String = "interfaces/servicio/reporte.aspx?idot=21"
+        Dim l_str As String = Reporte.f_res_enviar(l_nav, l_str_ruta, l_nav.Obtener(l_str_ruta).Texto, "cbl_actividades$1", "cbl_actividades$1=ACT-01", "cbl_actividades$2=ACT-02").Texto
+        Reporte.f_res_enviar(l_nav, l_str_ruta, l_str, "lnk_guardar", Reporte.m_arr_reporte.Concat({"txt_inicio=" & l_str_ayer, "txt_fin=" & l_str_ayer}).ToArray())
+        Dim l_str_rep As String = "mob/app/rep_2.aspx?r=" & CStr(m_sit.Valor("select max(id) from ort_reporteTecnico"))
+        l_nav.Postback(l_str_rep, l_nav.Obtener(l_str_rep).Texto, "grvTiempos$ctl02$txtCantidad=09:30", "grvTiempos$ctl03$txtCantidad=10:15", "btnAceptar=Aceptar")
+        Assert.Equal("1.5 2.25", m_sit.Valor("select group_concat(duracion, ' ') from ort_programacion where id_reporteTecnico=(select max(id) from ort_reporteTecnico)"))
+    End Sub
+
     <Theory>
     <InlineData("abc", "style=""color:Red;"">Escriba la hora como hh:mm")>
     <InlineData("07:00", "La hora final de cada actividad debe ser posterior a su hora de inicio.")>

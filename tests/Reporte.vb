@@ -33,12 +33,12 @@ Public Class Reporte
     End Function
 
     ''' <summary>Posts the page back as a browser does, raising p_str_evento, with the given fields changed.</summary>
-    Private Shared Function f_res_enviar(ByVal p_nav As Navegador, ByVal p_str_ruta As String, ByVal p_str_html As String, ByVal p_str_evento As String, ByVal ParamArray p_arr_campos() As String) As Respuesta
+    Friend Shared Function f_res_enviar(ByVal p_nav As Navegador, ByVal p_str_ruta As String, ByVal p_str_html As String, ByVal p_str_evento As String, ByVal ParamArray p_arr_campos() As String) As Respuesta
         Return p_nav.Postback(p_str_ruta, p_str_html, f_arr_formulario(p_str_html, p_arr_campos.Concat({"__EVENTTARGET=" & p_str_evento}).ToArray()))
     End Function
 
     ''' <summary>The fields of a complete report of the work order, for 08:00 to 10:00.</summary>
-    Private Shared ReadOnly m_arr_reporte As String() = {"txt_horaInicio=08:00", "txt_horaFin=10:00", "txt_trabajos=Cambio de aceite del compresor",
+    Friend Shared ReadOnly m_arr_reporte As String() = {"txt_horaInicio=08:00", "txt_horaFin=10:00", "txt_trabajos=Cambio de aceite del compresor",
                                                            "grd_chequeo$ctl02$txt_valor=110", "txt_horometro=1500"}
 
     Private Function f_int(ByVal p_str_sql As String) As Integer
@@ -152,6 +152,13 @@ Public Class Reporte
     End Sub
 
     <Fact>
+    Public Sub Tecnicos_sinPreferencia_seListanTodosYSeAgregan()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
+        Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_tecnicos", "drp_tecnicos=supervisor|21").Texto
+        Assert.Contains("Supervisor de planta", Regex.Match(l_str, "id=""grd_tecnicos"".*?</table>", RegexOptions.Singleline).Value)
+    End Sub
+
+    <Fact>
     Public Sub Actividades_seMarcanYSusTiemposSeAjustan()
         Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str_dia As String = Date.Now.ToString("dd/MM/yyyy")
@@ -172,6 +179,16 @@ Public Class Reporte
         Assert.Contains("Pérdida de presión", l_str)
         l_str = f_res_enviar(l_nav, m_str_ot, l_str, "rbl_defecto", "rbl_defecto=Preventivo").Texto
         Assert.Contains("Se realiz&#243; el mantenimiento preventivo seg&#250;n la rutina del equipo.", l_str)
+    End Sub
+
+    <Fact>
+    Public Sub Fallas_susCausasYEfectosMarcadosSeConservanYSeGuardan()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "grd_falla$ctl02$chb_falla", "grd_falla$ctl02$chb_falla=on").Texto
+        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "", "grd_falla$ctl02$chb_falla=on", "grd_falla$ctl02$cbl_falla_causa$0=2").Texto
+        Assert.Contains("name=""grd_falla$ctl02$cbl_falla_causa$0"" checked=""checked""", l_str)
+        f_res_enviar(l_nav, m_str_ot, l_str, "lnk_guardar", m_arr_reporte.Concat({"grd_falla$ctl02$chb_falla=on", "grd_falla$ctl02$cbl_falla_efecto$0=3"}).ToArray())
+        Assert.Equal("2 3", m_sit.Valor("select causas || ' ' || efectos from ort_reporteTecnico_falla where id_reporteTecnico=(select max(id) from ort_reporteTecnico)"))
     End Sub
 
     <Fact>

@@ -689,9 +689,9 @@ Partial Public Class interfaces_servicio_reporte
         ' first value must parse as a Boolean, or CType throws.
         If arr_param.Length() > 1 Then
             chb_grupo.Checked = CType(arr_param(0), Boolean)
-            Dim str_grupo As String = ""
-            str_grupo = seleccionarGrupoUsuario()
         End If
+        Dim str_grupo As String = ""
+        str_grupo = seleccionarGrupoUsuario()
     End Sub
     ''' <summary>
     ''' carga los tecnicos que le fueron asignados a la ot 

@@ -38,7 +38,7 @@ Namespace samcore
 
     ''' <summary>
     ''' Reportes técnicos en ort_reporteTecnico; cada técnico y actividad de cada orden queda como una programación
-    ''' reportada (ort_programacion, tipo 4) del reporte, con su parte de la duración.
+    ''' reportada (ort_programacion, tipo 6) del reporte, con su parte de la duración.
     ''' </summary>
     Friend Class DiarioTecnico
         Implements IDiarioTecnico
@@ -101,7 +101,7 @@ Namespace samcore
                         With l_obj_programacion
                             .a_int_id_documento_ot = CInt(l_obj_ot)
                             .a_int_id_usuario = l_int_usuario
-                            .a_int_id_tipoprogramacion = 4
+                            .a_int_id_tipoprogramacion = 6
                             .a_int_id_reporteTecnico = l_obj_reporte.a_int_id
                             .a_int_id_catalogo_actividad = f_int_actividad(CStr(l_obj_actividad))
                             .a_dat_desde_fh = p_dat_inicio

@@ -171,7 +171,7 @@
         <span id="lbl_sinFallas" runat="server" visible="false">Sin fallas</span>
         <label id="lbl_falla" runat="server">Falla</label>
         <asp:HiddenField ID="hd_idCatEquipo" runat="server" />
-        <asp:GridView ID="grd_falla" runat="server" AutoGenerateColumns="false" CssClass="grid">
+        <asp:GridView ID="grd_falla" runat="server" AutoGenerateColumns="false" CssClass="grid" ClientIDMode="AutoID">
             <Columns>
                 <asp:TemplateField><ItemTemplate><asp:CheckBox ID="chb_falla" runat="server" AutoPostBack="true" Text='<%# Eval("falla") %>' TabIndex='<%# Convert.ToInt16(Eval("id")) %>' OnCheckedChanged="cbl_falla_CheckedChanged" /></ItemTemplate></asp:TemplateField>
                 <asp:TemplateField><ItemTemplate>
