@@ -23,8 +23,9 @@ alter table doc_documento add column id_moneda int;
 alter table doc_documento add column id_motivoestado int;
 alter table doc_documento add column esPorAjuste bit default 0;
 create view view_doc_documento as select t.* from doc_documento t;
-create view view_doc_documento_salida as select t.* from doc_documento t where t.id_tipoDocumento = 6;
-create view view_doc_documento_entrada as select t.* from doc_documento t where t.id_tipoDocumento = 5;
+-- Their id_documento is the origin document (id_documentoFuente) that the forms' bus_documento shows.
+create view view_doc_documento_salida as select t.*, t.id_documentoFuente as id_documento from doc_documento t where t.id_tipoDocumento = 6;
+create view view_doc_documento_entrada as select t.*, t.id_documentoFuente as id_documento from doc_documento t where t.id_tipoDocumento = 5;
 
 insert into doc_tipoDocumento (id, tipoDocumento, active, id_empresa) values (6, 'Documento de salida', 1, 1), (5, 'Documento de entrada', 1, 1);
 insert into doc_estadoTipodocumento (id, id_tipoDocumento, codigo, estadotipodocumento, editable, active, id_empresa) values

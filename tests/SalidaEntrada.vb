@@ -180,6 +180,52 @@ Public Class SalidaEntrada
         Assert.Equal({p_str_encontrado}, f_arr_grilla(l_str))
     End Sub
 
+    <Fact>
+    Public Sub Buscar_porPrioridadSinFechaLimiteListaTodosLosDeEsaPrioridad()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = c_str_host & "documento_salida&e=buscar"
+        Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "__EVENTTARGET=bus_prioridadDocumento$drd_lista", "bus_prioridadDocumento$drd_lista=63")
+        Assert.Equal("", f_str_valor(l_str, "fec_fechaLimite_fh_txt_fecha"))
+        Assert.Equal({"612"}, f_arr_grilla(f_str_enviar(l_nav, l_str_ruta, l_str, "imbGuardar")))
+    End Sub
+
+    <Fact>
+    Public Sub Editar_porLaUrlFiltraLasListasComoLaGrilla()
+        Dim l_str As String = f_str_obtener(m_sit.f_nav_ingresado("tecnico"), c_str_host & "documento_salida&e=editar&id=611")
+        Assert.Equal({"601"}, f_arr_opciones(l_str, "bus_subtipoDocumento"))
+        Assert.Equal({"22"}, f_arr_opciones(l_str, "bus_tercero_transportador"))
+    End Sub
+
+    <Fact>
+    Public Sub Editar_guardarSinElegirPrioridadConservaLaFechaLimite()
+        m_sit.Consultar("insert into doc_documento (id, id_tipoDocumento, id_subtipoDocumento, id_prioridadDocumento, asunto, fecha_fh, fechaLimite_fh, total, costo, rentabilidad, trm, id_estadoTipoDocumento, active, id_empresa) " &
+                        "values (613, 6, 601, 62, 'Límite guardado', '2026-11-08 12:00:00', '2026-12-15 10:05:00', 1, 1, 0, 1, 61, 1, 1)")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = c_str_host & "documento_salida&e=editar&id=613"
+        Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "imbGuardar")
+        Assert.Equal("15/12/2026 10:05", f_str_valor(l_str, "fec_fechaLimite_fh_txt_fecha") & " " & f_str_valor(l_str, "fec_fechaLimite_fh_txt_hora"))
+        Assert.Equal("2026-12-15 10:05:00", CStr(m_sit.Valor("select fechaLimite_fh || '' from doc_documento where id = 613")))
+    End Sub
+
+    <Fact>
+    Public Sub Buscar_enEntradaQuitaPorAjusteYListaTodas()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = c_str_host & "documento_entrada&e=buscar&id=512"
+        Dim l_str As String = f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "imbGuardar")
+        Assert.Equal(m_sit.Consultar("select id from doc_documento where active = 1 and id_tipoDocumento = 5 order by id").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray(), f_arr_grilla(l_str))
+    End Sub
+
+    <Fact>
+    Public Sub Crear_guardaYMuestraElDocumentoOrigen()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = c_str_host & "documento_salida&e=creando"
+        f_str_enviar(l_nav, l_str_ruta, f_str_obtener(l_nav, l_str_ruta), "txt_asunto=Con origen", "bus_documento$drd_lista=511", "txt_total=1", "txt_costo=1", "txt_rentabilidad=0", "txt_trm=1", "imbGuardar")
+        Dim l_arr As String() = CStr(m_sit.Valor("select id || '|' || id_documentoFuente from doc_documento where asunto = 'Con origen'")).Split("|"c)
+        Assert.Equal("511", l_arr(1))
+        Dim l_str As String = f_str_obtener(l_nav, c_str_host & "documento_salida&e=seleccionado&id=" & l_arr(0))
+        Assert.Contains("selected=""selected"" value=""511""", Regex.Match(l_str, "(?s)_bus_documento_drd_lista"".*?</select>").Value)
+    End Sub
+
     <Theory>
     <InlineData("documento_salida")>
     <InlineData("documento_entrada")>

@@ -178,12 +178,13 @@ namespace obtetor
 
 				if (this.a_enu_estadoFormulario == enu_estadoFormulario.editar)
 				{
-					// In edit mode the due date is recalculated from the selected priority on
-					// every state change. The base date is the document's own date unless it holds
+					// In edit mode the due date is recalculated from the selected priority when a
+					// priority was just chosen (a_bln_prioridadElegida); otherwise it keeps the stored
+					// one. The base date is the document's own date unless it holds
 					// the fixed binary sentinel or DateTime.MinValue, which s_limpiarControles
 					// sets; in those cases the configured date from web.f_dta_fechaConfigurada is
 					// used instead.
-					fec_fechaLimite_fh.FechaSeleccionada = Documento.f_dat_fechaLimite(
+					if (a_bln_prioridadElegida) fec_fechaLimite_fh.FechaSeleccionada = Documento.f_dat_fechaLimite(
 							 bus_prioridadDocumento.ValorSeleccionado
 							 , (fec_fecha_fh.FechaSeleccionada != DateTime.FromBinary(599266080000000000)
 								&& fec_fecha_fh.FechaSeleccionada != DateTime.MinValue) ? fec_fecha_fh.FechaSeleccionada : web.f_dta_fechaConfigurada()

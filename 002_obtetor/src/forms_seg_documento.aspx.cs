@@ -32,14 +32,33 @@ namespace obtetor
 			griPrincipal.Seleccionar += griPrincipal_Seleccionar;
 		}
 
+		/// <summary>The state e of the URL.</summary>
+		private samm_logica.enu_estadoFormulario a_enu_estado
+		{
+			get { return (samm_logica.enu_estadoFormulario)Enum.Parse(typeof(samm_logica.enu_estadoFormulario), Request.QueryString["e"] ?? "buscar", true); }
+		}
+
 		protected void Page_Load(object sender, EventArgs e)
 		{
 			if (IsPostBack) return;
 			int l_int_id;
 			int.TryParse(Request.QueryString["id"], out l_int_id);
-			if (l_int_id > 0) m_frm.s_enlazar(l_int_id);
-			m_frm.a_enu_estadoFormulario = (samm_logica.enu_estadoFormulario)Enum.Parse(typeof(samm_logica.enu_estadoFormulario), Request.QueryString["e"] ?? "buscar", true);
+			m_frm.a_int_idRegistroSeleccionado = l_int_id;
+			m_frm.a_enu_estadoFormulario = a_enu_estado;
 			s_cargarGrilla("");
+		}
+
+		/// <summary>
+		/// Shows the record of the URL once the form's Page_Load has set the filters of its lists and the
+		/// lists are bound with them, as a grid row's selection shows it.
+		/// </summary>
+		protected override void OnLoadComplete(EventArgs e)
+		{
+			base.OnLoadComplete(e);
+			if (IsPostBack || m_frm.a_int_idRegistroSeleccionado <= 0) return;
+			m_frm.s_enlazar(m_frm.a_int_idRegistroSeleccionado);
+			m_frm.a_enu_estadoFormulario = a_enu_estado;
+			m_frm.s_estrategiaDocumento();
 		}
 
 		private void s_cargarGrilla(string p_str_filtro)

@@ -248,10 +248,10 @@ namespace obtetor
             {
                 if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar)
                 {
-                    // The deadline is derived from the selected priority and the document date. A
+                    // When a priority was just chosen, the deadline is derived from it and the document date. A
                     // document date equal to 1900-01-01 or DateTime.MinValue counts as unset, and
                     // then the configured current date is used as the base instead.
-                    this.fec_fechaLimite_fh.FechaSeleccionada = samm_logica.Documento.f_dat_fechaLimite(bus_prioridadDocumento.ValorSeleccionado, ((this.fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1) &
+                    if (a_bln_prioridadElegida) this.fec_fechaLimite_fh.FechaSeleccionada = samm_logica.Documento.f_dat_fechaLimite(bus_prioridadDocumento.ValorSeleccionado, ((this.fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1) &
                                                                  this.fec_fecha_fh.FechaSeleccionada != DateTime.MinValue) ? this.fec_fecha_fh.FechaSeleccionada : web.f_dta_fechaConfigurada()), new equ_equipo(-1));
                     // The copy of the document date is kept alongside the visible date so the
                     // client-side recalculation can compare the old and new values when the user
@@ -382,9 +382,8 @@ namespace obtetor
             this.bus_estadoTipoDocumento.s_limpiar();
             this.bus_motivoestado.s_limpiar();
             this.busContactos.ValorSeleccionado = "";
-            // A null selected value clears the radio list selection so neither adjustment option
-            // is preselected.
-            this.rbl_esPorAjuste.SelectedValue = null;
+            // Clearing the radio list selection leaves neither adjustment option preselected.
+            this.rbl_esPorAjuste.ClearSelection();
         }
 
         /// <summary>

@@ -30,6 +30,17 @@ Namespace samm_datos
         Public Property a_int_id_prioridadDocumento As Integer
         Public Property a_int_id_moneda As Integer
         Public Property a_int_id_motivoestado As Integer
+        Public Property a_int_id_documentoFuente As Integer
+
+        ''' <summary>Documento origen (lista bus_documento del formulario): se guarda en id_documentoFuente.</summary>
+        Public Property a_int_id_documento As Integer
+            Get
+                Return a_int_id_documentoFuente
+            End Get
+            Set(ByVal value As Integer)
+                a_int_id_documentoFuente = value
+            End Set
+        End Property
 
         Public Sub New(ByVal p_int_id As Integer, ByVal p_int_usuario As Integer)
             MyBase.New(p_int_id, p_int_usuario)

@@ -166,16 +166,17 @@ Namespace samm_controles
         End Sub
 
         ''' <summary>
-        ''' Avisa la elección; pasa el prefijo del registro elegido y la fecha límite de su prioridad
-        ''' (desde hoy) a las cajas dadas, y al crear o editar vuelve a aplicar el estado del formulario (con
-        ''' a_bol_postBack, o tras la fecha límite: al editar, el formulario la calcula desde la fecha del documento).
+        ''' Avisa la elección; pasa el prefijo del registro elegido y, salvo al buscar, la fecha límite de su
+        ''' prioridad (desde hoy) a las cajas dadas, y al crear o editar vuelve a aplicar el estado del formulario
+        ''' (con a_bol_postBack, o tras la fecha límite: al editar, el formulario la calcula desde la fecha del documento).
         ''' </summary>
         Protected Sub drd_lista_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles drd_lista.SelectedIndexChanged
+            Dim l_frm As samm_web.formularioASCX = TryCast(NamingContainer, samm_web.formularioASCX)
             If a_str_clientIDTxtPrefijo <> "" Then
                 Dim l_txt As TextBox = f_txt_caja(a_str_clientIDTxtPrefijo)
                 If l_txt IsNot Nothing Then l_txt.Text = Convert.ToString(ConexionBD.f_obj_ejecutar(Nothing, "select prefijo from [view_" & a_str_tabla & "] where id=@p0", ValorSeleccionado))
             End If
-            If a_str_clientIDTxtFechaLimite <> "" AndAlso ValorSeleccionado > 0 Then
+            If a_str_clientIDTxtFechaLimite <> "" AndAlso ValorSeleccionado > 0 AndAlso (l_frm Is Nothing OrElse l_frm.a_enu_estadoFormulario <> samm_logica.enu_estadoFormulario.buscar) Then
                 Dim l_dat As Date = samm_logica.Documento.f_dat_fechaLimite(ValorSeleccionado, samm_web.web.f_dta_fechaConfigurada(), Nothing)
                 Dim l_txt As TextBox = f_txt_caja(a_str_clientIDTxtFechaLimite)
                 If l_txt IsNot Nothing AndAlso TypeOf l_txt.NamingContainer Is controles_general_fechaAvanzada Then
@@ -186,9 +187,9 @@ Namespace samm_controles
                 l_txt = f_txt_caja(a_str_clientIDTxtHoraLimite)
                 If l_txt IsNot Nothing Then l_txt.Text = l_dat.ToString("HH:mm")
             End If
-            Dim l_frm As samm_web.formularioASCX = TryCast(NamingContainer, samm_web.formularioASCX)
             If (a_bol_postBack OrElse a_str_clientIDTxtFechaLimite <> "") AndAlso l_frm IsNot Nothing AndAlso
                (l_frm.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.creando OrElse l_frm.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.editar) Then
+                l_frm.a_bln_prioridadElegida = a_str_clientIDTxtFechaLimite <> ""
                 l_frm.a_enu_estadoFormulario = l_frm.a_enu_estadoFormulario
             End If
             RaiseEvent seleccionar(Me, e)

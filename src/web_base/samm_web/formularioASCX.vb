@@ -52,6 +52,9 @@ Namespace samm_web
             End Set
         End Property
 
+        ''' <summary>Se eligió la prioridad en esta petición: solo entonces, al editar, el formulario recalcula la fecha límite.</summary>
+        Public Property a_bln_prioridadElegida As Boolean
+
         ''' <summary>Argumento que el formulario devuelve a la página con "guardarRegistro".</summary>
         Public Property a_str_argumento As String
 
