@@ -51,19 +51,34 @@ Public Class Auditoria
         Assert.DoesNotContain("img_restaurar", l_str)
     End Sub
 
+    ''' <summary>Searches the deletions of p_str_tabla since 2026 and restores the row that ends with p_str_fila (main column and id): the answer.</summary>
+    Private Function f_str_restaurar(ByVal p_nav As Navegador, ByVal p_str_tabla As String, ByVal p_str_fila As String) As String
+        Dim l_str As String = f_res_buscar(p_nav, p_str_tabla, "Eliminaciones", "01/01/2026", "31/12/2099").Texto
+        Dim l_str_boton As String = Regex.Match(l_str, p_str_fila & "</td><td>\s*<input type=""image"" name=""([^""]+)""").Groups(1).Value
+        Return p_nav.Postback(c_str_pagina, l_str, c_str_cph & "drd_tablas=" & p_str_tabla, c_str_cph & "rdb_tipoOperacion=Eliminaciones", c_str_cph & "rdb_tipoBusqueda=1",
+                              c_str_cph & "fec_desde$txt_fecha=01/01/2026", c_str_cph & "fec_hasta$txt_fecha=31/12/2099", l_str_boton & ".x=1", l_str_boton & ".y=1").Texto
+    End Function
+
     <Fact>
     Public Sub Restaurar_reactivaElRegistroYLoQuitaDeLasEliminaciones()
         m_sit.Consultar("insert into seg_rol (id, rol, fechaCreacion, id_usuario_creo, fechaModificacion, id_usuario_modifico, active, id_empresa) " &
                         "values (91, 'Rol retirado', '2026-06-01 00:00:00', 1, '2026-06-02 00:00:00', 2, 0, 1)")
-        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
-        Dim l_str As String = f_res_buscar(l_nav, "seg_rol", "Eliminaciones", "01/01/2026", "31/12/2099").Texto
-        Dim l_str_boton As String = Regex.Match(l_str, "<td>Rol retirado</td><td>91</td><td>\s*<input type=""image"" name=""([^""]+)""").Groups(1).Value
-        l_str = l_nav.Postback(c_str_pagina, l_str, c_str_cph & "drd_tablas=seg_rol", c_str_cph & "rdb_tipoOperacion=Eliminaciones", c_str_cph & "rdb_tipoBusqueda=1",
-                               c_str_cph & "fec_desde$txt_fecha=01/01/2026", c_str_cph & "fec_hasta$txt_fecha=31/12/2099", l_str_boton & ".x=1", l_str_boton & ".y=1").Texto
-        Assert.DoesNotContain("Rol retirado", l_str)
+        Assert.DoesNotContain("Rol retirado", f_str_restaurar(m_sit.f_nav_ingresado("admin"), "seg_rol", "<td>Rol retirado</td><td>91"))
         Dim l_dtt As DataTable = m_sit.Consultar("select active+0 as active, id_usuario_modifico from seg_rol where id=91")
         Assert.Equal(1L, CLng(l_dtt.Rows(0)("active")))
         Assert.Equal(1L, CLng(l_dtt.Rows(0)("id_usuario_modifico")))
+    End Sub
+
+    <Fact>
+    Public Sub Documentos_laEdicionDeUnGastoSeVeConSuTitulo_yElDocumentoBorradoSeRestaura()
+        Const c_str_gasto As String = "forms/doc/doc_documento_gasto.aspx?id=101"
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        l_nav.Postback(c_str_gasto, l_nav.Obtener(c_str_gasto).Texto, c_str_cph & "doc_documento_gasto$btn_guardar=Guardar")
+        Assert.Contains(">Administrador del sistema</td><td>Documentos</td><td>Ediciones</td><td>GAS-0001 Repuestos compresor</td><td>101</td>",
+                        f_res_buscar(l_nav, "Todas", "Ediciones", "01/01/2026", "31/12/2099", "GAS-0001").Texto)
+        m_sit.Consultar("insert into doc_documento (id, documento, fechaModificacion, id_usuario_modifico, active, id_empresa) values (191, 'Documento retirado', '2026-06-02 00:00:00', 2, 0, 1)")
+        f_str_restaurar(l_nav, "doc_documento", "<td>Documento retirado</td><td>191")
+        Assert.Equal(1L, CLng(m_sit.Valor("select active+0 from doc_documento where id=191")))
     End Sub
 
     ''' <summary>Shows the active sessions: the answer to bti_aceptar with rdb_tipoBusqueda = 0.</summary>

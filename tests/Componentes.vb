@@ -129,6 +129,19 @@ Public Class Componentes
         Assert.Equal(False, m_sit.Valor("select active from equ_equipo where id=805"))
     End Sub
 
+    <Fact>
+    Public Sub UnificarEquipos_pasaTambienLosEventosVariablesYRespuestasDelOrigen()
+        m_sit.Consultar("insert into equ_equipo (id, equipo, active, id_empresa) values (806, 'Copia 806', 1, 1)")
+        For Each l_str As String In {"dis_evento (id, evento", "ort_reporteTecnico_variable (id, valor", "[doc_documento.ot_atributo] (id, valor"}
+            m_sit.Consultar("insert into " & l_str & ", id_equipo, active, id_empresa) values (806, 'Copia 806', 806, 1, 1)")
+        Next
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = "forms/general/componente.aspx?c=equ/pop_unificarEquipos.ascx&p=806"
+        f_str_enviar(l_nav, l_str_ruta, l_nav.Obtener(l_str_ruta).Texto, "bus_destino$drd_lista=803", "btn_unificar=Unificar")
+        Assert.Equal("803|803|803", String.Join("|", m_sit.Consultar("select (select id_equipo from dis_evento where id=806), (select id_equipo from ort_reporteTecnico_variable where id=806)," &
+                                                                  " (select id_equipo from [doc_documento.ot_atributo] where id=806)").Rows(0).ItemArray))
+    End Sub
+
     ''' <summary>The row index (Select$n) of the hour-meter grid's row with the given date.</summary>
     Private Shared Function f_int_fila(ByVal p_str_html As String, ByVal p_str_fecha As String) As Integer
         Dim l_mat As Match = Regex.Match(p_str_html, "Select\$(\d+)[^>]*>" & Regex.Escape(p_str_fecha) & "<")

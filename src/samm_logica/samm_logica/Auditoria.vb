@@ -16,7 +16,7 @@ Namespace samm_logica
             Dim l_str_movimiento As String = If(p_int_tipoOperacion = 0, "creo", "modifico")
             Dim l_str_operacion As String = {"t.fechaCreacion is not null", "t.fechaModificacion is not null and t.active=1", "t.active=0"}(p_int_tipoOperacion)
             Dim l_str_sql As String = "select * from (select t.id as id_tabla, t.id_usuario_modifico, t.id_usuario_creo, t.fechaModificacion, t.fechaCreacion, t.active, " &
-                "cast(t.[" & l_str_campo & "] as varchar(max)) as campoPrincipal, uc.nombre as usuarioCreo, um.nombre as usuarioModifico, " &
+                "coalesce(cast(t.[" & l_str_campo & "] as varchar(max)), '') as campoPrincipal, uc.nombre as usuarioCreo, um.nombre as usuarioModifico, " &
                 If(p_int_tipoOperacion = 0, "t.fechaCreacion", "t.fechaModificacion") & " as fechac, t.id_usuario_" & l_str_movimiento & " as idusuario " &
                 "from [" & p_str_tabla & "] t left join seg_usuario uc on uc.id = t.id_usuario_creo left join seg_usuario um on um.id = t.id_usuario_modifico " &
                 "where " & l_str_operacion & ") v where (" & p_str_filtro & ") and campoPrincipal like @p0 order by fechac desc"

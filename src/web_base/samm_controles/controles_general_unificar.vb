@@ -3,7 +3,8 @@ Namespace samm_controles
     ''' <summary>
     ''' Unificación de equipos (controles/general/unificar.ascx): el equipo de origen (a_int_idOrigen)
     ''' se une al equipo que el usuario elige. Lo que era del origen (documentos, trazas, ciclos de
-    ''' horómetro y componentes montados) pasa al elegido y el origen queda inactivo.
+    ''' horómetro, componentes montados, eventos, variables de reportes y respuestas de listas de
+    ''' chequeo) pasa al elegido y el origen queda inactivo.
     ''' </summary>
     Public Class controles_general_unificar
         Inherits UserControl
@@ -37,7 +38,7 @@ Namespace samm_controles
             End If
             Dim l_int_usuario As Integer = samm_web.web.f_int_usuarioActual()
             Using l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir(), l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
-                For Each l_str_tabla As String In {"doc_documento", "equ_trazabilidad", "equ_cicloHorometro", "equ_equipo"}
+                For Each l_str_tabla As String In {"doc_documento", "equ_trazabilidad", "equ_cicloHorometro", "equ_equipo", "dis_evento", "ort_reporteTecnico_variable", "[doc_documento.ot_atributo]"}
                     ConexionBD.f_obj_ejecutar(l_tra, "update " & l_str_tabla & " set id_equipo=@p1, fechaModificacion=@p2, id_usuario_modifico=@p3 where id_equipo=@p0",
                                               a_int_idOrigen, bus_destino.ValorSeleccionado, Date.Now, l_int_usuario)
                 Next
