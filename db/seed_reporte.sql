@@ -1,7 +1,7 @@
 -- Rows for the service report: an open work order (OT-1001, id 21, from request 501) with equipment, items, a checklist and a technician
 -- scheduled today; a closed one (OT-1002, id 22); a scheduled visit without an order (programación 22); a supplier user
 -- who does not serve OT-1001.
-update seg_usuario set habilitado = 1, id_cargo = 1;
+update seg_usuario set habilitado = active, id_cargo = 1;
 update doc_estadoTipodocumento set editable = 1 where codigo = 'ABI';
 insert into seg_cargo (id, cargo, estecnico, active, id_empresa) values (1, 'Técnico de campo', 1, 1, 1);
 insert into ter_tercero (id, tercero, esProveedor, active, id_empresa) values (21, 'Servicios Técnicos Ltda', 1, 1, 1), (22, 'Montajes Norte', 1, 1, 1);

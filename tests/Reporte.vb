@@ -157,7 +157,9 @@ Public Class Reporte
     <Fact>
     Public Sub Tecnicos_sinPreferencia_seListanTodosYSeAgregan()
         Dim l_nav As Navegador = m_sit.f_nav_ingresado("tecnico")
-        Dim l_str As String = f_res_enviar(l_nav, m_str_ot, l_nav.Obtener(m_str_ot).Texto, "drp_tecnicos", "drp_tecnicos=supervisor|21").Texto
+        Dim l_str As String = l_nav.Obtener(m_str_ot).Texto
+        Assert.DoesNotContain("Auxiliar de bodega", Regex.Match(l_str, "name=""drp_tecnicos"".*?</select>", RegexOptions.Singleline).Value)
+        l_str = f_res_enviar(l_nav, m_str_ot, l_str, "drp_tecnicos", "drp_tecnicos=supervisor|21").Texto
         Assert.Contains("Supervisor de planta", Regex.Match(l_str, "id=""grd_tecnicos"".*?</table>", RegexOptions.Singleline).Value)
     End Sub
 
