@@ -100,6 +100,14 @@ Public Class Documentos
     End Sub
 
     <Fact>
+    Public Sub Nuevo_trasVerUnaCotizacionVaciaSusListas()
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str As String = f_str_enviar(l_nav, c_str_cotizacion, l_nav.Obtener(c_str_cotizacion & "?id=203").Texto, "imbNuevo")
+        f_str_enviar(l_nav, c_str_cotizacion, l_str, "txt_documento=COT-VACIA", "btn_guardar=Guardar")
+        Assert.Equal("0|0", m_sit.Valor("select ifnull(id_tercero_cliente, 0) || '|' || ifnull(id_sucursal, 0) from doc_documento where documento = 'COT-VACIA'"))
+    End Sub
+
+    <Fact>
     Public Sub Buscar_filtraLaGrillaConLosCamposYDiceCuandoNoHayNada()
         Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
         Dim l_str As String = l_nav.Obtener(c_str_gasto).Texto

@@ -196,6 +196,26 @@ Public Class SalidaEntrada
         Assert.Equal({"22"}, f_arr_opciones(l_str, "bus_tercero_transportador"))
     End Sub
 
+    <Theory>
+    <InlineData("documento_salida", "614", "6, 601, 61, 'REM', 61", "602", "DEV")>
+    <InlineData("documento_entrada", "514", "5, 501, 51, 'ENT', 55", "502", "AJU")>
+    Public Sub Grilla_alEditarLaFilaElegidaElSubtipoEscribeSuPrefijoYLimitaLasPrioridades(ByVal p_str_form As String, ByVal p_str_id As String, ByVal p_str_valores As String,
+                                                                                          ByVal p_str_subtipo As String, ByVal p_str_prefijo As String)
+        m_sit.Consultar("insert into doc_documento (id, id_tipoDocumento, id_subtipoDocumento, id_prioridadDocumento, prefijo, id_estadoTipoDocumento, asunto, total, costo, rentabilidad, trm, active, id_empresa) " &
+                        "values (" & p_str_id & ", " & p_str_valores & ", 'Cambia subtipo', 1, 1, 0, 1, 1, 1)")
+        Dim l_nav As Navegador = m_sit.f_nav_ingresado("admin")
+        Dim l_str_ruta As String = c_str_host & p_str_form
+        Dim l_str As String = f_str_obtener(l_nav, l_str_ruta)
+        l_str = l_nav.Postback(l_str_ruta, l_str, "__EVENTTARGET=ctl00$cph_grilla$griPrincipal$gdv_grilla", "__EVENTARGUMENT=Select$" & Array.IndexOf(f_arr_grilla(l_str), p_str_id)).Texto
+        l_str = f_str_enviar(l_nav, l_str_ruta, l_str, "__EVENTTARGET=bus_subtipoDocumento$drd_lista", "bus_subtipoDocumento$drd_lista=" & p_str_subtipo)
+        Assert.Equal(p_str_prefijo, f_str_valor(l_str, "txt_prefijo"))
+        Dim l_arr As String() = m_sit.Consultar("select id_prioridadDocumento from doc_prioridadSubtipoDocumento where id_subtipoDocumento = " & p_str_subtipo).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray()
+        Assert.Equal(l_arr, f_arr_opciones(l_str, "bus_prioridadDocumento"))
+        f_str_enviar(l_nav, l_str_ruta, l_str, "bus_prioridadDocumento$drd_lista=" & l_arr(0), "imbGuardar")
+        Assert.Equal(p_str_subtipo & "|" & p_str_prefijo & "|" & l_arr(0), CStr(m_sit.Valor("select id_subtipoDocumento || '|' || prefijo || '|' || id_prioridadDocumento from doc_documento where id = " & p_str_id)))
+        m_sit.Consultar("delete from doc_documento where id = " & p_str_id)
+    End Sub
+
     <Fact>
     Public Sub Editar_guardarSinElegirPrioridadConservaLaFechaLimite()
         m_sit.Consultar("insert into doc_documento (id, id_tipoDocumento, id_subtipoDocumento, id_prioridadDocumento, asunto, fecha_fh, fechaLimite_fh, total, costo, rentabilidad, trm, id_estadoTipoDocumento, active, id_empresa) " &

@@ -74,8 +74,15 @@ namespace obtetor
 			s_cargarGrilla(l_arg.CommandName == "ActualizaGrilla" ? Convert.ToString(l_arg.CommandArgument) : griPrincipal.a_str_filtro ?? "");
 		}
 
+		/// <summary>
+		/// Opens the row's record for editing, as the URL's e=editar does: the subtype list gets back the
+		/// prefix box of its markup and its postback, which the form's first load in search took away.
+		/// </summary>
 		protected void griPrincipal_Seleccionar(object sender, EventArgs e)
 		{
+			samm_controles.controles_busquedaAvanzada l_bus = (samm_controles.controles_busquedaAvanzada)m_frm.FindControl("bus_subtipoDocumento");
+			l_bus.a_str_clientIDTxtPrefijo = "txt_prefijo";
+			l_bus.a_bol_postBack = true;
 			m_frm.s_enlazar(griPrincipal.a_int_valorSeleccionado);
 			m_frm.s_estrategiaDocumento();
 		}

@@ -164,10 +164,13 @@ Namespace samm_web
             s_cambiarEstadoControles()
         End Sub
 
-        ''' <summary>Vacía los campos.</summary>
+        ''' <summary>Vacía los campos, también los de lista, fecha y opciones.</summary>
         Public Overridable Sub s_limpiarControles()
             For Each l_ctl As Control In a_arr_campos
                 If TypeOf l_ctl Is CheckBox Then CType(l_ctl, CheckBox).Checked = False Else CType(l_ctl, TextBox).Text = ""
+            Next
+            For Each l_ctl As Control In a_arr_camposControl
+                If TypeOf l_ctl Is RadioButtonList Then CType(l_ctl, RadioButtonList).ClearSelection() Else s_valorControl(l_ctl, Nothing)
             Next
         End Sub
 
