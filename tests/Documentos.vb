@@ -62,6 +62,10 @@ Public Class Documentos
         Assert.DoesNotContain("GAS-0002", l_str)
         l_str = l_nav.Obtener(c_str_gasto & "?es=a").Texto
         Assert.DoesNotContain("GAS-0003", l_str)
+        'Closing: the closed expense documents (state CER of their own type)
+        l_str = l_nav.Obtener(c_str_gasto & "?es=c").Texto
+        Assert.Contains("GAS-0003 Lubricantes", l_str)
+        Assert.DoesNotContain("GAS-0001", l_str)
         l_str = l_nav.Obtener(c_str_cotizacion & "?qry=" & Uri.EscapeDataString("valor>5000000")).Texto
         Assert.Contains("COT-0002", l_str)
         Assert.DoesNotContain("COT-0001", l_str)
@@ -128,6 +132,8 @@ Public Class Documentos
         Assert.Equal("2|31|2400000|2024-03-07 00:00:00", String.Join("|", m_sit.Consultar(
             "select id_tipoDocumento, id_estadoTipoDocumento, valor, fecha || '' from doc_documento where documento='COT-0003 copia'").Rows(0).ItemArray))
         Assert.Equal("COT-0003 Llantas camión", m_sit.Valor("select documento from doc_documento where id=203"))
+        'The rights are those of the page, also when a parameter holds a path
+        Assert.DoesNotMatch("imbDuplicar""[^>]*class=""[^""]*aspNetDisabled", l_nav.Obtener(c_str_cotizacion & "?volver=forms/general/menu.aspx").Texto)
         'The technician may not duplicate
         Assert.Matches("imbDuplicar""[^>]*class=""[^""]*aspNetDisabled", m_sit.f_nav_ingresado("tecnico").Obtener(c_str_cotizacion).Texto)
     End Sub
@@ -183,6 +189,21 @@ Public Class Documentos
         Assert.DoesNotContain("COT-ASESOR 2", l_str)
     End Sub
 
+    <Fact>
+    Public Sub CotizacionDelCliente_conSucursal_seFiltraEntreLasDeSuSucursal()
+        'The technician as a client: contact of client 1, branch 1 (quotations 201 and 202)
+        m_sit.Consultar("update seg_rol set esCliente=1 where id=2")
+        Dim l_str As String
+        Try
+            l_str = m_sit.f_nav_ingresado("tecnico").Obtener(c_str_cotizacion & "?qry=" & Uri.EscapeDataString("valor>5000000")).Texto
+        Finally
+            m_sit.Consultar("update seg_rol set esCliente=0 where id=2")
+        End Try
+        Assert.Contains("COT-0002", l_str)
+        Assert.DoesNotContain("COT-0001", l_str)
+        Assert.DoesNotContain("COT-0003", l_str)
+    End Sub
+
     <Theory>
     <InlineData(c_str_gasto, "GAS-0001")>
     <InlineData(c_str_cotizacion, "COT-0001")>
@@ -233,6 +254,7 @@ Public Class Documentos
         Dim l_str As String = l_nav.Obtener(c_str_gasto & "?qry=" & Uri.EscapeDataString("documento like '%Lub%'")).Texto
         Assert.Contains("exportarDatos.aspx?tbl=doc_documento_gasto&amp;f=documento like alt_491Lubalt_492", l_str)
         Assert.Contains("popup_ventanaNuevo(&#39;doc_documento_gasto&#39;,&#39;col&#39;);return false;", l_str)
+        Assert.Contains("popup_ventanaNuevo(&#39;doc_documento_gasto&#39;,&#39;imp&#39;);return false;", l_nav.Obtener(c_str_gasto).Texto)
         Assert.Contains("/ayuda/indice/ayuda.aspx?frm=doc_documento_gasto.aspx", l_str)
         Assert.Contains("js/Interfaz/barraHerramientas.js", l_str)
         Assert.Contains("function popup_ventanaNuevo(", l_nav.Obtener("js/Interfaz/barraHerramientas.js").Texto)

@@ -93,6 +93,11 @@ Public Class frm_doc_doc_documento_gasto
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'Esta variable se debe registrar antes del postback, para que cambie el valor después de que se haga 
+        'postback del control para que los objectDataSource que filtren por detalles funciones y actualicen las grillas
+        '(en Load, porque en Init el ViewState aún no está cargado)
+        Session("a_int_idRegistroSeleccionado") = a_int_idRegistroSeleccionado
+
         'Estableciendo estado inicial de los botones
         s_inicializarBotones()
 
@@ -110,38 +115,38 @@ Public Class frm_doc_doc_documento_gasto
         'Estableciendo estado inicial de los botones
         Dim l_seg_seguridad As New Seguridad
         l_seg_seguridad.s_setPermisos(CType(f_str_rolActual(), Integer))
-        m_bln_puedeEliminar = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "eliminar")
+        m_bln_puedeEliminar = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "eliminar")
 
-        imbImprimir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "imprimir")
-        imbExportar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "exportar")
-        imbBuscar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "buscar")
+        imbImprimir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "imprimir")
+        imbExportar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "exportar")
+        imbBuscar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "buscar")
         m_obj_formulario.a_bln_puedeBuscar = imbBuscar.Enabled
 
-        IIf(Not IsPostBack, imbImprimir.OnClientClick = "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", imbImprimir.OnClientClick = imbImprimir.OnClientClick)
+        imbImprimir.OnClientClick = IIf(Not IsPostBack, "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", imbImprimir.OnClientClick)
 
         'Si la empresa actual es hoja del arbol puede crear y compartir
         If f_bln_empresaActualEsHoja() Then
-            imbNuevo.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "crear")
-            imbCompartir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "compartir")
+            imbNuevo.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
+            imbCompartir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
         ElseIf Aplicacion.f_bol_tablaMultiempresa("doc_documento.compra") Then
             imbNuevo.Enabled = False
         Else
             'Si no es una tabla multiempresa no está sujeta a trabajar sólo en la empresa actual
-            imbNuevo.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "crear")
-            imbCompartir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "compartir")
+            imbNuevo.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
+            imbCompartir.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
         End If
 
         'Válida si el usuario tiene permiso para crear
         If imbNuevo.Enabled And Me.Request.QueryString("src") = "" Then imbNuevo.Enabled = Documento.f_bln_puedeCrear(New doc_documento(-1), m_enu_tipoDocumento, f_str_empresaActual("doc_flujoDocumento"))
 
         imbDuplicar.ToolTip = f_str_textoDesdeArchivoRecurso("res_controles", "duplicar")
-        imbDuplicar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "duplicar")
+        imbDuplicar.Enabled = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "duplicar")
 
         m_obj_formulario.a_bln_puedeCrear = imbNuevo.Enabled
 
         imbCompartir.OnClientClick = "javascript: popup_ventanaNuevo('" & m_str_tabla & "','com');return false;" 'Compartir
 
-        m_obj_formulario.a_bln_puedeEditar = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "editar")
+        m_obj_formulario.a_bln_puedeEditar = l_seg_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "editar")
 
         If f_bol_formularioHorizontal() Then
             imbGirar.ImageUrl = "~/images/botones/girarV.gif"
@@ -164,10 +169,6 @@ Public Class frm_doc_doc_documento_gasto
     End Sub
 
     Protected Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Init
-        'Esta variable se debe registrar antes del postback, para que cambie el valor después de que se haga 
-        'postback del control para que los objectDataSource que filtren por detalles funciones y actualicen las grillas
-        Session("a_int_idRegistroSeleccionado") = a_int_idRegistroSeleccionado
-
         If Not IsPostBack Then
             System.Web.UI.ScriptManager _
                 .RegisterClientScriptInclude(Page, GetType(Page), _
@@ -431,7 +432,7 @@ Public Class frm_doc_doc_documento_gasto
             'previas chequeadas. 
             '*************************************************************************
             CType(Me.Page.Master.FindControl("upp_botones"), UpdatePanel).Update()
-            l_dtt_lista = doc_documento_gasto.f_dttdoc_documento_gastos(l_str_filtro, "1", "count(*) as cuenta", f_str_empresaActual("doc_documento.ot"))
+            l_dtt_lista = doc_documento_gasto.f_dttdoc_documento_gastos(l_str_filtro, "1", "count(*) as cuenta", f_str_empresaActual("doc_documento.gasto"))
             griPrincipal.s_establecerCantidadTotalRegistros(CType(l_dtt_lista.Rows(0)("cuenta"), Integer))
 
             Dim l_str_columnas As String = f_str_columnasGrilla("doc_documento.gasto", False, True, False)
@@ -494,22 +495,22 @@ Public Class frm_doc_doc_documento_gasto
                 'Documento de cierre
                 'Todos los documentos creados
                 If griPrincipal.a_str_filtro <> "" Then griPrincipal.a_str_filtro &= " and "
-                griPrincipal.a_str_filtro &= "doc_documento_gasto_id_estadoTipodocumento =" & CStr(Documento.f_int_estadoDocumento("CER", enu_tipoDocumento.ordenTrabajo, f_str_empresaActual("doc_estadoTipoDocumento")))
+                griPrincipal.a_str_filtro &= "doc_documento_gasto_id_estadoTipodocumento =" & CStr(Documento.f_int_estadoDocumento("CER", enu_tipoDocumento.documentoGasto, f_str_empresaActual("doc_estadoTipoDocumento")))
             ElseIf Me.Request.QueryString("es") = "d" Then
                 'Documento de cancelacion
                 'Todos los documentos creados
                 If griPrincipal.a_str_filtro <> "" Then griPrincipal.a_str_filtro &= " and "
-                griPrincipal.a_str_filtro &= "doc_documento_gasto_id_estadoTipodocumento =" & CStr(Documento.f_int_estadoDocumento("CAN", enu_tipoDocumento.ordenTrabajo, f_str_empresaActual("doc_estadoTipoDocumento")))
+                griPrincipal.a_str_filtro &= "doc_documento_gasto_id_estadoTipodocumento =" & CStr(Documento.f_int_estadoDocumento("CAN", enu_tipoDocumento.documentoGasto, f_str_empresaActual("doc_estadoTipoDocumento")))
             End If
 
             If Me.Request.QueryString("src") <> "" Then
                 'Documentos de gasto que generaron un determinado documento
                 If griPrincipal.a_str_filtro <> "" Then griPrincipal.a_str_filtro &= " and "
-                griPrincipal.a_str_filtro = "doc_documento_gasto_id_documento=" & CInt(Me.Request.QueryString("src")).ToString
+                griPrincipal.a_str_filtro &= "doc_documento_gasto_id_documento=" & CInt(Me.Request.QueryString("src")).ToString
             End If
 
-            If Me.Request.QueryString("qry") <> "" Then
-                'El filtro se pasa como parámetro
+            If f_bln_filtroURLValido(Me.Request.QueryString("qry")) Then
+                'El filtro se pasa como parámetro (solo condiciones simples, ver f_bln_filtroURLValido)
                 If griPrincipal.a_str_filtro <> "" Then griPrincipal.a_str_filtro &= " and "
                 griPrincipal.a_str_filtro &= Me.Request.QueryString("qry")
             End If
@@ -787,7 +788,7 @@ Public Class frm_doc_doc_documento_gasto
                 s_bloquearPorEstado(m_obj_formulario, Me.a_int_idRegistroSeleccionado)
             End If
         Catch ex As Exception
-            Throw New Exception("Error no controlado: " & ex.InnerException.Message, ex.InnerException)
+            Throw New Exception("Error no controlado: " & If(ex.InnerException, ex).Message, If(ex.InnerException, ex))
         End Try
     End Sub
 

@@ -251,25 +251,25 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         obj_seguridad.s_setPermisos(CInt(web.f_str_rolActual()))
 
-        m_bln_puedeEliminar = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "eliminar")
+        m_bln_puedeEliminar = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "eliminar")
 
-        Me.imbImprimir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "imprimir")
-        Me.imbExportar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "exportar")
-        Me.imbBuscar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "buscar")
+        Me.imbImprimir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "imprimir")
+        Me.imbExportar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "exportar")
+        Me.imbBuscar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "buscar")
         m_obj_formulario.a_bln_puedeBuscar = Me.imbBuscar.Enabled
 
-        IIf(Not IsPostBack, Me.imbImprimir.OnClientClick = "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", Me.imbImprimir.OnClientClick = Me.imbImprimir.OnClientClick)
+        Me.imbImprimir.OnClientClick = IIf(Not IsPostBack, "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", Me.imbImprimir.OnClientClick)
 
         If (web.f_bln_empresaActualEsHoja()) Then
-            Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "crear")
-            Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "compartir")
+            Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
+            Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
         Else
             If samm_logica.Aplicacion.f_bol_tablaMultiempresa("doc_documento.cotizacion") Then
                 'Si la empresa no es hoja, se inhabilita el botón de crear carta, independiente de que el usuario tenga el permiso
                 Me.imbNuevo.Enabled = False
             Else
-                Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "crear")
-                Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "compartir")
+                Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
+                Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
             End If
         End If
 
@@ -279,12 +279,12 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         End If
 
         Me.imbDuplicar.ToolTip = web.f_str_textoDesdeArchivoRecurso("res_controles", "duplicar")
-        Me.imbDuplicar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "duplicar")
+        Me.imbDuplicar.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "duplicar")
         m_obj_formulario.a_bln_puedeCrear = imbNuevo.Enabled
 
         Me.imbCompartir.OnClientClick = "javascript: popup_ventanaNuevo('" & m_str_tabla & "','com');return false;"
 
-        m_obj_formulario.a_bln_puedeEditar = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.RawUrl.Split("/")(Me.Request.RawUrl.Split("/").Length - 1), ".aspx")(0), "editar")
+        m_obj_formulario.a_bln_puedeEditar = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "editar")
 
         If web.f_bol_formularioHorizontal Then
             imbGirar.ImageUrl = "~/images/botones/girarV.gif"
@@ -528,7 +528,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 s_bloquearPorEstado(m_obj_formulario, a_int_idRegistroSeleccionado)
             End If
         Catch ex As Exception
-            Throw New Exception("Error no controlado: " & ex.InnerException.Message, ex.InnerException)
+            Throw New Exception("Error no controlado: " & If(ex.InnerException, ex).Message, If(ex.InnerException, ex))
         End Try
     End Sub
 
@@ -762,7 +762,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             If bln_esCliente Then
                 If int_terceroAutenticado > 0 Then
                     If str_sucursalAutenticado <> "" Then
-                        str_filtro = "equ_equipo_id_tercero=" & int_terceroAutenticado & " and " & str_sucursalAutenticado & " or doc_documento_cotizacion_id_tercero_cliente=" & int_terceroAutenticado & " and " & str_sucursalAutenticado
+                        str_filtro &= " and (equ_equipo_id_tercero=" & int_terceroAutenticado & " and " & str_sucursalAutenticado & " or doc_documento_cotizacion_id_tercero_cliente=" & int_terceroAutenticado & " and " & str_sucursalAutenticado & ")"
                     Else
                         str_filtro &= " and (equ_equipo_id_tercero=" & int_terceroAutenticado & " or doc_documento_cotizacion_id_tercero_cliente=" & int_terceroAutenticado & ")"
                     End If
@@ -923,8 +923,8 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             End If
         End If
 
-        'Se obtiene el parámetro de consultas qrystring
-        If Request.QueryString("qry") <> "" Then
+        'Se obtiene el parámetro de consultas qrystring (solo condiciones simples, ver f_bln_filtroURLValido)
+        If f_bln_filtroURLValido(Request.QueryString("qry")) Then
             If griPrincipal.a_str_filtro <> "" Then
                 griPrincipal.a_str_filtro &= " and "
             End If

@@ -108,6 +108,17 @@ Namespace samm_web
             p_gri.a_int_indiceSeleccionado = -1
         End Sub
 
+        ''' <summary>
+        ''' True si el filtro que llega por la dirección (qry) son solo condiciones "columna operador valor"
+        ''' unidas por "and", cada valor un número o un texto entre comillas sin comillas dentro: así el
+        ''' filtro no puede cambiar la consulta a la que se añade.
+        ''' </summary>
+        Protected Shared Function f_bln_filtroURLValido(ByVal p_str_filtro As String) As Boolean
+            Const c_str_condicion As String = "[a-z_][\w.]*\s*(=|<>|<=|>=|<|>|\slike\s)\s*('[^']*'|-?\d+(\.\d+)?)"
+            Return Text.RegularExpressions.Regex.IsMatch(If(p_str_filtro, ""), "^\s*" & c_str_condicion & "(\s+and\s+" & c_str_condicion & ")*\s*$",
+                                                         Text.RegularExpressions.RegexOptions.IgnoreCase)
+        End Function
+
     End Class
 
 End Namespace
