@@ -19,6 +19,8 @@ Public Class Menu
         Assert.Contains("rdr=%2fforms%2fgeneral%2fauditoria.aspx&func=Auditor%c3%ada&col=5c87b2"">Auditoría</a>", l_str)
         Assert.Contains(">Ayuda</a>", l_str)
         Assert.Matches("\], 110\)", l_str)
+        'The document pages' vertical master: a click on the previous-menu image shows its bubble
+        Assert.Matches("img_menuAnterior""[^>]*onclick=""javascript:s_mostrarBocadillo\(event,", l_nav.Obtener("forms/doc/doc_documento_gasto.aspx").Texto)
         Dim l_nav2 As New Navegador(m_sit)
         l_nav2.Ingresar("tecnico", "tecnico")
         l_str = l_nav2.Obtener("default.aspx").Texto

@@ -30,6 +30,7 @@ Public Class master_mas_grillaFormularioVertical
         ' Set only on first load; HtmlControl attributes are kept across postbacks through view
         ' state.
         If Not IsPostBack Then
+            img_menuAnterior.Attributes("onclick") = "javascript:s_mostrarBocadillo(event,'" & web.f_str_textoDesdeArchivoRecurso("res_etiquetas", "cambioMenu") & "')"
             img_menuAnterior.Attributes("onfocus") = "javascript:s_mostrarBocadillo(event,'" & web.f_str_textoDesdeArchivoRecurso("res_etiquetas", "cambioMenu") & "')"
             ' While the pointer is over the image, a mouse press does not run ocultar_bocadillo;
             ' mouseout puts it back.

@@ -48,7 +48,9 @@ Partial Class images_login_samm
         ' The image is encoded fully into memory first, so the response gets one complete byte
         ' array.
         Response.Buffer = True
-        Response.ContentType = "Image/JPG"
+        ' The media type of the encoding kept; each request gets its own bitmap, released here.
+        Response.ContentType = ImageCodecInfo.GetImageDecoders().First(Function(c) c.FormatID = objBitMap.RawFormat.Guid).MimeType
+        objBitMap.Dispose()
         Response.BinaryWrite(arrImagen)
     End Sub
 

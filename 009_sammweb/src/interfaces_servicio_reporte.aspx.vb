@@ -1845,7 +1845,7 @@ Partial Public Class interfaces_servicio_reporte
 
                         ' Android browsers are sent to the signing app through an intent. All
                         ' others open the indicator report in the same window with acep=1.
-                        If Request.ServerVariables("HTTP_USER_AGENT").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
+                        If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
                             Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
 
                             Dim errorAndroid As String = f_str_validaciones()
@@ -1876,7 +1876,7 @@ Partial Public Class interfaces_servicio_reporte
                         'Obtiene el id del reporte tipo xtrp
                         Dim idReporte As Integer = RFI.f_int_idReporteXRDL("formatos/reporteTecnico", f_str_empresaActual("rep_reporte"))
 
-                        If Request.ServerVariables("HTTP_USER_AGENT").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
+                        If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
                             Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
 
                             Dim errorAndroid As String = f_str_validaciones()

@@ -24,7 +24,7 @@ Partial Class mob_app_rep_2
         btnAceptar.Text = samm_web.web.f_str_textoDesdeArchivoRecurso("res_etiquetas_mobile", "btn_aceptar")
         objSeguridad.s_setPermisos(CInt(f_str_rolActual()))
         '-- firmar ----
-        If Request.ServerVariables("HTTP_USER_AGENT").Contains("Android") Then
+        If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") AndAlso IsNumeric(Request.QueryString("r")) Then
             If objSeguridad.f_bol_tienePermisoEnBarraHerramientas(CInt(f_str_rolActual()), "ort_reporteTecnico", "firmar") Then
                 lbl_firmar.Text = "<a  class='lnk_barraHerramientas' href='intent://signature-app.example/firmar#Intent;scheme=http;package=com.example.sammfirma;" & _
                                        "S.par=" & Request.QueryString("r") & "|ort_reportetecnico|" & samm_web.web.f_str_sitioWeb() & "|" & f_int_usuarioActual & ";" & _
@@ -43,6 +43,7 @@ Partial Class mob_app_rep_2
         Dim objReporte As New ort_reporteTecnico(CInt(Request.QueryString("r")), -1)
         Dim dtt_tabla As DataTable
         dtt_tabla = ort_programacion.f_dttort_programaciones("id_reporteTecnico=" & objReporte.a_int_id, "", "", f_str_empresaActual)
+        If dtt_tabla.Rows.Count = 0 Then Return
         Dim objOt As New doc_documento_ot(CInt(dtt_tabla.Rows(0)("id_documento.ot")), -1)
         Me.lblOT.Text = objOt.a_str_prefijo & " - " & objOt.a_int_documento_numero
 
@@ -142,7 +143,7 @@ Partial Class mob_app_rep_2
         odtt_dato = ort_programacion.f_dttort_programaciones("active=1 and id_reportetecnico=" & p_int_id, "desde_fh asc ", "ort_reportetecnico_trabajos as trabajos,[id_documento.ot] as ot,doc_documento_ot_prefijo+'-'+cast(doc_documento_ot_documento_numero as varchar(50)) as documento , desde_fh as inicio,  duracion", "")
         odtt_dato.DefaultView.RowFilter = "ot>0"
         str_detalle = samm_logica.Miscelanea.f_str_campoToComas(odtt_dato.DefaultView.ToTable, "documento", ",")
-        str_detalle = str_detalle & "|" & odtt_dato.Rows(0).Item("trabajos")
+        str_detalle = str_detalle & "|" & If(odtt_dato.Rows.Count > 0, odtt_dato.Rows(0).Item("trabajos"), "")
         str_detalle = str_detalle & "|" & odtt_dato.Compute("min(inicio)", "1=1")
         str_detalle = str_detalle & "|" & odtt_dato.Compute("sum(duracion)", "1=1")
         Return str_detalle
