@@ -17,17 +17,17 @@ create view view_equ_trazabilidad as select t.*, c.Nciclo as equ_cicloHorometro_
   where t.active = 1;
 
 -- Then the rows. Inventory: quotation 203 (seed_documentos) gets an item whose catalogue has stock
--- in a warehouse and one whose catalogue has none (id_bodega 0), and three temparios, one inactive;
--- its page's toolbar the two commands.
+-- in two warehouses and one whose catalogue has none (id_bodega 0), and three temparios, one
+-- inactive; its page's toolbar the two commands.
 insert into cat_tipoCatalogo (id, tipoCatalogo, afectaInventario, active, id_empresa) values (8, 'Insumos', 1, 1, 1), (9, 'Temparios', 0, 1, 1);
 insert into cat_subtipoCatalogo (id, subtipoCatalogo, id_tipoCatalogo, active, id_empresa) values (8, 'Lubricantes', 8, 1, 1), (9, 'Tiempos de taller', 9, 1, 1);
 insert into cat_catalogo (id, catalogo, codigoInventario, id_subtipoCatalogo, costo, manejaHorometro, active, id_empresa) values
   (801, 'Motor diésel 100 HP', 'EQ-100', 1, 0, 1, 1, 1), (802, 'Bomba manual', 'EQ-BM', 1, 0, 0, 1, 1),
   (803, 'Aceite 15W40 (galón)', 'INS-01', 8, 60000, 0, 1, 1), (804, 'Grasa de litio (kg)', 'INS-02', 8, 30000, 0, 1, 1),
   (805, 'Cambio de aceite (0,5 h)', 'TMP-01', 9, 0, 0, 1, 1), (806, 'Alineación (1,5 h)', 'TMP-02', 9, 0, 0, 1, 1), (807, 'Balanceo (1 h)', 'TMP-03', 9, 0, 0, 1, 1);
-insert into gen_bodega (id, bodega, active, id_empresa) values (1, 'Bodega principal', 1, 1);
+insert into gen_bodega (id, bodega, active, id_empresa) values (1, 'Bodega principal', 1, 1), (2, 'Bodega de obra', 1, 1);
 insert into cat_catalogo_bodega (id, id_catalogo, id_bodega, existencia, disponible, reservado, enOrdenes, active, id_empresa) values
-  (801, 803, 1, 40, 40, 0, 0, 1, 1), (802, 804, 0, 0, 0, 0, 0, 1, 1);
+  (801, 803, 1, 40, 40, 0, 0, 1, 1), (802, 804, 0, 0, 0, 0, 0, 1, 1), (803, 803, 2, 15, 15, 0, 0, 1, 1);
 insert into doc_itemDocumento (id, id_documento, itemDocumento, id_catalogo, cantidadEjecutado, cantidadPlaneado, esUrgente, active, id_empresa) values
   (801, 203, 'Aceite 15W40', 803, 0, 10, 0, 1, 1), (802, 203, 'Grasa de litio', 804, 0, 4, 0, 1, 1);
 insert into [doc_documento_catalogo.tempario] (id, id_documento, [id_catalogo.tempario], active, id_empresa) values

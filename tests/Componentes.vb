@@ -43,6 +43,7 @@ Public Class Componentes
         Dim l_dbl_existencia As Double = f_dbl("select existencia from cat_catalogo_bodega where id=801")
         Dim l_dbl_planeado As Double = f_dbl("select cantidadPlaneado from doc_itemDocumento where id=801")
         Dim l_dbl_ejecutado As Double = f_dbl("select cantidadEjecutado from doc_itemDocumento where id=801")
+        Dim l_dbl_total As Double = f_dbl("select sum(existencia) from cat_catalogo_bodega where id_catalogo=803")
         Dim l_str As String = f_str_abrirInventario(l_nav)
         Assert.Matches("(?s)Aceite 15W40.*Grasa de litio.*No tiene bodega el catalogo", l_str)
         Assert.Contains("innerHTML = (" & l_dbl_planeado & " - document.getElementById(", l_str)
@@ -50,6 +51,8 @@ Public Class Componentes
         l_str = f_str_enviar(l_nav, c_str_cotizacion, l_str, "ctl02$txt_cantidadPlaneado=3", "bti_aceptar")
         Assert.DoesNotContain("grv_programacion", l_str)
         Assert.Equal(l_dbl_existencia - 3, f_dbl("select existencia from cat_catalogo_bodega where id=801"))
+        'The catalogue is stocked in two warehouses: only the first one gives the quantity
+        Assert.Equal(l_dbl_total - 3, f_dbl("select sum(existencia) from cat_catalogo_bodega where id_catalogo=803"))
         Assert.Equal(l_dbl_planeado - 3, f_dbl("select cantidadPlaneado from doc_itemDocumento where id=801"))
         Assert.Equal(l_dbl_ejecutado + 3, f_dbl("select cantidadEjecutado from doc_itemDocumento where id=801"))
     End Sub
@@ -184,8 +187,8 @@ Public Class Componentes
         Dim l_str_ciclo As String = f_str_enviar(l_nav, c_str_horometro, l_str, "__EVENTTARGET=ctl_tab$bus_cicloHorometro$drd_lista", "bus_cicloHorometro$drd_lista=801")
         Assert.Contains(">10/01/2023 08:00<", l_str_ciclo)
         Assert.DoesNotContain(">10/05/2024 08:00<", l_str_ciclo)
-        'Search by range of readings and dates: 1000 and 1500 of 2023 (1200 is of 2024)
-        Dim l_str_rango As String = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=1000", "txtHorometro_bus=1500", "fecFecha_bus$txt_fecha=31/12/2023", "btiAceptar")
+        'Search by range of readings (decimals with the site's comma) and dates: 1000 and 1500 of 2023 (1200 is of 2024)
+        Dim l_str_rango As String = f_str_enviar(l_nav, c_str_horometro, l_str, "txtNuevoHorometro=999,5", "txtHorometro_bus=1500,5", "fecFecha_bus$txt_fecha=31/12/2023", "btiAceptar")
         Assert.Equal(2, Regex.Matches(l_str_rango, "Select\$\d+[^>]*>\d\d/").Count)
         Assert.Matches(f_str_fila("10/03/2023 08:00", "1500", "1"), l_str_rango)
         'New reading: into the current cycle, and the equipment's current reading

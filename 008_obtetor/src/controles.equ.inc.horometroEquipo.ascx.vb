@@ -194,7 +194,7 @@ Partial Class controles_equ_inc_horometroEquipo
                 l_doc_documento = New capadatos.samm_datos.doc_documento(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
                 l_hyp_link.Text = Server.HtmlEncode(l_doc_documento.a_str_prefijo & "-" & l_doc_documento.a_int_documento_numero)
                 l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_" & CType(l_doc_documento.a_int_id_tipodocumento, enu_tipoDocumento).ToString & ".aspx?id=" & l_doc_documento.a_int_id
-                l_str_mostrar = web.f_str_textoDesdeArchivoRecurso("res_metadata", "doc_documento_documento") & " " & Server.HtmlEncode(l_doc_documento.a_str_prefijo & "-" & l_doc_documento.a_int_documento_numero) & "<br/>"
+                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "doc_documento_documento") & " " & Server.HtmlEncode(l_doc_documento.a_str_prefijo & "-" & l_doc_documento.a_int_documento_numero) & "<br/>"
             End If
 
             'Imprimir estado equipo.
@@ -210,7 +210,7 @@ Partial Class controles_equ_inc_horometroEquipo
                 l_doc_documento_alquiler = New capadatos.samm_datos.doc_documento_alquiler(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
                 l_hyp_link.Text = Server.HtmlEncode(CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero)
                 l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_alquiler.aspx?id=" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_id
-                l_str_mostrar = web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero) & "<br/>"
+                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero) & "<br/>"
                 l_bol_esNuevo = False
             End If
 
@@ -406,10 +406,10 @@ Partial Class controles_equ_inc_horometroEquipo
         ' upper bounds. Text that is not numeric adds no condition. Each clause ends in " and "
         ' because s_bindGrilla appends its fixed conditions after the filter.
         If txtNuevoHorometro.Text <> "" AndAlso IsNumeric(txtNuevoHorometro.Text) Then
-            l_str_sql &= "horometro>=" & CStr(CDbl(txtNuevoHorometro.Text)) & " and "
+            l_str_sql &= "horometro>=" & CDbl(txtNuevoHorometro.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and "
         End If
         If txtHorometro_bus.Text <> "" AndAlso IsNumeric(txtHorometro_bus.Text) Then
-            l_str_sql &= "horometro<=" & CStr(CDbl(txtHorometro_bus.Text)) & " and "
+            l_str_sql &= "horometro<=" & CDbl(txtHorometro_bus.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and "
         End If
         If fecFecha.FechaSeleccionada <> Date.MinValue AndAlso IsDate(fecFecha.FechaSeleccionada) Then
             l_str_sql &= "fecha_ff>=" & capadatos.samm_datos.Idae.f_str_fechaBD_hora(fecFecha.FechaSeleccionada) & " and "
