@@ -172,35 +172,37 @@ Public Class controles_doc_pop_calcularInventario
                             ' id_bodega was checked above, has its existencia reduced by the executed
                             ' quantity. The item is updated in the same transaction, so both are saved
                             ' or neither is.
-                            Using l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir(), l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
-                                For i As Long = 0 To 0
-                                    cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtt_cat_cat_bod2(i)("id"), samm_web.web.f_str_empresaActual)
-                                    cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                    lbl_string = cat_catalogo_bodega.f_strActualizar(l_tra)
-                                Next
-                                ' The item is updated only when the warehouse update returned an empty
-                                ' string, which this code treats as success. Any other text is shown
-                                ' as the row message.
+                            Dim l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir()
+                            Dim l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
+                            For i As Long = 0 To 0
+                                cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtt_cat_cat_bod2(i)("id"), samm_web.web.f_str_empresaActual)
+                                cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                                lbl_string = cat_catalogo_bodega.f_strActualizar(l_tra)
+                            Next
+                            ' The item is updated only when the warehouse update returned an empty
+                            ' string, which this code treats as success. Any other text is shown
+                            ' as the row message.
+                            If lbl_string = "" Then
+                                ' Executed and planned quantities move by the same amount, so
+                                ' their sum stays constant. For example, executed 2, planned 10
+                                ' and an entry of 3 give executed 5 and planned 7.
+                                doc_itemdocumentoTemp.a_dbl_cantidadEjecutado = doc_itemdocumentoTemp.a_dbl_cantidadEjecutado + Convert.ToDouble(txt_cantidadPlaneado.Text)
+                                doc_itemdocumentoTemp.a_dbl_cantidadPlaneado = doc_itemdocumentoTemp.a_dbl_cantidadPlaneado - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                                lbl_string = doc_itemdocumentoTemp.f_strActualizar(l_tra)
                                 If lbl_string = "" Then
-                                    ' Executed and planned quantities move by the same amount, so
-                                    ' their sum stays constant. For example, executed 2, planned 10
-                                    ' and an entry of 3 give executed 5 and planned 7.
-                                    doc_itemdocumentoTemp.a_dbl_cantidadEjecutado = doc_itemdocumentoTemp.a_dbl_cantidadEjecutado + Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                    doc_itemdocumentoTemp.a_dbl_cantidadPlaneado = doc_itemdocumentoTemp.a_dbl_cantidadPlaneado - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                    lbl_string = doc_itemdocumentoTemp.f_strActualizar(l_tra)
-                                    If lbl_string = "" Then
-                                        l_tra.Commit()
-                                        lbl_mensaje.Visible = True
-                                        lbl_mensaje.Text = "se actualizo valores en bodega y items"
-                                    Else
-                                        lbl_mensaje.Visible = True
-                                        lbl_mensaje.Text = lbl_string
-                                    End If
+                                    l_tra.Commit()
+                                    lbl_mensaje.Visible = True
+                                    lbl_mensaje.Text = "se actualizo valores en bodega y items"
                                 Else
                                     lbl_mensaje.Visible = True
                                     lbl_mensaje.Text = lbl_string
                                 End If
-                            End Using
+                            Else
+                                lbl_mensaje.Visible = True
+                                lbl_mensaje.Text = lbl_string
+                            End If
+                            ' Closed without Commit, the connection rolls back what was written.
+                            l_cnn.Dispose()
                         Else
                             lbl_mensaje.Visible = True
                             lbl_mensaje.Text = "La cantidad ejecutada es mayor a la cantidad planeada"
