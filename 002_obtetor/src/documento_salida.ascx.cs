@@ -249,9 +249,9 @@ namespace obtetor
 				txt_prefijo.CssClass = "lbl_docResaltado";
 				lbl_separador.CssClass = "lbl_docResaltado";
                
-				// Postback is off here, so a priority change does not post back. The due date is
-				// set during this server pass instead.
-				bus_prioridadDocumento.a_bol_postBack = false;//Para que Agregue la fecha limite
+				// A priority change posts back, so the edit branch above recalculates the due date
+				// on the server.
+				bus_prioridadDocumento.a_bol_postBack = true;//Para que Agregue la fecha limite
 				s_controlesEdicion();
 
 				// cargar subtipos específicos
