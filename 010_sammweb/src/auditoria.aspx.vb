@@ -338,7 +338,7 @@ Partial Class forms_general_auditoria
 
                 Case 3
                     For Each dtr_fila As DataRow In tabla_resultados.Rows
-                        If dtr_fila.Item("active") = "false" Then
+                        If dtr_fila.Item("tipoOperacion") <> f_str_textoDesdeArchivoRecurso("res_controles", "adicion") Then
                             dtr_fila.Item("fechaMovimiento") = dtr_fila.Item("fechaModificacion")
                             dtr_fila.Item("usuario") = dtr_fila.Item("usuarioModifico")
                         Else
@@ -506,6 +506,7 @@ Partial Class forms_general_auditoria
             lbl_mensaje.Visible = True
         Catch ex As Exception
             lbl_mensaje.Text = ex.Message
+            lbl_mensaje.Visible = True
         End Try
     End Sub
 End Class

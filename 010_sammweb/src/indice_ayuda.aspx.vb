@@ -54,7 +54,7 @@ Public Class ayuda_indice_ayuda
 
         ScriptManager.RegisterClientScriptInclude(Me, Me.GetType(), "redimensionarar", "../../js/ayuda/ayuda.js")
         ScriptManager.RegisterStartupScript(Me, Me.GetType(), "redimensionar", "redimensionarIframe('" & ifrContenido.ClientID & "');", True)
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "redimensionar", "redimensionarIframe('" & divPagina.ClientID & "');", True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "redimensionar3", "redimensionarIframe('" & divPagina.ClientID & "');", True)
 
         ScriptManager.RegisterStartupScript(Me, Me.GetType(), "redimensionar1", "redimensionarIframe('" & divbuscar.ClientID & "');", True)
         ScriptManager.RegisterStartupScript(Me, Me.GetType(), "redimensionar2", "redimensionarIframe('" & divarbol.ClientID & "');", True)
