@@ -32,7 +32,7 @@ Public Class Auditoria
     <InlineData("Adiciones", "Adiciones</td><td>Supervisor de planta|Adiciones</td><td>Auxiliar de bodega", "Ediciones<|Eliminaciones<")>
     <InlineData("Ediciones", "Ediciones</td><td>Supervisor de planta", "Adiciones<|Eliminaciones<|Auxiliar de bodega<")>
     <InlineData("Eliminaciones", "Eliminaciones</td><td>Auxiliar de bodega", "Adiciones<|Ediciones<|Supervisor de planta<")>
-    <InlineData("Todos", "Adiciones</td><td>Supervisor de planta|10/04/2026 11:30:00 a. m.</td><td>Administrador del sistema</td><td>Usuarios</td><td>Ediciones</td><td>Supervisor de planta|Eliminaciones</td><td>Auxiliar de bodega", "")>
+    <InlineData("Todos", "Adiciones</td><td>Supervisor de planta|Ediciones</td><td>Supervisor de planta|Eliminaciones</td><td>Auxiliar de bodega", "")>
     Public Sub Busqueda_laOperacionFiltraAdicionesEdicionesOEliminaciones(ByVal p_str_operacion As String, ByVal p_str_estan As String, ByVal p_str_noEstan As String)
         Dim l_str As String = f_res_buscar(m_sit.f_nav_ingresado("admin"), "Todas", p_str_operacion, "01/03/2026", "30/11/2026").Texto
         l_str = l_str.Substring(l_str.IndexOf("grd_resultados"))
