@@ -107,15 +107,15 @@ Partial Class mob_app_rep_2
             .Columns.Add("id_catalogoActividad")
             .Columns.Add("hasta_h")
         End With
-        Dim drw_filaArchivos As DataRow
+        Dim drw_filaTiempo As DataRow
         For Each grw_fila As GridViewRow In Me.grvTiempos.Rows
             txt_Cantidad = CType(grw_fila.Cells(1).FindControl("txtCantidad"), System.Web.UI.WebControls.TextBox)
-            drw_filaArchivos = f_dtt_GrillaATabla.NewRow
-            drw_filaArchivos("id") = Me.grvTiempos.DataKeys(grw_fila.RowIndex).Item("id")
-            drw_filaArchivos("id_catalogoActividad") = Me.grvTiempos.DataKeys(grw_fila.RowIndex).Item("id_catalogo.actividad")
-            drw_filaArchivos("hasta_h") = CDate(CDate(grw_fila.Cells(0).Text).ToString("dd/MM/yyyy") & " " & txt_Cantidad.Text)
-            drw_filaArchivos("cantidad") = (CDate(CDate(grw_fila.Cells(0).Text).ToString("dd/MM/yyyy") & " " & txt_Cantidad.Text) - CDate(grw_fila.Cells(0).Text)).TotalMinutes / 60
-            f_dtt_GrillaATabla.Rows.Add(drw_filaArchivos)
+            drw_filaTiempo = f_dtt_GrillaATabla.NewRow
+            drw_filaTiempo("id") = Me.grvTiempos.DataKeys(grw_fila.RowIndex).Item("id")
+            drw_filaTiempo("id_catalogoActividad") = Me.grvTiempos.DataKeys(grw_fila.RowIndex).Item("id_catalogo.actividad")
+            drw_filaTiempo("hasta_h") = CDate(CDate(grw_fila.Cells(0).Text).ToString("dd/MM/yyyy") & " " & txt_Cantidad.Text)
+            drw_filaTiempo("cantidad") = (CDate(CDate(grw_fila.Cells(0).Text).ToString("dd/MM/yyyy") & " " & txt_Cantidad.Text) - CDate(grw_fila.Cells(0).Text)).TotalMinutes / 60
+            f_dtt_GrillaATabla.Rows.Add(drw_filaTiempo)
         Next
     End Function
     Protected Sub grvTiempos_RowDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewRowEventArgs) Handles grvTiempos.RowDataBound
