@@ -81,7 +81,7 @@ Partial Class mob_app_rep_2
         Dim objReporte As New ort_reporteTecnico(CInt(Request.QueryString("r")), f_int_usuarioActual)
         Dim objProgramacion As ort_programacion
         Dim dtt_tabla As DataTable
-        dtt_tabla = ort_programacion.f_dttort_programaciones("desde_fh<getdate() and id_tipoProgramacion=" & 6 & " and [id_reporteTecnico]=" & objReporte.a_int_id, "desde_fh", "top 1 id,desde_fh,duracion", f_str_empresaActual("ort_programacion"))
+        dtt_tabla = ort_programacion.f_dttort_programaciones("desde_fh<getdate() and id_tipoProgramacion=6 and [id_reporteTecnico]=" & objReporte.a_int_id, "desde_fh", "top 1 id,desde_fh,duracion", f_str_empresaActual("ort_programacion"))
         If dtt_tabla.Rows.Count > 0 Then
             objProgramacion = New ort_programacion(CInt(dtt_tabla.Rows(0)("id")), f_int_usuarioActual)
             Dim str_Mensaje As String
