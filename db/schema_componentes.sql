@@ -1,7 +1,7 @@
--- Pop-ups and tab of parts 001, 005, 006, 008: warehouses and the stock of each catalogue in them
+-- Pop-ups and tab of the obtetor controls: warehouses and the stock of each catalogue in them
 -- (id_bodega 0: none), the temparios of a document, the traces of an equipment (hour-meter readings
 -- with their cycle and origin), its cycles, states and events. The columns they add to the tables
--- of the other parts and their views are at the top of seed_componentes.sql (those tables are made
+-- of the other areas and their views are at the top of seed_componentes.sql (those tables are made
 -- by schema files that run after this one).
 create table gen_bodega (id integer primary key, bodega varchar(100) collate nocase, fechaCreacion datetime, id_usuario_creo int, fechaModificacion datetime, id_usuario_modifico int, active bit default 1, id_empresa int);
 create table cat_catalogo_bodega (id integer primary key, id_catalogo int, id_bodega int, existencia float, disponible float, reservado float, enOrdenes float,

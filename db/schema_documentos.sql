@@ -1,6 +1,6 @@
--- Documents (part 007): the tables only the gasto and cotizacion pages read (grid columns, branches
+-- Documents (expense and quotation pages): the tables only the gasto and cotizacion pages read (grid columns, branches
 -- of contacts, document flow) and the client/provider kind of roles. The columns they add to tables
--- of the other parts, and the views of the two document types, are at the top of seed_documentos.sql
+-- of the other areas, and the views of the two document types, are at the top of seed_documentos.sql
 -- (schema files run in name order, all before the seeds).
 
 alter table seg_rol add column esCliente bit default 0;

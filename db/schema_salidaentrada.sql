@@ -1,4 +1,4 @@
--- Outgoing (type 6) and incoming (type 5) documents (parts 002, 011): subtypes with their prefix,
+-- Outgoing (type 6) and incoming (type 5) documents (the two C# forms): subtypes with their prefix,
 -- priorities with the hours to the due date, the priorities of each subtype, the subtypes each role
 -- may use, currencies, state reasons and branches. The columns the two forms add to doc_documento
 -- and the views over it are at the top of seed_salidaentrada.sql (after seed_documentos.sql).

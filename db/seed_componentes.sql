@@ -1,5 +1,5 @@
--- Pop-ups and tab of parts 001, 005, 006, 008. First the columns they add to the tables of the
--- other parts and the views they read.
+-- Pop-ups and tab of the obtetor controls. First the columns they add to the tables of the
+-- other areas and the views they read.
 alter table cat_tipoCatalogo add column afectaInventario bit default 0;
 alter table doc_documento add column fecha_fh datetime;
 alter table equ_equipo add column equipo_serial varchar(200) collate nocase;

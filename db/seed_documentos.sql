@@ -1,4 +1,4 @@
--- Documents (part 007). First the columns the document pages add to the tables of the other parts
+-- Documents (expense and quotation pages). First the columns they add to the tables of the other areas
 -- and the views they read: gasto (type 5) and cotizacion (type 2) documents are doc_documento rows
 -- with their type in id_tipoDocumento.
 alter table seg_cargo add column esAdministrativo bit default 0;

@@ -1,4 +1,4 @@
--- Outgoing (type 6) and incoming (type 5) documents (parts 002, 011). First the columns the two
+-- Outgoing (type 6) and incoming (type 5) documents (the two C# forms). First the columns the two
 -- forms add to doc_documento and the views of the two types, then the rows.
 alter table doc_documento add column documento_salida varchar(200) collate nocase;
 alter table doc_documento add column documento_entrada varchar(200) collate nocase;

@@ -1,4 +1,4 @@
-''' <summary>The audit page forms/general/auditoria.aspx: audit trail search, restore, sessions (part 010).</summary>
+''' <summary>The audit page forms/general/auditoria.aspx: audit trail search, restore, sessions.</summary>
 <Collection("sitio")>
 Public Class Auditoria
 

@@ -1,4 +1,4 @@
-''' <summary>The help index ayuda/indice/ayuda.aspx: tree, deep links, search, new questions, tabs (part 010).</summary>
+''' <summary>The help index ayuda/indice/ayuda.aspx: tree, deep links, search, new questions, tabs.</summary>
 <Collection("sitio")>
 Public Class Ayuda
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The pop-ups and tab of parts 001, 005, 006, 008: inventory calculation and temparios from the
+''' The pop-ups and tab of the obtetor controls: inventory calculation and temparios from the
 ''' quotation page's toolbar; component mounting, the two equipment merges and the hour-meter
 ''' history through forms/general/componente.aspx.
 ''' </summary>

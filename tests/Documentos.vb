@@ -1,4 +1,4 @@
-''' <summary>The document pages of part 007: forms/doc/doc_documento_gasto.aspx and doc_documento_cotizacion.aspx.</summary>
+''' <summary>The document pages forms/doc/doc_documento_gasto.aspx and doc_documento_cotizacion.aspx.</summary>
 <Collection("sitio")>
 Public Class Documentos
 

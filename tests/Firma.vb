@@ -1,4 +1,4 @@
-''' <summary>The signature page and the report page (parts 010 firma, 013 exportarReporte).</summary>
+''' <summary>The signature page (forms/general/firma.aspx) and the report page (forms/rep/exportarReporte.aspx).</summary>
 <Collection("sitio")>
 Public Class Firma
 

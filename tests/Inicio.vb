@@ -1,4 +1,4 @@
-''' <summary>The start: sign-in, the login images and the menu redirect (part 004).</summary>
+''' <summary>The start: sign-in, the login images and the menu redirect.</summary>
 <Collection("sitio")>
 Public Class Inicio
 

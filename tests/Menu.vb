@@ -1,4 +1,4 @@
-''' <summary>The masters' frame after sign-in: header, menu by role, the menu redirect and the recent entry (part 003).</summary>
+''' <summary>The masters' frame after sign-in: header, menu by role, the menu redirect and the recent entry.</summary>
 <Collection("sitio")>
 Public Class Menu
 

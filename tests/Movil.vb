@@ -1,4 +1,4 @@
-''' <summary>The mobile pages (part 012): the technician's open requests and a report's worked times.</summary>
+''' <summary>The mobile pages: the technician's open requests and a report's worked times.</summary>
 <Collection("sitio")>
 Public Class Movil
 

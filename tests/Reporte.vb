@@ -1,4 +1,4 @@
-''' <summary>The service report interfaces/servicio/reporte.aspx (part 009): a work order or a scheduled visit, its sections, save and sign.</summary>
+''' <summary>The service report interfaces/servicio/reporte.aspx: a work order or a scheduled visit, its sections, save and sign.</summary>
 <Collection("sitio")>
 Public Class Reporte
 

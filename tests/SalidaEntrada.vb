@@ -1,5 +1,5 @@
 ''' <summary>
-''' The outgoing (part 002, type 6) and incoming (part 011, type 5) document forms, through their host
+''' The outgoing (type 6) and incoming (type 5) document forms, through their host
 ''' forms/seg/documento.aspx?c=&lt;form&gt;&amp;e=&lt;state&gt;&amp;id=&lt;record&gt;.
 ''' </summary>
 <Collection("sitio")>
