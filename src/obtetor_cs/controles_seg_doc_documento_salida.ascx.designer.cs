@@ -2,7 +2,7 @@ namespace obtetor
 {
 	/// <summary>
 	/// The first designer piece of the outgoing document form (controles/seg/doc/documento_salida.ascx):
-	/// the controls its code uses before txt_total_bus (App_Web_15gsumxb.2.cs declares the rest), the
+	/// the controls its code uses before txt_total_bus (controles_seg_doc_documento_salida.ascx.controls.cs declares the rest), the
 	/// form's table and its message label for the save of formularioASCX.
 	/// </summary>
 	public partial class controles_seg_doc_documento_salida
