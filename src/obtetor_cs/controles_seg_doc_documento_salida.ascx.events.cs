@@ -11,21 +11,21 @@ namespace obtetor {
             // Registered on every request, including partial postbacks, so the Enter-key behaviour
             // is restored after each update panel refresh; the fixed key "JavaScript" means only
             // one such script is emitted per page for this control type.
-            System.Web.UI.ScriptManager.RegisterStartupScript(this.Page, this.GetType(), "JavaScript", ("javascript:restaurar_enter(" + ("\'" + (this.imbGuardar.ClientID + "\');"))), true);
+            System.Web.UI.ScriptManager.RegisterStartupScript(this.Page, this.GetType(), "JavaScript", "javascript:restaurar_enter('" + this.imbGuardar.ClientID + "');", true);
             // The copy date's inner "dv_fecha" element is hidden on every load by assigning a CSS
             // class on the client. The cast expects FindControl to return an HtmlGenericControl;
             // if fec_fecha_fhCopia has no such child this line throws before any other setup runs.
-            System.Web.UI.ScriptManager.RegisterStartupScript(this.Page, this.Page.GetType(), "noVisibleFechaCopia", ("document.getElementById(\'" 
-                            + (((System.Web.UI.HtmlControls.HtmlGenericControl)(this.fec_fecha_fhCopia.FindControl("dv_fecha"))).ClientID + "\').setAttribute(\'class\', \'fec_fecha_fhCopiaOcultar\');")), true);
+            System.Web.UI.ScriptManager.RegisterStartupScript(this.Page, this.Page.GetType(), "noVisibleFechaCopia", "document.getElementById('"
+                            + ((System.Web.UI.HtmlControls.HtmlGenericControl)this.fec_fecha_fhCopia.FindControl("dv_fecha")).ClientID + "').setAttribute('class', 'fec_fecha_fhCopiaOcultar');", true);
 
             // Script includes, the document strategy and control initialization run only on the
             // first load; postbacks rely on view state to keep labels, filters and attributes, so
             // moving these out of the guard would reset user edits.
-            if ((!this.IsPostBack)) {
+            if (!this.IsPostBack) {
                 // The application version is appended as a query string so browsers fetch the
                 // script again whenever the version changes instead of using a cached copy.
-                System.Web.UI.ScriptManager.RegisterClientScriptInclude(this.Page, typeof(System.Web.UI.Page), "Documentos", ("../../js/Documento/Documentos.js?" + samm_logica.Aplicacion.f_str_version()));
-                System.Web.UI.ScriptManager.RegisterClientScriptInclude(this.Page, typeof(System.Web.UI.Page), "Envio", ("../../js/Documento/EnvioCorreos.js?" + samm_logica.Aplicacion.f_str_version()));
+                System.Web.UI.ScriptManager.RegisterClientScriptInclude(this.Page, typeof(System.Web.UI.Page), "Documentos", "../../js/Documento/Documentos.js?" + samm_logica.Aplicacion.f_str_version());
+                System.Web.UI.ScriptManager.RegisterClientScriptInclude(this.Page, typeof(System.Web.UI.Page), "Envio", "../../js/Documento/EnvioCorreos.js?" + samm_logica.Aplicacion.f_str_version());
                 
                 // The document strategy is applied before s_inicializarControles, which reads
                 // a_enu_estadoFormulario and calls s_cambiarEstadoControles; swapping the two
@@ -41,20 +41,20 @@ namespace obtetor {
         protected void imbGuardar_Click(object sender, System.Web.UI.ImageClickEventArgs e) {
             // Creating and editing save the record, so they share the save path; searching only
             // refreshes the grid here and saves nothing in this handler.
-            if (((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.creando) 
-                        || (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar))) {
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.creando
+                        || this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.editar) {
                 this.s_guardarFormulario();
                 // An empty message label is the success signal: s_guardarFormulario is expected to
                 // leave a text there on failure, and then the parent grid and toolbar are left
                 // untouched.
-                if ((this.lbl_mensaje.Text == "")) {
+                if (this.lbl_mensaje.Text == "") {
                     // se actualiza la grilla de la interfaz desde la cual se abrió el documento salida
                     this.OnActualizaGrilla(new System.Web.UI.WebControls.CommandEventArgs("guardarRegistro", this.a_str_argumento));
-                    ((System.Web.UI.UpdatePanel)(this.Page.Master.FindControl("upp_barra"))).Update();
+                    ((System.Web.UI.UpdatePanel)this.Page.Master.FindControl("upp_barra")).Update();
                 }
             }
             else {
-                if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
+                if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar) {
                     // In search mode the grid is refreshed with the filter from f_str_obtenerFiltro
                     // (the search fields) rather than with a_str_argumento.
                     this.OnActualizaGrilla(new System.Web.UI.WebControls.CommandEventArgs("ActualizaGrilla", this.f_str_obtenerFiltro()));
@@ -101,43 +101,43 @@ namespace obtetor {
             // Only when the separator is a comma is the client keypress handler pulsaNumero added;
             // for a "." culture the filter extender alone restricts the input. The same pattern
             // repeats for descuento, iva, total, costo, rentabilidad and trm below.
-            if ((this.ftb_subtotal.ValidChars == ",")) {
+            if (this.ftb_subtotal.ValidChars == ",") {
                 this.txt_subtotal.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_descuento.Text = Resources.res_metadata.doc_documento_descuento;
             this.ftb_descuento.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_descuento.ValidChars == ",")) {
+            if (this.ftb_descuento.ValidChars == ",") {
                 this.txt_descuento.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_iva.Text = Resources.res_metadata.doc_documento_iva;
             this.ftb_iva.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_iva.ValidChars == ",")) {
+            if (this.ftb_iva.ValidChars == ",") {
                 this.txt_iva.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_total.Text = Resources.res_metadata.doc_documento_total;
             this.ftb_total.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_total.ValidChars == ",")) {
+            if (this.ftb_total.ValidChars == ",") {
                 this.txt_total.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_costo.Text = Resources.res_metadata.doc_documento_costo;
             this.ftb_costo.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_costo.ValidChars == ",")) {
+            if (this.ftb_costo.ValidChars == ",") {
                 this.txt_costo.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_rentabilidad.Text = Resources.res_metadata.doc_documento_rentabilidad;
             this.ftb_rentabilidad.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_rentabilidad.ValidChars == ",")) {
+            if (this.ftb_rentabilidad.ValidChars == ",") {
                 this.txt_rentabilidad.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
 
             this.lbl_trm.Text = Resources.res_metadata.doc_documento_trm;
             this.ftb_trm.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
-            if ((this.ftb_trm.ValidChars == ",")) {
+            if (this.ftb_trm.ValidChars == ",") {
                 this.txt_trm.Attributes["onkeypress"] = "javascript:pulsaNumero(event,this.id);";
             }
             
@@ -204,7 +204,7 @@ namespace obtetor {
             // In search mode the subtype no longer writes into the prefix box and the priority
             // neither fills the limit hour nor posts back, so choosing a search criterion does not
             // write into those boxes.
-            if ((this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar)) {
+            if (this.a_enu_estadoFormulario == samm_logica.enu_estadoFormulario.buscar) {
                 this.bus_subtipoDocumento.a_str_clientIDTxtPrefijo = "";
                 this.bus_prioridadDocumento.a_str_clientIDTxtHoraLimite = "";
                 this.bus_prioridadDocumento.a_bol_postBack = false;
