@@ -166,11 +166,11 @@ namespace obtetor {
             //@*Filtro por subtipo de documento salida para usuario logueado
             bool bol_usuarioHijo;
             
-            System.Data.DataTable dtt_estadoTipo;
+            System.Data.DataTable dtt_subtiposPerfil;
             // Counts the active subtype grants of the current role inside this document type, for
             // the current company. The role and company values are concatenated straight into the
             // filter text.
-            dtt_estadoTipo = capadatos.samm_datos.seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos(
+            dtt_subtiposPerfil = capadatos.samm_datos.seg_perfil_subtipoDocumento.f_dttseg_perfil_subtipoDocumentos(
                 "active = 1 and id_perfil = " + samm_web.web.f_str_rolActual() 
                 + " and  id_subtipoDocumento in "
                 + "(select id from doc_subtipoDocumento where id_tipoDocumento = " + 6 + ")"
@@ -179,7 +179,7 @@ namespace obtetor {
             // When the role has at least one active subtype of this type, the subtype lookup is
             // narrowed to those subtypes; when it has none, every subtype of the type is offered,
             // so an empty profile means no restriction rather than no choices.
-            if (dtt_estadoTipo.Rows.Count > 0)
+            if (dtt_subtiposPerfil.Rows.Count > 0)
             {
                 // This filter checks the role's active grants in seg_perfil_subtipodocumento but
                 // not the document type of the grant, which is covered by the id_tipoDocumento
