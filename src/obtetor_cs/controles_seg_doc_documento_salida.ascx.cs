@@ -49,7 +49,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "_blo";
 				bus_tercero_transportador.CssClass = "_blo";
 				bus_sucursal.CssClass = "_blo";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario_blo";
 				txt_documento_numero.CssClass = "txt_entero_blo";
 				txt_prefijo.CssClass = "txt_formulario_blo";
@@ -112,7 +112,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "_bus";
 				bus_tercero_transportador.CssClass = "_bus";
 				bus_sucursal.CssClass = "_bus";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario_bus";
 				txt_documento_numero.CssClass = "txt_entero_bus";
 				txt_prefijo.CssClass = "txt_formulario_bus";
@@ -213,7 +213,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "";
 				bus_tercero_transportador.CssClass = "";
 				bus_sucursal.CssClass = "";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario";
 				txt_documento_numero.CssClass = "txt_entero";
 				txt_prefijo.CssClass = "txt_formulario";
