@@ -181,12 +181,12 @@ namespace obtetor
 					// In edit mode the due date is recalculated from the selected priority when a
 					// priority was just chosen (a_bln_prioridadElegida); otherwise it keeps the stored
 					// one. The base date is the document's own date unless it holds
-					// the fixed binary sentinel or DateTime.MinValue, which s_limpiarControles
+					// 1900-01-01 or DateTime.MinValue, which s_limpiarControles
 					// sets; in those cases the configured date from web.f_dta_fechaConfigurada is
 					// used instead.
 					if (a_bln_prioridadElegida) fec_fechaLimite_fh.FechaSeleccionada = Documento.f_dat_fechaLimite(
 							 bus_prioridadDocumento.ValorSeleccionado
-							 , (fec_fecha_fh.FechaSeleccionada != DateTime.FromBinary(599266080000000000)
+							 , (fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1)
 								&& fec_fecha_fh.FechaSeleccionada != DateTime.MinValue) ? fec_fecha_fh.FechaSeleccionada : web.f_dta_fechaConfigurada()
 							 , new samm_datos.equ_equipo(-1));
 					// The copy keeps the date as it stood when the page was rendered. The onchange
