@@ -248,7 +248,7 @@ namespace obtetor
 				txt_documento_numero.CssClass = "lbl_docResaltado";
 				txt_prefijo.CssClass = "lbl_docResaltado";
 				lbl_separador.CssClass = "lbl_docResaltado";
-               
+
 				// A priority change posts back, so the edit branch above recalculates the due date
 				// on the server.
 				bus_prioridadDocumento.a_bol_postBack = true;//Para que Agregue la fecha limite
@@ -270,9 +270,9 @@ namespace obtetor
 					bus_prioridadDocumento.s_enlazar();
 				}
 			}
-                        // This runs after every branch, including modes that none of the branches
-                        // above handle.
-                        s_esconderCampoFechaCierre();
+			// This runs after every branch, including modes that none of the branches
+			// above handle.
+			s_esconderCampoFechaCierre();
 		}
 
 		public override void s_limpiarControles()
