@@ -138,7 +138,7 @@ namespace obtetor
                 this.bus_usuario_recibe.CssClass = "_blo";
                 this.bus_tercero_transportador.CssClass = "_blo";
                 this.bus_sucursal.CssClass = "_blo";
-                doc_documento dot = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+                doc_documento documento = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
                 this.txt_documento_codigo.CssClass = "txt_formulario_blo";
                 this.txt_documento_numero.CssClass = "txt_entero_blo";
                 this.txt_prefijo.CssClass = "txt_formulario_blo";
@@ -196,7 +196,7 @@ namespace obtetor
                 this.bus_usuario_recibe.CssClass = "_bus";
                 this.bus_tercero_transportador.CssClass = "_bus";
                 this.bus_sucursal.CssClass = "_bus";
-                doc_documento dot = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+                doc_documento documento = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
                 this.txt_documento_codigo.CssClass = "txt_formulario_bus";
                 this.txt_documento_numero.CssClass = "txt_entero_bus";
                 this.txt_prefijo.CssClass = "txt_formulario_bus";
@@ -277,7 +277,7 @@ namespace obtetor
                 this.bus_usuario_recibe.CssClass = "";
                 this.bus_tercero_transportador.CssClass = "";
                 this.bus_sucursal.CssClass = "";
-                doc_documento dot = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+                doc_documento documento = new doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
                 this.txt_documento_codigo.CssClass = "txt_formulario";
                 this.txt_documento_numero.CssClass = "txt_entero";
                 this.txt_prefijo.CssClass = "txt_formulario";
@@ -331,11 +331,11 @@ namespace obtetor
                 // priority picker is left unbound here.
                 if (this.bus_subtipoDocumento.ValorSeleccionado > 0)
                 {
-                    DataTable pribl = doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos(
+                    DataTable dttPrioridadSubtipo = doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos(
                         "id_subtipoDocumento = " + Convert.ToString(this.bus_subtipoDocumento.ValorSeleccionado), "", "", samm_web.web.f_str_empresaActual());
-                    if (pribl.Rows.Count > 0)
+                    if (dttPrioridadSubtipo.Rows.Count > 0)
                     {
-                        this.bus_prioridadDocumento.a_str_filtroTemporal = " id in (" + samm_logica.Miscelanea.f_str_campoToComas(pribl, "id_prioridadDocumento", ",") + " )";
+                        this.bus_prioridadDocumento.a_str_filtroTemporal = " id in (" + samm_logica.Miscelanea.f_str_campoToComas(dttPrioridadSubtipo, "id_prioridadDocumento", ",") + " )";
                     }
                     this.bus_prioridadDocumento.s_enlazar();
                 }
