@@ -116,8 +116,8 @@ namespace obtetor
 
         }
         /// <summary>
-        /// Switches every field's style and editability by form state: SELECCIONO shows a read-only
-        /// record, BUSCAR clears and opens the fields as search criteria, and NUEVO or EDITAR
+        /// Switches every field's style and editability by form state: seleccionado shows a read-only
+        /// record, buscar clears and opens the fields as search criteria, and creando or editar
         /// enables editing. The closing-date field is then hidden or shown in every state.
         /// </summary>
         protected override void s_cambiarEstadoControles()
