@@ -514,7 +514,6 @@ namespace obtetor {
         /// <summary>
         /// bus_motivoestado control.
         /// </summary>
- 
         protected virtual global::samm_controles.controles_busquedaAvanzada bus_motivoestado {
             get {
                 return this._bus_motivoestado;
@@ -527,7 +526,6 @@ namespace obtetor {
         /// <summary>
         /// vlsFormulario control.
         /// </summary>
-    
         protected virtual global::System.Web.UI.WebControls.ValidationSummary vlsFormulario {
             get {
                 return this._vlsFormulario;
@@ -552,7 +550,6 @@ namespace obtetor {
         /// <summary>
         /// imbGuardar control.
         /// </summary>
-     
         protected virtual global::controles.BotonImagen imbGuardar {
             get {
                 return this._imbGuardar;
@@ -576,7 +573,7 @@ namespace obtetor {
         /// <summary>
         /// pan_formulario control.
         /// </summary>
-         protected virtual global::System.Web.UI.WebControls.Panel pan_formulario {
+        protected virtual global::System.Web.UI.WebControls.Panel pan_formulario {
             get {
                 return this._pan_formulario;
             }
@@ -588,7 +585,6 @@ namespace obtetor {
         /// <summary>
         /// hddEstadoFormulario control.
         /// </summary>
- 
         protected virtual global::System.Web.UI.WebControls.HiddenField hddEstadoFormulario {
             get {
                 return this._hddEstadoFormulario;
@@ -601,7 +597,6 @@ namespace obtetor {
         /// <summary>
         /// Bocadillo control.
         /// </summary>
-
         protected virtual global::controles_general_bocadillo Bocadillo {
             get {
                 return this._Bocadillo;
@@ -623,7 +618,6 @@ namespace obtetor {
         /// <summary>
         /// ApplicationInstance property.
         /// </summary>
-
         protected global::System.Web.HttpApplication ApplicationInstance {
             get {
                 return this.Context.ApplicationInstance;
