@@ -1,8 +1,8 @@
 namespace obtetor
 {
 	/// <summary>
-	/// The pieces of the incoming document form (controles/seg/doc/documento_entrada.ascx) that part 011
-	/// lacks, after the outgoing form's: its controls, first load, save and field-help handlers.
+	/// The pieces of the incoming document form (controles/seg/doc/documento_entrada.ascx) beside its
+	/// code-behind, after the outgoing form's: its controls, first load, save and field-help handlers.
 	/// </summary>
 	public partial class controles_seg_doc_documento_entrada
 	{
