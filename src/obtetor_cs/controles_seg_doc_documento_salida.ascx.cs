@@ -49,7 +49,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "_blo";
 				bus_tercero_transportador.CssClass = "_blo";
 				bus_sucursal.CssClass = "_blo";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario_blo";
 				txt_documento_numero.CssClass = "txt_entero_blo";
 				txt_prefijo.CssClass = "txt_formulario_blo";
@@ -112,7 +112,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "_bus";
 				bus_tercero_transportador.CssClass = "_bus";
 				bus_sucursal.CssClass = "_bus";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario_bus";
 				txt_documento_numero.CssClass = "txt_entero_bus";
 				txt_prefijo.CssClass = "txt_formulario_bus";
@@ -181,12 +181,12 @@ namespace obtetor
 					// In edit mode the due date is recalculated from the selected priority when a
 					// priority was just chosen (a_bln_prioridadElegida); otherwise it keeps the stored
 					// one. The base date is the document's own date unless it holds
-					// the fixed binary sentinel or DateTime.MinValue, which s_limpiarControles
+					// 1900-01-01 or DateTime.MinValue, which s_limpiarControles
 					// sets; in those cases the configured date from web.f_dta_fechaConfigurada is
 					// used instead.
 					if (a_bln_prioridadElegida) fec_fechaLimite_fh.FechaSeleccionada = Documento.f_dat_fechaLimite(
 							 bus_prioridadDocumento.ValorSeleccionado
-							 , (fec_fecha_fh.FechaSeleccionada != DateTime.FromBinary(599266080000000000)
+							 , (fec_fecha_fh.FechaSeleccionada != new DateTime(1900, 1, 1)
 								&& fec_fecha_fh.FechaSeleccionada != DateTime.MinValue) ? fec_fecha_fh.FechaSeleccionada : web.f_dta_fechaConfigurada()
 							 , new samm_datos.equ_equipo(-1));
 					// The copy keeps the date as it stood when the page was rendered. The onchange
@@ -213,7 +213,7 @@ namespace obtetor
 				bus_usuario_recibe.CssClass = "";
 				bus_tercero_transportador.CssClass = "";
 				bus_sucursal.CssClass = "";
-								var doc_documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
+				var documento = new samm_datos.doc_documento(this.a_int_idRegistroSeleccionado, web.f_int_usuarioActual());
 				txt_documento_codigo.CssClass = "txt_formulario";
 				txt_documento_numero.CssClass = "txt_entero";
 				txt_prefijo.CssClass = "txt_formulario";
@@ -248,7 +248,7 @@ namespace obtetor
 				txt_documento_numero.CssClass = "lbl_docResaltado";
 				txt_prefijo.CssClass = "lbl_docResaltado";
 				lbl_separador.CssClass = "lbl_docResaltado";
-               
+
 				// A priority change posts back, so the edit branch above recalculates the due date
 				// on the server.
 				bus_prioridadDocumento.a_bol_postBack = true;//Para que Agregue la fecha limite
@@ -270,9 +270,9 @@ namespace obtetor
 					bus_prioridadDocumento.s_enlazar();
 				}
 			}
-                        // This runs after every branch, including modes that none of the branches
-                        // above handle.
-                        s_esconderCampoFechaCierre();
+			// This runs after every branch, including modes that none of the branches
+			// above handle.
+			s_esconderCampoFechaCierre();
 		}
 
 		public override void s_limpiarControles()
