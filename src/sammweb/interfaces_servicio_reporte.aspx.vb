@@ -1,10 +1,7 @@
 Option Explicit On
 Imports samm_logica
-Imports samm_web.ConversorTexto
-Imports samm_web.comunes
 Imports capaDatos.ConexionBD
 Imports System.Web.UI.WebControls
-Imports samm_web.TextManager
 Imports System.Web.UI
 Imports capadatos
 Imports capadatos.samm_datos
