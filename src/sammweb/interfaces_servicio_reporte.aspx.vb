@@ -203,8 +203,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_verResultados")
         End Get
-        Set(ByVal p_dtt_valores As Boolean)
-            ViewState("a_bol_verResultados") = p_dtt_valores
+        Set(ByVal p_bol_valor As Boolean)
+            ViewState("a_bol_verResultados") = p_bol_valor
         End Set
     End Property
     ''' <summary>
@@ -214,8 +214,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_creaEvaluacion")
         End Get
-        Set(ByVal p_dtt_valores As Boolean)
-            ViewState("a_bol_creaEvaluacion") = p_dtt_valores
+        Set(ByVal p_bol_valor As Boolean)
+            ViewState("a_bol_creaEvaluacion") = p_bol_valor
         End Set
     End Property
     ''' <summary>
@@ -226,8 +226,8 @@ Partial Public Class interfaces_servicio_reporte
             ' An unset key converts to 0.
             Return ViewState("a_int_cantidadReg")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("a_int_cantidadReg") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("a_int_cantidadReg") = p_int_valor
         End Set
     End Property
 
@@ -235,8 +235,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_int_id_reporte")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("a_int_id_reporte") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("a_int_id_reporte") = p_int_valor
         End Set
     End Property
     ''' <summary>
@@ -281,8 +281,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_noexisteChequeo")
         End Get
-        Set(ByVal p_bol_puedeeditar As Boolean)
-            ViewState("a_bol_noexisteChequeo") = p_bol_puedeeditar
+        Set(ByVal p_bol_noexisteChequeo As Boolean)
+            ViewState("a_bol_noexisteChequeo") = p_bol_noexisteChequeo
         End Set
     End Property
     ''' <summary>
@@ -311,16 +311,16 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_str_valores")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("a_str_valores") = p_dtt_valores
+        Set(ByVal p_str_valores As String)
+            ViewState("a_str_valores") = p_str_valores
         End Set
     End Property
     Private Property a_str_valoresIngre() As String
         Get
             Return ViewState("a_str_valoresIngre")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("a_str_valoresIngre") = p_dtt_valores
+        Set(ByVal p_str_valores As String)
+            ViewState("a_str_valoresIngre") = p_str_valores
         End Set
     End Property
 
@@ -353,8 +353,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("cbl_checkTemp")
         End Get
-        Set(ByVal p_strequipo As CheckBoxList)
-            ViewState("cbl_checkTemp") = p_strequipo
+        Set(ByVal p_cbl_valor As CheckBoxList)
+            ViewState("cbl_checkTemp") = p_cbl_valor
         End Set
     End Property
     ''' <summary>
@@ -364,24 +364,24 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("cbl_checkTempAll")
         End Get
-        Set(ByVal p_strequipo As CheckBoxList)
-            ViewState("cbl_checkTempAll") = p_strequipo
+        Set(ByVal p_cbl_valor As CheckBoxList)
+            ViewState("cbl_checkTempAll") = p_cbl_valor
         End Set
     End Property
     Private Property str_selectedAllItem() As String
         Get
             Return ViewState("str_selectedAllItem")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("str_selectedAllItem") = p_dtt_valores
+        Set(ByVal p_str_valor As String)
+            ViewState("str_selectedAllItem") = p_str_valor
         End Set
     End Property
     Private Property str_selectedItem() As String
         Get
             Return ViewState("str_selectedItem")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("str_selectedItem") = p_dtt_valores
+        Set(ByVal p_str_valor As String)
+            ViewState("str_selectedItem") = p_str_valor
         End Set
     End Property
 
@@ -399,8 +399,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("m_int_controlTiempo")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("m_int_controlTiempo") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("m_int_controlTiempo") = p_int_valor
         End Set
     End Property
 
@@ -409,8 +409,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("t_int_componente")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("t_int_componente") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("t_int_componente") = p_int_valor
         End Set
     End Property
 
