@@ -931,7 +931,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_str_validacion As String
 
         v_str_validacion = ""
-        Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+        Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
         Dim v_arr_ots As New ArrayList
 
@@ -941,7 +941,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_obj_listaTecnicos As New ArrayList
         ' String.Contains matches the character 2 anywhere in the setting. It does not look for a
         ' whole comma-separated entry.
-        If v_int_modosCreacion.Contains(2) Then
+        If v_str_modosCreacion.Contains(2) Then
             For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                 ' The first pipe-separated part of the technician id is the value sent as the
                 ' technician.
@@ -955,7 +955,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_obj_actividades As New ArrayList
 
         ' After Split the match is against whole entries, so "14" does not count as mode 4 here.
-        If v_int_modosCreacion.Split(",").Contains(4) Then
+        If v_str_modosCreacion.Split(",").Contains(4) Then
             If Not Me.a_dtt_actividades Is Nothing Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
@@ -1046,14 +1046,14 @@ Partial Public Class interfaces_servicio_reporte
         End If
 
 
-        Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+        Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
         Dim v_arr_ots As New ArrayList
 
         v_arr_ots.Add(CInt(Request.QueryString("idot")))
 
         Dim v_obj_listaTecnicos As New ArrayList
-        If v_int_modosCreacion.Contains(2) Then
+        If v_str_modosCreacion.Contains(2) Then
             For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                 v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
             Next
@@ -1063,7 +1063,7 @@ Partial Public Class interfaces_servicio_reporte
 
         Dim v_obj_actividades As New ArrayList
 
-        If v_int_modosCreacion.Split(",").Contains(4) Then
+        If v_str_modosCreacion.Split(",").Contains(4) Then
             If Not Me.a_dtt_actividades Is Nothing Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
@@ -1229,12 +1229,12 @@ Partial Public Class interfaces_servicio_reporte
                     samm_logica.Equipo.f_str_actualizarHorometro(Me.a_equ_equipo.a_int_id, 0, CDbl(Me.txt_horometro.Text), CDate(Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text), f_int_usuarioActual, samm_logica.enu_tipoTraza.ort, "", CInt(Request.QueryString("idot")), 0, Me.a_equ_equipo.a_int_id_estadoEquipo)
                 End If
             End If
-            Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+            Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
             v_arr_ots.Add(CInt(Request.QueryString("idot")))
 
             Dim v_obj_listaTecnicos As New ArrayList
-            If v_int_modosCreacion.Contains(2) Then
+            If v_str_modosCreacion.Contains(2) Then
                 For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                     v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
                 Next
@@ -1244,7 +1244,7 @@ Partial Public Class interfaces_servicio_reporte
 
             Dim v_obj_actividades As New ArrayList
 
-            If v_int_modosCreacion.Contains(4) Then
+            If v_str_modosCreacion.Contains(4) Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
                 Next
@@ -1304,12 +1304,12 @@ Partial Public Class interfaces_servicio_reporte
                     samm_logica.Equipo.f_str_actualizarHorometro(Me.a_equ_equipo.a_int_id, 0, CDbl(Me.txt_horometro.Text), CDate(Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text), f_int_usuarioActual, samm_logica.enu_tipoTraza.ort, "", 0, 0, Me.a_equ_equipo.a_int_id_estadoEquipo)
                 End If
             End If
-            Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+            Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
             v_arr_ots.Add(0)
 
             Dim v_obj_listaTecnicos As New ArrayList
-            If v_int_modosCreacion.Contains(2) Then
+            If v_str_modosCreacion.Contains(2) Then
                 For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                     v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
                 Next
@@ -1319,7 +1319,7 @@ Partial Public Class interfaces_servicio_reporte
 
             Dim v_obj_actividades As New ArrayList
 
-            If v_int_modosCreacion.Contains(4) Then
+            If v_str_modosCreacion.Contains(4) Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
                 Next
