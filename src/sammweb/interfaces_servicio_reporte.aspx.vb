@@ -1118,16 +1118,16 @@ Partial Public Class interfaces_servicio_reporte
     ''' Returns hours between two date-time strings, never below 0. When no start is given the time
     ''' message is shown and 0 is returned.
     ''' </summary>
-    Private Function f_dbl_duracionactividadesDigitada(ByVal h_inicioActividad As String, ByVal h_finActividad As String) As Double
+    Private Function f_dbl_duracionactividadesDigitada(ByVal p_str_inicioActividad As String, ByVal p_str_finActividad As String) As Double
 
         Dim v_dbl_duracion As Double = 0
-        If h_inicioActividad <> "" Or h_inicioActividad <> "" Then
+        If p_str_inicioActividad <> "" Or p_str_inicioActividad <> "" Then
 
             ' The implicit string-to-DateTime conversion uses the current culture and throws on
             ' text it cannot read.
-            Dim v_dtt_inicio As DateTime = h_inicioActividad
-            Dim v_dtt_fin As DateTime = h_finActividad
-            Dim v_spn_duracion As TimeSpan = v_dtt_fin - v_dtt_inicio
+            Dim v_dat_inicio As DateTime = p_str_inicioActividad
+            Dim v_dat_fin As DateTime = p_str_finActividad
+            Dim v_spn_duracion As TimeSpan = v_dat_fin - v_dat_inicio
             ' TotalHours keeps fractions. Example: 90 minutes gives 1.5.
             v_dbl_duracion = v_spn_duracion.TotalHours
 
@@ -1156,11 +1156,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_dbl_duracion As Double = 0
         If Me.txt_fin.Text <> "" Or Me.txt_inicio.Text <> "" Then
 
-            Dim v_dtt_inicio As DateTime = Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text
+            Dim v_dat_inicio As DateTime = Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text
             ' Only the text before the first space of txt_fin is kept as the date, and txt_horaFin
             ' supplies the time. Example: start 08:00 and end 10:30 on the same date give 2.5.
-            Dim v_dtt_fin As DateTime = Me.txt_fin.Text.Split(" ")(0) & " " & Me.txt_horaFin.Text
-            Dim v_spn_duracion As TimeSpan = v_dtt_fin - v_dtt_inicio
+            Dim v_dat_fin As DateTime = Me.txt_fin.Text.Split(" ")(0) & " " & Me.txt_horaFin.Text
+            Dim v_spn_duracion As TimeSpan = v_dat_fin - v_dat_inicio
             ' A finish earlier than the start gives a negative number here. Only
             ' f_dbl_duracionactividadesDigitada raises negatives to 0.
             v_dbl_duracion = v_spn_duracion.TotalHours
