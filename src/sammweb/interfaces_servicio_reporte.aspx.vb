@@ -1211,7 +1211,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' Returns the work order id at index 0. The new report id is added at index 1 only when
     ''' creation succeeded, so callers can tell success by the count.
     ''' </summary>
-    Private Function s_crearreporte_firma() As ArrayList
+    Private Function f_arr_crearreporte_firma() As ArrayList
 
         Dim v_str_validacion As String = f_str_validaciones()
         Dim v_int_idReporTecnico As Integer = 0
@@ -1284,10 +1284,10 @@ Partial Public Class interfaces_servicio_reporte
     End Function
 
     ''' <summary>
-    ''' Same flow as s_crearreporte_firma, but the report is not tied to a work order. The order id,
+    ''' Same flow as f_arr_crearreporte_firma, but the report is not tied to a work order. The order id,
     ''' the hour-meter trace order and the document id are all 0.
     ''' </summary>
-    Private Function s_crearreporte_firmaDedesProgramacion() As ArrayList
+    Private Function f_arr_crearreporte_firmaDesdeProgramacion() As ArrayList
 
         Dim v_str_validacion As String = f_str_validaciones()
 
@@ -1824,14 +1824,14 @@ Partial Public Class interfaces_servicio_reporte
     ''' s_verificarReporte, and it does so between validation and time adjustment. Each step's error
     ''' text stops the flow and is shown in msg_Error.
     ''' </summary>
-    Protected Sub lnl_firmar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnk_firmar.Click
+    Protected Sub lnk_firmar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnk_firmar.Click
         If Request.QueryString("idot") <> Nothing Then
             Dim str_respuesta As String = f_str_validaciones()
             If str_respuesta = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
-                    Dim array_respuesta As ArrayList = s_crearreporte_firma()
+                    Dim array_respuesta As ArrayList = f_arr_crearreporte_firma()
 
                     ' An empty result means no report was created. In that case neither signing
                     ' route runs and no message is shown. Index 1 holds the report id used by both
@@ -1868,7 +1868,7 @@ Partial Public Class interfaces_servicio_reporte
             If str_respuesta = "" AndAlso Page.IsValid Then
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
-                    Dim array_respuesta As ArrayList = s_crearreporte_firmaDedesProgramacion()
+                    Dim array_respuesta As ArrayList = f_arr_crearreporte_firmaDesdeProgramacion()
                     If array_respuesta.Count <> 0 Then
                         'Obtiene el id del reporte tipo xtrp
                         Dim idReporte As Integer = RFI.f_int_idReporteXRDL("formatos/reporteTecnico", f_str_empresaActual("rep_reporte"))
@@ -2550,7 +2550,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' p_idReporte. Insert messages are concatenated, and an empty string means no message was
     ''' returned.
     ''' </summary>
-    Public Function s_agregarSugeridos(ByVal p_idReporte As Integer) As String
+    Public Function f_str_agregarSugeridos(ByVal p_idReporte As Integer) As String
         Dim a_str_resultado As String = ""
         If grd_catalogosSug.Rows.Count > 0 Then
             Dim a_doc_documento As New samm_datos.doc_pendienteDocumento(f_int_usuarioActual())
@@ -2937,7 +2937,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' [DataTable.Select]          Selecciona el registro de la programación asignada 
     ''' [f_dttort_programaciones]   Obtener los registro la programaciones ejecutadas
     ''' </remarks>
-    Private Sub f_dtt_obtenerProgramadas(Optional ByVal a_bol_checks As Boolean = False)
+    Private Sub s_obtenerProgramadas(Optional ByVal a_bol_checks As Boolean = False)
         Dim dt_datos As DataTable = Nothing
         Dim l_int_prog As Integer = 0
         ' A missing or non-numeric Prog leaves 0.
@@ -3299,7 +3299,7 @@ Partial Public Class interfaces_servicio_reporte
     Private Function f_str_guardarSecciones(ByVal p_int_idReporteTecnico As Integer, ByVal p_int_idOt As Integer) As String
         Dim l_str_mensajes As String = ""
         If div_chequeo.Visible AndAlso p_int_idOt > 0 Then l_str_mensajes &= f_str_registrarchequeo(p_int_idReporteTecnico, p_int_idOt)
-        If div_sugeridos.Visible AndAlso a_dtt_catalogoSug IsNot Nothing Then l_str_mensajes &= s_agregarSugeridos(p_int_idReporteTecnico)
+        If div_sugeridos.Visible AndAlso a_dtt_catalogoSug IsNot Nothing Then l_str_mensajes &= f_str_agregarSugeridos(p_int_idReporteTecnico)
         If div_gastos.Visible AndAlso a_dtt_gastos IsNot Nothing Then
             For Each l_grd_fila As GridViewRow In grd_gastos.Rows
                 Dim l_obj_gasto As New ort_reporteTecnico_gasto(f_int_usuarioActual())
