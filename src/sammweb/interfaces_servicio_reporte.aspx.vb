@@ -1728,8 +1728,8 @@ Partial Public Class interfaces_servicio_reporte
             With l_doc_documentoComentario_compromiso
                 .a_str_documentoComentario = f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_compromisos")
                 .a_int_id_documento = p_int_idOT
-                .a_dat_fechaRecordar_fh = CType(DateTime.Now, Date)
-                .a_dat_fechaOriginal = CType(DateTime.Now, Date)
+                .a_dat_fechaRecordar_fh = DateTime.Now
+                .a_dat_fechaOriginal = DateTime.Now
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_compromisos.Text
@@ -1743,8 +1743,8 @@ Partial Public Class interfaces_servicio_reporte
             With l_doc_documentoComentario_recomendacion
                 .a_str_documentoComentario = f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_recomendaciones")
                 .a_int_id_documento = p_int_idOT
-                .a_dat_fechaRecordar_fh = CType(DateTime.Now, Date)
-                .a_dat_fechaOriginal = CType(DateTime.Now, Date)
+                .a_dat_fechaRecordar_fh = DateTime.Now
+                .a_dat_fechaOriginal = DateTime.Now
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_recomendaciones.Text
@@ -1948,7 +1948,7 @@ Partial Public Class interfaces_servicio_reporte
             ' only when a row was really added.
             If drw_seleccion.Length = 0 Then
                 a_dtt_actividades.Rows.Add(a_dtt_actividades.NewRow)
-                a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("actividad") = array_hActividad(2).ToString
+                a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("actividad") = array_hActividad(2)
                 a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("id") = array_hActividad(0)
                 ' New activities start with a duration of 1 and a start of 1/1/1900 until
                 ' s_ajustarTiempos sets their times.
@@ -1987,7 +1987,7 @@ Partial Public Class interfaces_servicio_reporte
                     ' The stored name is the tipoDocumento enum member in upper case. A value with
                     ' no matching member gives its number as text.
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("nombreDocumento") = CType(CInt(drp_documento.SelectedValue), samm_logica.enu_tipoDocumento).ToString.ToUpper
-                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hActividad(2).ToString
+                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hActividad(2)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("id") = array_hActividad(0)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("cantidad") = 1
                 End If
@@ -2123,7 +2123,7 @@ Partial Public Class interfaces_servicio_reporte
             Dim equ_equipoR As New equ_equipo(doc_ot.a_int_id_equipo, f_int_usuarioActual)
             ' The equipment is kept in a_equ_equipo for later use during the same request.
             a_equ_equipo = equ_equipoR
-            Dim horometroAc As Double = equ_equipoR.a_dbl_horometroActual.ToString
+            Dim horometroAc As Double = equ_equipoR.a_dbl_horometroActual
             Dim fechaHoro As String = equ_equipoR.a_dat_ultimaLectura_fh.ToString
             ' The placeholder shows the last meter reading and its date as a hint. It does not
             ' fill a value.
@@ -3022,10 +3022,10 @@ Partial Public Class interfaces_servicio_reporte
         ' The checkbox must sit directly in a grid cell, with the chain CheckBox, cell,
         ' GridViewRow. Wrapping it in another container breaks this cast.
         Dim grdr_registro As GridViewRow = CType(CType(sender, CheckBox).Parent.Parent, GridViewRow)
-        cbl_falla_causa = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_causa"), Global.System.Web.UI.WebControls.CheckBoxList), Global.System.Web.UI.WebControls.CheckBoxList)
-        cbl_falla_efecto = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_efecto"), Global.System.Web.UI.WebControls.CheckBoxList), Global.System.Web.UI.WebControls.CheckBoxList)
-        lbl_falla_causa = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_causas"), Global.System.Web.UI.WebControls.Label), Global.System.Web.UI.WebControls.Label)
-        lbl_falla_efecto = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_efectos"), Global.System.Web.UI.WebControls.Label), Global.System.Web.UI.WebControls.Label)
+        cbl_falla_causa = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_causa"), Global.System.Web.UI.WebControls.CheckBoxList)
+        cbl_falla_efecto = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_efecto"), Global.System.Web.UI.WebControls.CheckBoxList)
+        lbl_falla_causa = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_causas"), Global.System.Web.UI.WebControls.Label)
+        lbl_falla_efecto = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_efectos"), Global.System.Web.UI.WebControls.Label)
 
         If chb.Checked Then
             Dim l_dtt_analisisFallas As DataTable
@@ -3336,7 +3336,7 @@ Partial Public Class interfaces_servicio_reporte
             Next
         End If
         For Each l_rpt As Repeater In {rpt_variables, rpt_componentes}
-            If Not l_rpt.Visible OrElse Not CType(l_rpt.Parent, Control).Visible Then Continue For
+            If Not l_rpt.Visible OrElse Not l_rpt.Parent.Visible Then Continue For
             For Each l_rpi As RepeaterItem In l_rpt.Items
                 Dim l_str_valor As String = CType(l_rpi.FindControl("txt_valor"), TextBox).Text
                 If l_str_valor = "" Then Continue For
