@@ -2293,7 +2293,7 @@ Partial Public Class interfaces_servicio_reporte
         End If
         For Each it_item As ListItem In cbl_actividades.Items
             If it_item.Selected Then
-                cbl_selecTodo.Checked = 1
+                cbl_selecTodo.Checked = True
                 ' Values are appended only when str_selectedItem already exists. If it is Nothing,
                 ' it stays Nothing.
                 If Not str_selectedItem Is Nothing Then
@@ -2320,7 +2320,7 @@ Partial Public Class interfaces_servicio_reporte
                 End If
             Else
                 Dim dr_drow() As Data.DataRow = a_dtt_actividades.Select("id='" & it_item.Value & "'")
-                cbl_selecTodo.Checked = 0
+                cbl_selecTodo.Checked = False
                 If dr_drow.Length > 0 Then
                     a_dtt_actividades.Rows.Remove(a_dtt_actividades.Select("id='" & it_item.Value & "'")(0))
                     s_ajustarTiempos("actualizar")
@@ -2336,9 +2336,9 @@ Partial Public Class interfaces_servicio_reporte
         ' unchecked.
         For Each it_item As ListItem In cbl_actividades.Items
             If it_item.Selected Then
-                cbl_selecTodo.Checked = 1
+                cbl_selecTodo.Checked = True
             Else
-                cbl_selecTodo.Checked = 0
+                cbl_selecTodo.Checked = False
                 Exit For
             End If
         Next
@@ -2356,7 +2356,7 @@ Partial Public Class interfaces_servicio_reporte
 
         If cbl_selecTodo.Checked Then
             For Each it_item As ListItem In cbl_actividades.Items
-                it_item.Selected = 1
+                it_item.Selected = True
                 If Not str_selectedItem Is Nothing Then
                     If Not str_selectedItem.Contains(it_item.Value) Then
                         str_selectedItem &= it_item.Value & "||"
@@ -2383,7 +2383,7 @@ Partial Public Class interfaces_servicio_reporte
             End If
         Else
             For Each it_item As ListItem In cbl_actividades.Items
-                it_item.Selected = 0
+                it_item.Selected = False
                 Dim dr_drow() As Data.DataRow = a_dtt_actividades.Select("id='" & it_item.Value & "'")
                 If dr_drow.Length > 0 Then
                     a_dtt_actividades.Rows.Remove(a_dtt_actividades.Select("id='" & it_item.Value & "'")(0))
@@ -2452,7 +2452,7 @@ Partial Public Class interfaces_servicio_reporte
                     For Each it_items As ListItem In cbl_actividades.Items
                         ' Compares the row id with the item value through late binding.
                         If dr_dataRow("id") = it_items.Value Then
-                            it_items.Selected = 1
+                            it_items.Selected = True
                         End If
                     Next
                 Next
@@ -2462,7 +2462,7 @@ Partial Public Class interfaces_servicio_reporte
                 For Each dr_dataRow As Data.DataRow In a_dtt_actividades.Rows
                     For Each it_items As ListItem In cbl_actividadesTodas.Items
                         If dr_dataRow("id") = it_items.Value Then
-                            it_items.Selected = 1
+                            it_items.Selected = True
                         End If
                     Next
                 Next
@@ -2611,7 +2611,7 @@ Partial Public Class interfaces_servicio_reporte
 
         '1. CARGAMOS DATOS DE LAS ACTIVIDADES
         Dim a_stt_subtipos As String
-        a_stt_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & 3, "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
+        a_stt_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & CInt(enu_tipoCatalogo.actividades), "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
 
         '2. CARGAMOS DATOS DEL ITEMS
         'Uso una tabla temporal por tema de performance. La idea es no consultar tantas veces la base de datos por información que vamos a necesitar.
