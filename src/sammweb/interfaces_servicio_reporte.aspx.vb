@@ -674,21 +674,20 @@ Partial Public Class interfaces_servicio_reporte
         ' extension. For /sitio/interfaces_servicio_reporte.aspx the key is
         ' tecnicosReporteActvidad_interfaces_servicio_reporte, the key chb_grupo_CheckedChanged saves.
         str_urlPath = HttpContext.Current.Request.Url.AbsolutePath
-        Dim obj_arr = str_urlPath.Split("/")
-        Dim file_nombrePagina = obj_arr(obj_arr.Length() - 1)
-        Dim obj_arrPagina = file_nombrePagina.Split(".")
-        Dim file_nombre = enu_preferencias.tecnicosReporteActvidad.ToString() + "_" + obj_arrPagina(0)
+        Dim arr_ruta = str_urlPath.Split("/")
+        Dim str_nombrePagina = arr_ruta(arr_ruta.Length() - 1)
+        Dim arr_nombrePagina = str_nombrePagina.Split(".")
+        Dim str_clavePreferencia = enu_preferencias.tecnicosReporteActvidad.ToString() + "_" + arr_nombrePagina(0)
 
         Dim str_valoresPref As String
-        str_valoresPref = f_str_leerPreferencia(file_nombre)
+        str_valoresPref = f_str_leerPreferencia(str_clavePreferencia)
         Dim arr_param = str_valoresPref.Split(",")
         ' The preference is applied only when it has at least two comma-separated values. The
         ' first value must parse as a Boolean, or CType throws.
         If arr_param.Length() > 1 Then
             chb_grupo.Checked = CType(arr_param(0), Boolean)
         End If
-        Dim str_grupo As String = ""
-        str_grupo = seleccionarGrupoUsuario()
+        seleccionarGrupoUsuario()
     End Sub
     ''' <summary>
     ''' carga los tecnicos que le fueron asignados a la ot 
@@ -3061,23 +3060,23 @@ Partial Public Class interfaces_servicio_reporte
         End If
     End Sub
     Protected Sub chb_grupo_CheckedChanged(sender As Object, e As EventArgs) Handles chb_grupo.CheckedChanged
-        Dim dropDown As String()
-        Dim padre As String
-        Dim nombreCookie = ""
+        Dim arr_nombrePagina As String()
+        Dim str_clavePreferencia As String
+        Dim str_valorPreferencia = ""
         ' This call both refills drp_tecnicos and returns the value saved as the preference.
-        nombreCookie = seleccionarGrupoUsuario()
+        str_valorPreferencia = seleccionarGrupoUsuario()
         Dim rutaPagina As String = HttpContext.Current.Request.Url.AbsolutePath
         ' se requiere de el arreglo nombre [nombrePagina] = Ruta de la pagina que se consulta {"Default.Desktop.aspx"}
         Dim nombrePagina = rutaPagina.Split("/")
         ' Obtiene el elemento de la posición [nombrePagina.Length -1 ] del arreglo  {Default.Desktop.aspx}	String
         Dim nombrePaginaEnvio As String = nombrePagina(nombrePagina.Length - 1)
         ' se requiere obtener la profundidad de los punto (.) de la pagina se requiere obtener {Default},{Desktop},{aspx}
-        dropDown = nombrePaginaEnvio.Split(".")
+        arr_nombrePagina = nombrePaginaEnvio.Split(".")
         ' The key is the enum name, an underscore, and the page file name up to its first dot. For
         ' example, "/x/interfaces_servicio_reporte.aspx" gives
         ' "tecnicosReporteActvidad_interfaces_servicio_reporte".
-        padre = enu_preferencias.tecnicosReporteActvidad.ToString() & "_" & dropDown(0)
-        s_guardarPreferencia(padre, nombreCookie)
+        str_clavePreferencia = enu_preferencias.tecnicosReporteActvidad.ToString() & "_" & arr_nombrePagina(0)
+        s_guardarPreferencia(str_clavePreferencia, str_valorPreferencia)
         ' The session copy of preferences is dropped after saving, so readers must cope with
         ' Nothing.
         Me.Page.Session("preferencias") = Nothing
@@ -3110,12 +3109,12 @@ Partial Public Class interfaces_servicio_reporte
                 drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
 
             Else
-                Dim l_transporte_Criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
+                Dim l_str_criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
                 If a_bol_esproveedor Then
-                    l_transporte_Criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
+                    l_str_criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
                 End If
 
-                Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_transporte_Criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
+                Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_str_criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
                 drp_tecnicos.DataSource = l_dtt_tecnico
                 drp_tecnicos.DataTextField = "nombre"
                 drp_tecnicos.DataValueField = "usuario"
@@ -3123,11 +3122,11 @@ Partial Public Class interfaces_servicio_reporte
                 drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
             End If
         Else
-            Dim l_transporte_Criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
+            Dim l_str_criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
             If a_bol_esproveedor Then
-                l_transporte_Criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
+                l_str_criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
             End If
-            Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_transporte_Criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
+            Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_str_criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
             drp_tecnicos.DataSource = l_dtt_tecnico
             drp_tecnicos.DataTextField = "nombre"
             drp_tecnicos.DataValueField = "usuario"
