@@ -1370,11 +1370,11 @@ Partial Public Class interfaces_servicio_reporte
 
         Dim v_doc_documento As New samm_datos.doc_documento_ot(p_int_ot, -1)
 
-        Dim v_grd_filaccsesorio As GridViewRow
-        For Each v_grd_filaccsesorio In Me.grd_chequeo.Rows
+        Dim v_grd_fila As GridViewRow
+        For Each v_grd_fila In Me.grd_chequeo.Rows
 
             ' Every checklist row is saved against the equipment of the work order given.
-            v_str_mensaje += f_str_guardarDato(v_grd_filaccsesorio, p_int_ot, p_int_rep, v_doc_documento.a_int_id_equipo)
+            v_str_mensaje += f_str_guardarDato(v_grd_fila, p_int_ot, p_int_rep, v_doc_documento.a_int_id_equipo)
 
         Next
 
@@ -1391,10 +1391,10 @@ Partial Public Class interfaces_servicio_reporte
                 ' instead.
                 If Me.drp_chequeo.SelectedValue <> "" And Me.drp_chequeo.SelectedValue <> "0" Then
 
-                    Dim v_dat_seguimiento As New samm_datos.doc_documento_ot_pruebaCheckList(f_int_usuarioActual)
-                    v_dat_seguimiento.a_int_id_documento_ot = p_int_ot
-                    v_dat_seguimiento.a_int_id_pruebaCheckList = Me.drp_chequeo.SelectedValue
-                    v_dat_seguimiento.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
+                    Dim v_obj_listaChequeo As New samm_datos.doc_documento_ot_pruebaCheckList(f_int_usuarioActual)
+                    v_obj_listaChequeo.a_int_id_documento_ot = p_int_ot
+                    v_obj_listaChequeo.a_int_id_pruebaCheckList = Me.drp_chequeo.SelectedValue
+                    v_obj_listaChequeo.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
                 Else
                     v_str_mensaje += "<li>" & f_str_textoDesdeArchivoRecurso("res_mensajes", "listaCheckeoVacia") & "</li>"
                 End If
@@ -1756,11 +1756,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim l_str_where As String = ""
         ' The "0" option means no subcategory, so the empty filter loads every expense.
         If drp_subCat.SelectedValue <> "0" Then
-            Dim l_drp_subCat As Integer = CInt(drp_subCat.SelectedValue)
+            Dim l_int_subCat As Integer = CInt(drp_subCat.SelectedValue)
             ' The integer conversion means only a number is placed in the filter text, and a
             ' non-numeric value throws here. The fragment starts with "and" because s_cargarGastos
             ' appends it to its own condition.
-            l_str_where = "and cat_catalogo_otro_id_subTipoCatalogo = " & l_drp_subCat & ""
+            l_str_where = "and cat_catalogo_otro_id_subTipoCatalogo = " & l_int_subCat
             s_cargarGastos(l_str_where)
         Else
             s_cargarGastos(l_str_where)
@@ -1967,7 +1967,7 @@ Partial Public Class interfaces_servicio_reporte
             ' the catalogue picker is reset and a message is shown instead.
             If drp_documento.SelectedIndex > 0 Then
                 msg_errorSug.Visible = False
-                Dim array_hActividad As String() = hCatalogo.Text.Split("|")
+                Dim array_hCatalogo As String() = hCatalogo.Text.Split("|")
                 Dim drw_seleccion As DataRow()
                 ' The table and its columns are built only on first use. A new item always starts
                 ' with a quantity of 1.
@@ -1979,15 +1979,15 @@ Partial Public Class interfaces_servicio_reporte
                     a_dtt_catalogoSug.Columns.Add("id")
                     a_dtt_catalogoSug.Columns.Add("cantidad", GetType(Integer))
                 End If
-                drw_seleccion = a_dtt_catalogoSug.Select("id='" & array_hActividad(0).Replace("'", "''") & "'")
+                drw_seleccion = a_dtt_catalogoSug.Select("id='" & array_hCatalogo(0).Replace("'", "''") & "'")
                 If drw_seleccion.Length = 0 Then
                     a_dtt_catalogoSug.Rows.Add(a_dtt_catalogoSug.NewRow)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("tipoDocumento") = drp_documento.SelectedValue
                     ' The stored name is the tipoDocumento enum member in upper case. A value with
                     ' no matching member gives its number as text.
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("nombreDocumento") = CType(CInt(drp_documento.SelectedValue), samm_logica.enu_tipoDocumento).ToString.ToUpper
-                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hActividad(2)
-                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("id") = array_hActividad(0)
+                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hCatalogo(2)
+                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("id") = array_hCatalogo(0)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("cantidad") = 1
                 End If
                 ' The catalogue display is refreshed even when the id was already in the list.
@@ -2119,11 +2119,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim doc_ot As New doc_documento_ot(CInt(Request.QueryString("idot")), -1)
 
         If doc_ot.a_int_id_equipo <> 0 Then
-            Dim equ_equipoR As New equ_equipo(doc_ot.a_int_id_equipo, f_int_usuarioActual)
+            Dim obj_equipo As New equ_equipo(doc_ot.a_int_id_equipo, f_int_usuarioActual)
             ' The equipment is kept in a_equ_equipo for later use during the same request.
-            a_equ_equipo = equ_equipoR
-            Dim horometroAc As Double = equ_equipoR.a_dbl_horometroActual
-            Dim fechaHoro As String = equ_equipoR.a_dat_ultimaLectura_fh.ToString
+            a_equ_equipo = obj_equipo
+            Dim horometroAc As Double = obj_equipo.a_dbl_horometroActual
+            Dim fechaHoro As String = obj_equipo.a_dat_ultimaLectura_fh.ToString
             ' The placeholder shows the last meter reading and its date as a hint. It does not
             ' fill a value.
             txt_horometro.Attributes.Add("placeholder", f_str_textoDesdeArchivoRecurso("res_etiquetas", "ultimoHorometro") & ": " & horometroAc & " | " & f_str_textoDesdeArchivoRecurso("res_etiquetas", "fechaHorometro") & ": " & fechaHoro)
@@ -2476,10 +2476,10 @@ Partial Public Class interfaces_servicio_reporte
     ''' unbound.
     ''' </summary>
     Public Sub s_cargar_tipo_catalogo()
-        Dim dtt_dataTable As Data.DataTable
-        dtt_dataTable = samm_datos.cat_tipoCatalogo.f_dttcat_tipoCatalogos("active = 1", "", "id,tipoCatalogo", f_str_empresaActual())
-        If dtt_dataTable.Rows.Count > 0 Then
-            drp_tipoCatalogo.DataSource = dtt_dataTable
+        Dim dtt_tiposCatalogo As Data.DataTable
+        dtt_tiposCatalogo = samm_datos.cat_tipoCatalogo.f_dttcat_tipoCatalogos("active = 1", "", "id,tipoCatalogo", f_str_empresaActual())
+        If dtt_tiposCatalogo.Rows.Count > 0 Then
+            drp_tipoCatalogo.DataSource = dtt_tiposCatalogo
             drp_tipoCatalogo.DataTextField = "tipoCatalogo"
             drp_tipoCatalogo.DataValueField = "id"
             drp_tipoCatalogo.DataBind()
@@ -2609,15 +2609,15 @@ Partial Public Class interfaces_servicio_reporte
         Dim a_dtr_row As Data.DataRow
 
         '1. CARGAMOS DATOS DE LAS ACTIVIDADES
-        Dim a_stt_subtipos As String
-        a_stt_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & CInt(enu_tipoCatalogo.actividades), "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
+        Dim a_str_subtipos As String
+        a_str_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & CInt(enu_tipoCatalogo.actividades), "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
 
         '2. CARGAMOS DATOS DEL ITEMS
         'Uso una tabla temporal por tema de performance. La idea es no consultar tantas veces la base de datos por información que vamos a necesitar.
         Dim a_dtt_datosItem As Data.DataTable
-        Dim a_int_clase As New ArrayList
+        Dim a_arr_idsAgregados As New ArrayList
         Dim itemSubtipoActividad() As String
-        itemSubtipoActividad = a_stt_subtipos.Split(",")
+        itemSubtipoActividad = a_str_subtipos.Split(",")
 
         Dim a_int_idot As Integer
         ' TryParse leaves a_int_idot at 0 when idot is missing or not numeric, so the item query
@@ -2648,27 +2648,27 @@ Partial Public Class interfaces_servicio_reporte
                 a_dtr_row("cantidadPlaneado") = itemActividades("cantidadPlaneado")
                 a_dtr_row("esUrgente") = itemActividades("esUrgente")
                 a_dtt_datoscatalogo.Rows.Add(a_dtr_row)
-                a_int_clase.Add(itemActividades("id"))
+                a_arr_idsAgregados.Add(itemActividades("id"))
 
-                ' This walks up the parent chain until it reaches an id already in a_int_clase or
+                ' This walks up the parent chain until it reaches an id already in a_arr_idsAgregados or
                 ' a parent id of 0 or less. Each ancestor is added once, after its child. For
                 ' example, item 40 with parent 25, whose parent is 10, whose parent is 0, yields
                 ' rows 40, 25, 10. A later sibling under 25 stops at once.
-                While Not a_int_clase.Contains(itemActividades("id_superior")) And itemActividades("id_superior") > 0
-                    Dim doc_itemDocumento = New capadatos.samm_datos.doc_itemDocumento(itemActividades("id_superior"), -1)
+                While Not a_arr_idsAgregados.Contains(itemActividades("id_superior")) And itemActividades("id_superior") > 0
+                    Dim a_doc_itemSuperior = New capadatos.samm_datos.doc_itemDocumento(itemActividades("id_superior"), -1)
                     a_dtr_row = a_dtt_datoscatalogo.NewRow
-                    a_dtr_row("item") = doc_itemDocumento.a_str_itemDocumento
-                    a_dtr_row("id") = doc_itemDocumento.a_int_id
-                    a_dtr_row("id_superior") = doc_itemDocumento.a_int_id_itemDocumento_superior
-                    a_dtr_row("id_catalogo") = doc_itemDocumento.a_int_id_catalogo
-                    a_dtr_row("cantidadEjecutado") = doc_itemDocumento.a_dbl_cantidadEjecutado
-                    a_dtr_row("cantidadPlaneado") = doc_itemDocumento.a_dbl_cantidadPlaneado
-                    a_dtr_row("esUrgente") = doc_itemDocumento.a_bol_esUrgente
+                    a_dtr_row("item") = a_doc_itemSuperior.a_str_itemDocumento
+                    a_dtr_row("id") = a_doc_itemSuperior.a_int_id
+                    a_dtr_row("id_superior") = a_doc_itemSuperior.a_int_id_itemDocumento_superior
+                    a_dtr_row("id_catalogo") = a_doc_itemSuperior.a_int_id_catalogo
+                    a_dtr_row("cantidadEjecutado") = a_doc_itemSuperior.a_dbl_cantidadEjecutado
+                    a_dtr_row("cantidadPlaneado") = a_doc_itemSuperior.a_dbl_cantidadPlaneado
+                    a_dtr_row("esUrgente") = a_doc_itemSuperior.a_bol_esUrgente
                     a_dtt_datoscatalogo.Rows.Add(a_dtr_row)
-                    a_int_clase.Add(doc_itemDocumento.a_int_id)
+                    a_arr_idsAgregados.Add(a_doc_itemSuperior.a_int_id)
                     ' Overwriting id_superior on the local source row is what moves the loop one
                     ' level up. Without it the same parent would be fetched again.
-                    itemActividades("id_superior") = doc_itemDocumento.a_int_id_itemDocumento_superior
+                    itemActividades("id_superior") = a_doc_itemSuperior.a_int_id_itemDocumento_superior
                 End While
 
             End If
@@ -2744,9 +2744,9 @@ Partial Public Class interfaces_servicio_reporte
         If drp_tipoCatalogo.SelectedIndex > 0 Then
             ' Quotes are removed from catalogo because the result is serialized into the
             ' single-quoted script call.
-            Dim dataTable = samm_datos.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') +  ' - ' + codigoInventario as catalogo", f_str_empresaActual())
-            dataTable.TableName = "cat_catalogo"
-            s_ejecutaScriptControl("txt_listaCatalogos", dataTable, "cat_catalogo", "hCatalogo", "id", "catalogo")
+            Dim dtt_catalogos = samm_datos.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') +  ' - ' + codigoInventario as catalogo", f_str_empresaActual())
+            dtt_catalogos.TableName = "cat_catalogo"
+            s_ejecutaScriptControl("txt_listaCatalogos", dtt_catalogos, "cat_catalogo", "hCatalogo", "id", "catalogo")
         End If
     End Sub
 
