@@ -2781,7 +2781,7 @@ Partial Public Class interfaces_servicio_reporte
                 ' The list position in drp_tipoCatalogo is used as the catalog type id, so the
                 ' order of its items must match those ids. Both kinds of quote are stripped from
                 ' names before they reach the list or the autocomplete script.
-                Dim l_dtt_catalogos As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""'," & "''" & "),'''','') as catalogo", f_str_empresaActual)
+                Dim l_dtt_catalogos As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') as catalogo", f_str_empresaActual)
 
                 If l_dtt_catalogos.Rows.Count > 0 Then
                     ' Up to a_int_cantidadReg rows are shown as checkboxes, and more switch to the
@@ -3034,7 +3034,7 @@ Partial Public Class interfaces_servicio_reporte
             Dim l_int_idCatEquipo As Integer = 0
             ' An empty or non-numeric equipment id becomes 0.
             Integer.TryParse(hd_idCatEquipo.Value, l_int_idCatEquipo)
-            l_dtt_analisisFallas = sc.equ_analisisFalla.f_dttequ_analisisFallas("[id_catalogo.equipo] = " & l_int_idCatEquipo & " and " & "id_falla = " & l_int_idFallaSeleccionada, "", "id, equ_falla_falla falla, id_falla_causa, equ_falla_causa_falla, id_falla_efecto, equ_falla_efecto_falla", "")
+            l_dtt_analisisFallas = sc.equ_analisisFalla.f_dttequ_analisisFallas("[id_catalogo.equipo] = " & l_int_idCatEquipo & " and id_falla = " & l_int_idFallaSeleccionada, "", "id, equ_falla_falla falla, id_falla_causa, equ_falla_causa_falla, id_falla_efecto, equ_falla_efecto_falla", "")
             cbl_falla_causa.Visible = True
             ' Causes and effects come from the same analysis rows. A zero id means that row has no
             ' cause or no effect, so it is left out of that list.
