@@ -1671,42 +1671,42 @@ Partial Public Class interfaces_servicio_reporte
             loaderG.Attributes.Add("style", "display:none")
             ' Each check returns "" on success or an HTML list of messages. The time adjustment
             ' runs only after validations pass.
-            Dim t_str As String = f_str_validaciones()
-            If t_str = "" AndAlso Page.IsValid Then
+            Dim str_respuesta As String = f_str_validaciones()
+            If str_respuesta = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
-                t_str = f_str_ajustarTiempoGuardar()
+                str_respuesta = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
-                If t_str = "" Then
-                    ' Reminders are inserted before the report. t_str is passed by reference and
+                If str_respuesta = "" Then
+                    ' Reminders are inserted before the report. str_respuesta is passed by reference and
                     ' comes back holding the result of the last insert.
-                    s_crearRecordatorio(Request.QueryString("idot"), t_str)
+                    s_crearRecordatorio(Request.QueryString("idot"), str_respuesta)
                     s_crearreporte()
                 Else
                     msg_Error.Visible = True
-                    msg_Error.InnerHtml = t_str
+                    msg_Error.InnerHtml = str_respuesta
                 End If
 
             Else
                 msg_Error.Visible = True
-                msg_Error.InnerHtml = t_str
+                msg_Error.InnerHtml = str_respuesta
             End If
         ElseIf Request.QueryString("idProgramacion") <> Nothing Then
 
             lnk_guardar.ValidationGroup = "atr"
             loaderG.Attributes.Add("style", "display:none")
-            Dim t_str As String = f_str_validaciones()
-            If t_str = "" AndAlso Page.IsValid Then
-                t_str = f_str_ajustarTiempoGuardar()
+            Dim str_respuesta As String = f_str_validaciones()
+            If str_respuesta = "" AndAlso Page.IsValid Then
+                str_respuesta = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
-                If t_str = "" Then
+                If str_respuesta = "" Then
                     s_crearreporteProgramacion()
                 Else
                     msg_Error.Visible = True
-                    msg_Error.InnerHtml = t_str
+                    msg_Error.InnerHtml = str_respuesta
                 End If
             Else
                 msg_Error.Visible = True
-                msg_Error.InnerHtml = t_str
+                msg_Error.InnerHtml = str_respuesta
             End If
         Else
             msg_Error.Visible = True
@@ -1720,7 +1720,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' fields take the current time, and the current user is recorded as both original and current
     ''' user.
     ''' </summary>
-    Public Sub s_crearRecordatorio(ByVal p_int_idOT As Integer, ByRef t_str As String)
+    Public Sub s_crearRecordatorio(ByVal p_int_idOT As Integer, ByRef p_str_respuesta As String)
         ''Se crea documento recordatorio
         If chb_recordarCompromiso.Checked AndAlso txt_compromisos.Text <> "" Then
             Dim l_doc_documentoComentario_compromiso As New doc_documentoComentario(0, f_int_usuarioActual())
@@ -1732,9 +1732,9 @@ Partial Public Class interfaces_servicio_reporte
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_compromisos.Text
-                ' The result replaces t_str, so when both reminders are inserted only the
+                ' The result replaces p_str_respuesta, so when both reminders are inserted only the
                 ' recommendation's result remains.
-                t_str = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
+                p_str_respuesta = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
             End With
         End If
         If chb_recordarRecomendaciones.Checked AndAlso txt_recomendaciones.Text <> "" Then
@@ -1747,7 +1747,7 @@ Partial Public Class interfaces_servicio_reporte
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_recomendaciones.Text
-                t_str = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
+                p_str_respuesta = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
             End With
         End If
     End Sub
