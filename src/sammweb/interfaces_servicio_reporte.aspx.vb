@@ -1842,10 +1842,7 @@ Partial Public Class interfaces_servicio_reporte
                         ' Android browsers are sent to the signing app through an intent. All
                         ' others open the indicator report in the same window with acep=1.
                         If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
-                            Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
-
                             Dim errorAndroid As String = f_str_validaciones()
-                            Dim valor As String = ""
                             Dim base_url As String = "intent://signing-app.example/firmar#Intent;scheme=http;package=com.example.sammfirma;S.par=" & array_respuesta(1) & "|ort_reportetecnico|" & f_str_sitioWeb() & "|" & f_int_usuarioActual() & ";S.reg=" & (HttpContext.Current.Request.Url.AbsoluteUri) & ";S.det=" & f_str_detalleReporteTecnico(array_respuesta(1)) & ";end;"
                             ' Response.Redirect ends the response here, so nothing after it in
                             ' this request runs.
@@ -1873,10 +1870,7 @@ Partial Public Class interfaces_servicio_reporte
                         Dim idReporte As Integer = RFI.f_int_idReporteXRDL("formatos/reporteTecnico", f_str_empresaActual("rep_reporte"))
 
                         If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
-                            Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
-
                             Dim errorAndroid As String = f_str_validaciones()
-                            Dim valor As String = ""
                             Dim base_url As String = "intent://signing-app.example/firmar#Intent;scheme=http;package=com.example.sammfirma;S.par=" & array_respuesta(1) & "|ort_reportetecnico|" & f_str_sitioWeb() & "|" & f_int_usuarioActual() & ";S.reg=" & (HttpContext.Current.Request.Url.AbsoluteUri) & ";S.det=" & f_str_detalleReporteTecnico(array_respuesta(1)) & ";end;"
                             Response.Redirect(base_url)
                         Else
