@@ -2691,14 +2691,14 @@ Partial Public Class interfaces_servicio_reporte
     ''' Sends the activities table to the client autocomplete, clears txt_actividades, then adds one
     ''' header row per category and marks matching list entries as headers.
     ''' </summary>
-    Private Sub s_ejecutaScriptCheck(Optional ByVal a_dtt_tiemposCheck As System.Data.DataTable = Nothing)
-        Me.s_ejecutaScriptControl("txt_actividades", a_dtt_tiemposCheck, "actividadesReporteUnificado", "hActividad", "codigoInventario", "textoDescripcion")
+    Private Sub s_ejecutaScriptCheck(Optional ByVal p_dtt_tiemposCheck As System.Data.DataTable = Nothing)
+        Me.s_ejecutaScriptControl("txt_actividades", p_dtt_tiemposCheck, "actividadesReporteUnificado", "hActividad", "codigoInventario", "textoDescripcion")
         Me.txt_actividades.Text = ""
         ' Category rows are built only when the times table carries a categoria column and has
         ' rows.
         If a_dtt_tiempos.Columns.Contains("categoria") Then
             If a_dtt_tiempos.Rows.Count <> 0 Then
-                Dim view = New DataView(a_dtt_tiemposCheck, "", "", DataViewRowState.CurrentRows)
+                Dim view = New DataView(p_dtt_tiemposCheck, "", "", DataViewRowState.CurrentRows)
                 For Each categoria As DataRow In view.ToTable(True, {"categoria"}).Rows
                     Dim itCodigo = a_dtt_tiempos.NewRow
                     itCodigo("categoria") = categoria("categoria")
@@ -2726,12 +2726,12 @@ Partial Public Class interfaces_servicio_reporte
         End If
     End Sub
 
-    Private Sub s_ejecutaScriptControl(ByVal a_str_control As String, ByVal a_dtt_tiemposCheck As System.Data.DataTable, ByVal a_str_tabla As String, ByVal a_str_hControl As String, ByVal a_str_valor As String, ByVal a_str_descripcion As String)
-        Dim serDT As String = New Serializar().Serialize(a_dtt_tiemposCheck)
+    Private Sub s_ejecutaScriptControl(ByVal p_str_control As String, ByVal p_dtt_datos As System.Data.DataTable, ByVal p_str_tabla As String, ByVal p_str_hControl As String, ByVal p_str_valor As String, ByVal p_str_descripcion As String)
+        Dim serDT As String = New Serializar().Serialize(p_dtt_datos)
         ' Both callers register under the same type and key. Only the first registration in a
         ' request is emitted, so a later call in the same postback adds no script. The serialized
         ' table is placed inside single-quoted JavaScript arguments.
-        System.Web.UI.ScriptManager.RegisterStartupScript(Me.Page, Me.Page.GetType(), "autocompletar control", "autocompletarControl('" & a_str_control & "','" & serDT & "','" & a_str_tabla & "','" & a_str_hControl & "','" & a_str_valor & "','" & a_str_descripcion & "');", True)
+        System.Web.UI.ScriptManager.RegisterStartupScript(Me.Page, Me.Page.GetType(), "autocompletar control", "autocompletarControl('" & p_str_control & "','" & serDT & "','" & p_str_tabla & "','" & p_str_hControl & "','" & p_str_valor & "','" & p_str_descripcion & "');", True)
     End Sub
 
     Public Sub s_ejecutaPost()
@@ -2748,10 +2748,10 @@ Partial Public Class interfaces_servicio_reporte
     ''' The table must have catalogo and id columns. Binding hides the times message and the
     ''' suggestions panel.
     ''' </summary>
-    Public Sub inicializarCatalogo(ByVal a_dtt_catalogos As DataTable)
+    Public Sub inicializarCatalogo(ByVal p_dtt_catalogos As DataTable)
         cbl_catalogos.Visible = True
         lbl_tiemposMsg.Visible = False
-        cbl_catalogos.DataSource = a_dtt_catalogos
+        cbl_catalogos.DataSource = p_dtt_catalogos
         cbl_catalogos.DataTextField = "catalogo"
         cbl_catalogos.DataValueField = "id"
         cbl_catalogos.DataBind()
@@ -2925,12 +2925,12 @@ Partial Public Class interfaces_servicio_reporte
     ''' <summary>
     ''' (Recurso Humano) Obtener los trabajees o tareas del recurso humano
     ''' </summary>
-    ''' <param name="a_bol_checks">Indica si se marcan las actividades programadas</param>
+    ''' <param name="p_bol_checks">Indica si se marcan las actividades programadas</param>
     ''' <remarks>
     ''' [DataTable.Select]          Selecciona el registro de la programación asignada 
     ''' [f_dttort_programaciones]   Obtener los registro la programaciones ejecutadas
     ''' </remarks>
-    Private Sub s_obtenerProgramadas(Optional ByVal a_bol_checks As Boolean = False)
+    Private Sub s_obtenerProgramadas(Optional ByVal p_bol_checks As Boolean = False)
         Dim dt_datos As DataTable = Nothing
         Dim l_int_prog As Integer = 0
         ' A missing or non-numeric Prog leaves 0.
@@ -2949,9 +2949,9 @@ Partial Public Class interfaces_servicio_reporte
         If dt_datos.Rows.Count > 0 Then
 
             For Each dr_row As DataRow In dt_datos.Rows
-                ' Activities are only marked when a_bol_checks is True. Otherwise the query runs
+                ' Activities are only marked when p_bol_checks is True. Otherwise the query runs
                 ' and nothing on the page changes.
-                If a_bol_checks Then
+                If p_bol_checks Then
 
                     Dim l_dtt_actividades As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id=" & dr_row("id_catalogo"), "", "catalogo, codigoInventario", f_str_empresaActual)
                     If l_dtt_actividades.Rows.Count > 0 Then
