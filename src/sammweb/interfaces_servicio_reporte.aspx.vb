@@ -3076,11 +3076,11 @@ Partial Public Class interfaces_servicio_reporte
         Me.Page.Session("preferencias") = Nothing
     End Sub
     Public Function seleccionarGrupoUsuario() As String
-        Dim str_dependencia As String = ""
+        Dim str_valorPreferencia As String = ""
         Dim l_dtt_usuarios As DataTable
         If chb_grupo.Checked Then
             ' The returned value is "True," or "False," with a trailing comma.
-            str_dependencia = chb_grupo.Checked.ToString & ","
+            str_valorPreferencia = chb_grupo.Checked.ToString & ","
             Dim l_obj_usuario As New sc.seg_usuario(f_int_usuarioActual(), f_str_empresaActual)
             l_dtt_usuarios = sc.seg_usuario.f_dttseg_usuarios(" id_grupo =" & l_obj_usuario.a_int_id_grupo, "", "", f_str_empresaActual)
 
@@ -3126,9 +3126,9 @@ Partial Public Class interfaces_servicio_reporte
             drp_tecnicos.DataValueField = "usuario"
             drp_tecnicos.DataBind()
             drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
-            str_dependencia = chb_grupo.Checked.ToString & ","
+            str_valorPreferencia = chb_grupo.Checked.ToString & ","
         End If
-        Return str_dependencia
+        Return str_valorPreferencia
     End Function
     Protected Sub chb_seleccionar(sender As Object, e As EventArgs)
 
