@@ -1,10 +1,7 @@
 Option Explicit On
 Imports samm_logica
-Imports samm_web.ConversorTexto
-Imports samm_web.comunes
 Imports capaDatos.ConexionBD
 Imports System.Web.UI.WebControls
-Imports samm_web.TextManager
 Imports System.Web.UI
 Imports capadatos
 Imports capadatos.samm_datos
@@ -206,8 +203,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_verResultados")
         End Get
-        Set(ByVal p_dtt_valores As Boolean)
-            ViewState("a_bol_verResultados") = p_dtt_valores
+        Set(ByVal p_bol_valor As Boolean)
+            ViewState("a_bol_verResultados") = p_bol_valor
         End Set
     End Property
     ''' <summary>
@@ -217,8 +214,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_creaEvaluacion")
         End Get
-        Set(ByVal p_dtt_valores As Boolean)
-            ViewState("a_bol_creaEvaluacion") = p_dtt_valores
+        Set(ByVal p_bol_valor As Boolean)
+            ViewState("a_bol_creaEvaluacion") = p_bol_valor
         End Set
     End Property
     ''' <summary>
@@ -229,8 +226,8 @@ Partial Public Class interfaces_servicio_reporte
             ' An unset key converts to 0.
             Return ViewState("a_int_cantidadReg")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("a_int_cantidadReg") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("a_int_cantidadReg") = p_int_valor
         End Set
     End Property
 
@@ -238,8 +235,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_int_id_reporte")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("a_int_id_reporte") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("a_int_id_reporte") = p_int_valor
         End Set
     End Property
     ''' <summary>
@@ -284,8 +281,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_bol_noexisteChequeo")
         End Get
-        Set(ByVal p_bol_puedeeditar As Boolean)
-            ViewState("a_bol_noexisteChequeo") = p_bol_puedeeditar
+        Set(ByVal p_bol_noexisteChequeo As Boolean)
+            ViewState("a_bol_noexisteChequeo") = p_bol_noexisteChequeo
         End Set
     End Property
     ''' <summary>
@@ -314,16 +311,16 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("a_str_valores")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("a_str_valores") = p_dtt_valores
+        Set(ByVal p_str_valores As String)
+            ViewState("a_str_valores") = p_str_valores
         End Set
     End Property
     Private Property a_str_valoresIngre() As String
         Get
             Return ViewState("a_str_valoresIngre")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("a_str_valoresIngre") = p_dtt_valores
+        Set(ByVal p_str_valores As String)
+            ViewState("a_str_valoresIngre") = p_str_valores
         End Set
     End Property
 
@@ -356,8 +353,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("cbl_checkTemp")
         End Get
-        Set(ByVal p_strequipo As CheckBoxList)
-            ViewState("cbl_checkTemp") = p_strequipo
+        Set(ByVal p_cbl_valor As CheckBoxList)
+            ViewState("cbl_checkTemp") = p_cbl_valor
         End Set
     End Property
     ''' <summary>
@@ -367,24 +364,24 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("cbl_checkTempAll")
         End Get
-        Set(ByVal p_strequipo As CheckBoxList)
-            ViewState("cbl_checkTempAll") = p_strequipo
+        Set(ByVal p_cbl_valor As CheckBoxList)
+            ViewState("cbl_checkTempAll") = p_cbl_valor
         End Set
     End Property
     Private Property str_selectedAllItem() As String
         Get
             Return ViewState("str_selectedAllItem")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("str_selectedAllItem") = p_dtt_valores
+        Set(ByVal p_str_valor As String)
+            ViewState("str_selectedAllItem") = p_str_valor
         End Set
     End Property
     Private Property str_selectedItem() As String
         Get
             Return ViewState("str_selectedItem")
         End Get
-        Set(ByVal p_dtt_valores As String)
-            ViewState("str_selectedItem") = p_dtt_valores
+        Set(ByVal p_str_valor As String)
+            ViewState("str_selectedItem") = p_str_valor
         End Set
     End Property
 
@@ -402,8 +399,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("m_int_controlTiempo")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("m_int_controlTiempo") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("m_int_controlTiempo") = p_int_valor
         End Set
     End Property
 
@@ -412,8 +409,8 @@ Partial Public Class interfaces_servicio_reporte
         Get
             Return ViewState("t_int_componente")
         End Get
-        Set(ByVal p_dtt_valores As Integer)
-            ViewState("t_int_componente") = p_dtt_valores
+        Set(ByVal p_int_valor As Integer)
+            ViewState("t_int_componente") = p_int_valor
         End Set
     End Property
 
@@ -677,21 +674,20 @@ Partial Public Class interfaces_servicio_reporte
         ' extension. For /sitio/interfaces_servicio_reporte.aspx the key is
         ' tecnicosReporteActvidad_interfaces_servicio_reporte, the key chb_grupo_CheckedChanged saves.
         str_urlPath = HttpContext.Current.Request.Url.AbsolutePath
-        Dim obj_arr = str_urlPath.Split("/")
-        Dim file_nombrePagina = obj_arr(obj_arr.Length() - 1)
-        Dim obj_arrPagina = file_nombrePagina.Split(".")
-        Dim file_nombre = enu_preferencias.tecnicosReporteActvidad.ToString() + "_" + obj_arrPagina(0)
+        Dim arr_ruta = str_urlPath.Split("/")
+        Dim str_nombrePagina = arr_ruta(arr_ruta.Length() - 1)
+        Dim arr_nombrePagina = str_nombrePagina.Split(".")
+        Dim str_clavePreferencia = enu_preferencias.tecnicosReporteActvidad.ToString() + "_" + arr_nombrePagina(0)
 
         Dim str_valoresPref As String
-        str_valoresPref = f_str_leerPreferencia(file_nombre)
+        str_valoresPref = f_str_leerPreferencia(str_clavePreferencia)
         Dim arr_param = str_valoresPref.Split(",")
         ' The preference is applied only when it has at least two comma-separated values. The
         ' first value must parse as a Boolean, or CType throws.
         If arr_param.Length() > 1 Then
             chb_grupo.Checked = CType(arr_param(0), Boolean)
         End If
-        Dim str_grupo As String = ""
-        str_grupo = seleccionarGrupoUsuario()
+        seleccionarGrupoUsuario()
     End Sub
     ''' <summary>
     ''' carga los tecnicos que le fueron asignados a la ot 
@@ -934,7 +930,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_str_validacion As String
 
         v_str_validacion = ""
-        Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+        Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
         Dim v_arr_ots As New ArrayList
 
@@ -944,7 +940,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_obj_listaTecnicos As New ArrayList
         ' String.Contains matches the character 2 anywhere in the setting. It does not look for a
         ' whole comma-separated entry.
-        If v_int_modosCreacion.Contains(2) Then
+        If v_str_modosCreacion.Contains(2) Then
             For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                 ' The first pipe-separated part of the technician id is the value sent as the
                 ' technician.
@@ -958,7 +954,7 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_obj_actividades As New ArrayList
 
         ' After Split the match is against whole entries, so "14" does not count as mode 4 here.
-        If v_int_modosCreacion.Split(",").Contains(4) Then
+        If v_str_modosCreacion.Split(",").Contains(4) Then
             If Not Me.a_dtt_actividades Is Nothing Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
@@ -1049,14 +1045,14 @@ Partial Public Class interfaces_servicio_reporte
         End If
 
 
-        Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+        Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
         Dim v_arr_ots As New ArrayList
 
         v_arr_ots.Add(CInt(Request.QueryString("idot")))
 
         Dim v_obj_listaTecnicos As New ArrayList
-        If v_int_modosCreacion.Contains(2) Then
+        If v_str_modosCreacion.Contains(2) Then
             For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                 v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
             Next
@@ -1066,7 +1062,7 @@ Partial Public Class interfaces_servicio_reporte
 
         Dim v_obj_actividades As New ArrayList
 
-        If v_int_modosCreacion.Split(",").Contains(4) Then
+        If v_str_modosCreacion.Split(",").Contains(4) Then
             If Not Me.a_dtt_actividades Is Nothing Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
@@ -1121,16 +1117,16 @@ Partial Public Class interfaces_servicio_reporte
     ''' Returns hours between two date-time strings, never below 0. When no start is given the time
     ''' message is shown and 0 is returned.
     ''' </summary>
-    Private Function f_dbl_duracionactividadesDigitada(ByVal h_inicioActividad As String, ByVal h_finActividad As String) As Double
+    Private Function f_dbl_duracionactividadesDigitada(ByVal p_str_inicioActividad As String, ByVal p_str_finActividad As String) As Double
 
         Dim v_dbl_duracion As Double = 0
-        If h_inicioActividad <> "" Or h_inicioActividad <> "" Then
+        If p_str_inicioActividad <> "" Or p_str_inicioActividad <> "" Then
 
             ' The implicit string-to-DateTime conversion uses the current culture and throws on
             ' text it cannot read.
-            Dim v_dtt_inicio As DateTime = h_inicioActividad
-            Dim v_dtt_fin As DateTime = h_finActividad
-            Dim v_spn_duracion As TimeSpan = v_dtt_fin - v_dtt_inicio
+            Dim v_dat_inicio As DateTime = p_str_inicioActividad
+            Dim v_dat_fin As DateTime = p_str_finActividad
+            Dim v_spn_duracion As TimeSpan = v_dat_fin - v_dat_inicio
             ' TotalHours keeps fractions. Example: 90 minutes gives 1.5.
             v_dbl_duracion = v_spn_duracion.TotalHours
 
@@ -1159,11 +1155,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim v_dbl_duracion As Double = 0
         If Me.txt_fin.Text <> "" Or Me.txt_inicio.Text <> "" Then
 
-            Dim v_dtt_inicio As DateTime = Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text
+            Dim v_dat_inicio As DateTime = Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text
             ' Only the text before the first space of txt_fin is kept as the date, and txt_horaFin
             ' supplies the time. Example: start 08:00 and end 10:30 on the same date give 2.5.
-            Dim v_dtt_fin As DateTime = Me.txt_fin.Text.Split(" ")(0) & " " & Me.txt_horaFin.Text
-            Dim v_spn_duracion As TimeSpan = v_dtt_fin - v_dtt_inicio
+            Dim v_dat_fin As DateTime = Me.txt_fin.Text.Split(" ")(0) & " " & Me.txt_horaFin.Text
+            Dim v_spn_duracion As TimeSpan = v_dat_fin - v_dat_inicio
             ' A finish earlier than the start gives a negative number here. Only
             ' f_dbl_duracionactividadesDigitada raises negatives to 0.
             v_dbl_duracion = v_spn_duracion.TotalHours
@@ -1214,7 +1210,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' Returns the work order id at index 0. The new report id is added at index 1 only when
     ''' creation succeeded, so callers can tell success by the count.
     ''' </summary>
-    Private Function s_crearreporte_firma() As ArrayList
+    Private Function f_arr_crearreporte_firma() As ArrayList
 
         Dim v_str_validacion As String = f_str_validaciones()
         Dim v_int_idReporTecnico As Integer = 0
@@ -1232,12 +1228,12 @@ Partial Public Class interfaces_servicio_reporte
                     samm_logica.Equipo.f_str_actualizarHorometro(Me.a_equ_equipo.a_int_id, 0, CDbl(Me.txt_horometro.Text), CDate(Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text), f_int_usuarioActual, samm_logica.enu_tipoTraza.ort, "", CInt(Request.QueryString("idot")), 0, Me.a_equ_equipo.a_int_id_estadoEquipo)
                 End If
             End If
-            Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+            Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
             v_arr_ots.Add(CInt(Request.QueryString("idot")))
 
             Dim v_obj_listaTecnicos As New ArrayList
-            If v_int_modosCreacion.Contains(2) Then
+            If v_str_modosCreacion.Contains(2) Then
                 For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                     v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
                 Next
@@ -1247,7 +1243,7 @@ Partial Public Class interfaces_servicio_reporte
 
             Dim v_obj_actividades As New ArrayList
 
-            If v_int_modosCreacion.Contains(4) Then
+            If v_str_modosCreacion.Contains(4) Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
                 Next
@@ -1287,10 +1283,10 @@ Partial Public Class interfaces_servicio_reporte
     End Function
 
     ''' <summary>
-    ''' Same flow as s_crearreporte_firma, but the report is not tied to a work order. The order id,
+    ''' Same flow as f_arr_crearreporte_firma, but the report is not tied to a work order. The order id,
     ''' the hour-meter trace order and the document id are all 0.
     ''' </summary>
-    Private Function s_crearreporte_firmaDedesProgramacion() As ArrayList
+    Private Function f_arr_crearreporte_firmaDesdeProgramacion() As ArrayList
 
         Dim v_str_validacion As String = f_str_validaciones()
 
@@ -1307,12 +1303,12 @@ Partial Public Class interfaces_servicio_reporte
                     samm_logica.Equipo.f_str_actualizarHorometro(Me.a_equ_equipo.a_int_id, 0, CDbl(Me.txt_horometro.Text), CDate(Me.txt_inicio.Text & " " & Me.txt_horaInicio.Text), f_int_usuarioActual, samm_logica.enu_tipoTraza.ort, "", 0, 0, Me.a_equ_equipo.a_int_id_estadoEquipo)
                 End If
             End If
-            Dim v_int_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
+            Dim v_str_modosCreacion As String = samm_logica.Aplicacion.f_str_parametroGeneral(samm_logica.enu_config.rep_creacion.ToString, "ots", f_str_empresaActual)
 
             v_arr_ots.Add(0)
 
             Dim v_obj_listaTecnicos As New ArrayList
-            If v_int_modosCreacion.Contains(2) Then
+            If v_str_modosCreacion.Contains(2) Then
                 For Each v_dtr_tecnico As DataRow In Me.a_dtt_tecnicos.Rows
                     v_obj_listaTecnicos.Add(v_dtr_tecnico.Item("id").ToString.Split("|")(0))
                 Next
@@ -1322,7 +1318,7 @@ Partial Public Class interfaces_servicio_reporte
 
             Dim v_obj_actividades As New ArrayList
 
-            If v_int_modosCreacion.Contains(4) Then
+            If v_str_modosCreacion.Contains(4) Then
                 For Each v_dtr_actividad As DataRow In Me.a_dtt_actividades.Rows
                     v_obj_actividades.Add(v_dtr_actividad.Item("id").ToString)
                 Next
@@ -1374,11 +1370,11 @@ Partial Public Class interfaces_servicio_reporte
 
         Dim v_doc_documento As New samm_datos.doc_documento_ot(p_int_ot, -1)
 
-        Dim v_grd_filaccsesorio As GridViewRow
-        For Each v_grd_filaccsesorio In Me.grd_chequeo.Rows
+        Dim v_grd_fila As GridViewRow
+        For Each v_grd_fila In Me.grd_chequeo.Rows
 
             ' Every checklist row is saved against the equipment of the work order given.
-            v_str_mensaje += f_str_guardarDato(v_grd_filaccsesorio, p_int_ot, p_int_rep, v_doc_documento.a_int_id_equipo)
+            v_str_mensaje += f_str_guardarDato(v_grd_fila, p_int_ot, p_int_rep, v_doc_documento.a_int_id_equipo)
 
         Next
 
@@ -1395,10 +1391,10 @@ Partial Public Class interfaces_servicio_reporte
                 ' instead.
                 If Me.drp_chequeo.SelectedValue <> "" And Me.drp_chequeo.SelectedValue <> "0" Then
 
-                    Dim v_dat_seguimiento As New samm_datos.doc_documento_ot_pruebaCheckList(f_int_usuarioActual)
-                    v_dat_seguimiento.a_int_id_documento_ot = p_int_ot
-                    v_dat_seguimiento.a_int_id_pruebaCheckList = Me.drp_chequeo.SelectedValue
-                    v_dat_seguimiento.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
+                    Dim v_obj_listaChequeo As New samm_datos.doc_documento_ot_pruebaCheckList(f_int_usuarioActual)
+                    v_obj_listaChequeo.a_int_id_documento_ot = p_int_ot
+                    v_obj_listaChequeo.a_int_id_pruebaCheckList = Me.drp_chequeo.SelectedValue
+                    v_obj_listaChequeo.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
                 Else
                     v_str_mensaje += "<li>" & f_str_textoDesdeArchivoRecurso("res_mensajes", "listaCheckeoVacia") & "</li>"
                 End If
@@ -1675,42 +1671,42 @@ Partial Public Class interfaces_servicio_reporte
             loaderG.Attributes.Add("style", "display:none")
             ' Each check returns "" on success or an HTML list of messages. The time adjustment
             ' runs only after validations pass.
-            Dim t_str As String = f_str_validaciones()
-            If t_str = "" AndAlso Page.IsValid Then
+            Dim str_respuesta As String = f_str_validaciones()
+            If str_respuesta = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
-                t_str = f_str_ajustarTiempoGuardar()
+                str_respuesta = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
-                If t_str = "" Then
-                    ' Reminders are inserted before the report. t_str is passed by reference and
+                If str_respuesta = "" Then
+                    ' Reminders are inserted before the report. str_respuesta is passed by reference and
                     ' comes back holding the result of the last insert.
-                    s_crearRecordatorio(Request.QueryString("idot"), t_str)
+                    s_crearRecordatorio(Request.QueryString("idot"), str_respuesta)
                     s_crearreporte()
                 Else
                     msg_Error.Visible = True
-                    msg_Error.InnerHtml = t_str
+                    msg_Error.InnerHtml = str_respuesta
                 End If
 
             Else
                 msg_Error.Visible = True
-                msg_Error.InnerHtml = t_str
+                msg_Error.InnerHtml = str_respuesta
             End If
         ElseIf Request.QueryString("idProgramacion") <> Nothing Then
 
             lnk_guardar.ValidationGroup = "atr"
             loaderG.Attributes.Add("style", "display:none")
-            Dim t_str As String = f_str_validaciones()
-            If t_str = "" AndAlso Page.IsValid Then
-                t_str = f_str_ajustarTiempoGuardar()
+            Dim str_respuesta As String = f_str_validaciones()
+            If str_respuesta = "" AndAlso Page.IsValid Then
+                str_respuesta = f_str_ajustarTiempoGuardar()
                 ''*************************Ajusta el time al momento de guardar
-                If t_str = "" Then
+                If str_respuesta = "" Then
                     s_crearreporteProgramacion()
                 Else
                     msg_Error.Visible = True
-                    msg_Error.InnerHtml = t_str
+                    msg_Error.InnerHtml = str_respuesta
                 End If
             Else
                 msg_Error.Visible = True
-                msg_Error.InnerHtml = t_str
+                msg_Error.InnerHtml = str_respuesta
             End If
         Else
             msg_Error.Visible = True
@@ -1724,21 +1720,21 @@ Partial Public Class interfaces_servicio_reporte
     ''' fields take the current time, and the current user is recorded as both original and current
     ''' user.
     ''' </summary>
-    Public Sub s_crearRecordatorio(ByVal p_int_idOT As Integer, ByRef t_str As String)
+    Public Sub s_crearRecordatorio(ByVal p_int_idOT As Integer, ByRef p_str_respuesta As String)
         ''Se crea documento recordatorio
         If chb_recordarCompromiso.Checked AndAlso txt_compromisos.Text <> "" Then
             Dim l_doc_documentoComentario_compromiso As New doc_documentoComentario(0, f_int_usuarioActual())
             With l_doc_documentoComentario_compromiso
                 .a_str_documentoComentario = f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_compromisos")
                 .a_int_id_documento = p_int_idOT
-                .a_dat_fechaRecordar_fh = CType(DateTime.Now, Date)
-                .a_dat_fechaOriginal = CType(DateTime.Now, Date)
+                .a_dat_fechaRecordar_fh = DateTime.Now
+                .a_dat_fechaOriginal = DateTime.Now
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_compromisos.Text
-                ' The result replaces t_str, so when both reminders are inserted only the
+                ' The result replaces p_str_respuesta, so when both reminders are inserted only the
                 ' recommendation's result remains.
-                t_str = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
+                p_str_respuesta = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
             End With
         End If
         If chb_recordarRecomendaciones.Checked AndAlso txt_recomendaciones.Text <> "" Then
@@ -1746,12 +1742,12 @@ Partial Public Class interfaces_servicio_reporte
             With l_doc_documentoComentario_recomendacion
                 .a_str_documentoComentario = f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_recomendaciones")
                 .a_int_id_documento = p_int_idOT
-                .a_dat_fechaRecordar_fh = CType(DateTime.Now, Date)
-                .a_dat_fechaOriginal = CType(DateTime.Now, Date)
+                .a_dat_fechaRecordar_fh = DateTime.Now
+                .a_dat_fechaOriginal = DateTime.Now
                 .a_int_id_usuarioOriginal = f_int_usuarioActual()
                 .a_int_id_usuario = f_int_usuarioActual()
                 .a_str_comentario = Me.txt_recomendaciones.Text
-                t_str = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
+                p_str_respuesta = .f_strInsertar(f_str_licencia(True), f_str_empresaActual("doc_documentoComentario"), Nothing)
             End With
         End If
     End Sub
@@ -1760,11 +1756,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim l_str_where As String = ""
         ' The "0" option means no subcategory, so the empty filter loads every expense.
         If drp_subCat.SelectedValue <> "0" Then
-            Dim l_drp_subCat As Integer = CInt(drp_subCat.SelectedValue)
+            Dim l_int_subCat As Integer = CInt(drp_subCat.SelectedValue)
             ' The integer conversion means only a number is placed in the filter text, and a
             ' non-numeric value throws here. The fragment starts with "and" because s_cargarGastos
             ' appends it to its own condition.
-            l_str_where = "and cat_catalogo_otro_id_subTipoCatalogo = " & l_drp_subCat & ""
+            l_str_where = "and cat_catalogo_otro_id_subTipoCatalogo = " & l_int_subCat
             s_cargarGastos(l_str_where)
         Else
             s_cargarGastos(l_str_where)
@@ -1827,14 +1823,14 @@ Partial Public Class interfaces_servicio_reporte
     ''' s_verificarReporte, and it does so between validation and time adjustment. Each step's error
     ''' text stops the flow and is shown in msg_Error.
     ''' </summary>
-    Protected Sub lnl_firmar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnk_firmar.Click
+    Protected Sub lnk_firmar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnk_firmar.Click
         If Request.QueryString("idot") <> Nothing Then
             Dim str_respuesta As String = f_str_validaciones()
             If str_respuesta = "" AndAlso Page.IsValid Then
                 s_verificarReporte()
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
-                    Dim array_respuesta As ArrayList = s_crearreporte_firma()
+                    Dim array_respuesta As ArrayList = f_arr_crearreporte_firma()
 
                     ' An empty result means no report was created. In that case neither signing
                     ' route runs and no message is shown. Index 1 holds the report id used by both
@@ -1846,10 +1842,7 @@ Partial Public Class interfaces_servicio_reporte
                         ' Android browsers are sent to the signing app through an intent. All
                         ' others open the indicator report in the same window with acep=1.
                         If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
-                            Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
-
                             Dim errorAndroid As String = f_str_validaciones()
-                            Dim valor As String = ""
                             Dim base_url As String = "intent://signing-app.example/firmar#Intent;scheme=http;package=com.example.sammfirma;S.par=" & array_respuesta(1) & "|ort_reportetecnico|" & f_str_sitioWeb() & "|" & f_int_usuarioActual() & ";S.reg=" & (HttpContext.Current.Request.Url.AbsoluteUri) & ";S.det=" & f_str_detalleReporteTecnico(array_respuesta(1)) & ";end;"
                             ' Response.Redirect ends the response here, so nothing after it in
                             ' this request runs.
@@ -1871,16 +1864,13 @@ Partial Public Class interfaces_servicio_reporte
             If str_respuesta = "" AndAlso Page.IsValid Then
                 str_respuesta = f_str_ajustarTiempoGuardar()
                 If str_respuesta = "" Then
-                    Dim array_respuesta As ArrayList = s_crearreporte_firmaDedesProgramacion()
+                    Dim array_respuesta As ArrayList = f_arr_crearreporte_firmaDesdeProgramacion()
                     If array_respuesta.Count <> 0 Then
                         'Obtiene el id del reporte tipo xtrp
                         Dim idReporte As Integer = RFI.f_int_idReporteXRDL("formatos/reporteTecnico", f_str_empresaActual("rep_reporte"))
 
                         If (Request.ServerVariables("HTTP_USER_AGENT") & "").Contains("Android") Then 'Condicional para proceder a la firma en caso se teata de una plataforma android
-                            Dim reporte As String = Split(Request.RawUrl.Split("/")(Request.RawUrl.Split("/").Length - 1), ".aspx")(0)
-
                             Dim errorAndroid As String = f_str_validaciones()
-                            Dim valor As String = ""
                             Dim base_url As String = "intent://signing-app.example/firmar#Intent;scheme=http;package=com.example.sammfirma;S.par=" & array_respuesta(1) & "|ort_reportetecnico|" & f_str_sitioWeb() & "|" & f_int_usuarioActual() & ";S.reg=" & (HttpContext.Current.Request.Url.AbsoluteUri) & ";S.det=" & f_str_detalleReporteTecnico(array_respuesta(1)) & ";end;"
                             Response.Redirect(base_url)
                         Else
@@ -1951,7 +1941,7 @@ Partial Public Class interfaces_servicio_reporte
             ' only when a row was really added.
             If drw_seleccion.Length = 0 Then
                 a_dtt_actividades.Rows.Add(a_dtt_actividades.NewRow)
-                a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("actividad") = array_hActividad(2).ToString
+                a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("actividad") = array_hActividad(2)
                 a_dtt_actividades.Rows(a_dtt_actividades.Rows.Count - 1).Item("id") = array_hActividad(0)
                 ' New activities start with a duration of 1 and a start of 1/1/1900 until
                 ' s_ajustarTiempos sets their times.
@@ -1971,7 +1961,7 @@ Partial Public Class interfaces_servicio_reporte
             ' the catalogue picker is reset and a message is shown instead.
             If drp_documento.SelectedIndex > 0 Then
                 msg_errorSug.Visible = False
-                Dim array_hActividad As String() = hCatalogo.Text.Split("|")
+                Dim array_hCatalogo As String() = hCatalogo.Text.Split("|")
                 Dim drw_seleccion As DataRow()
                 ' The table and its columns are built only on first use. A new item always starts
                 ' with a quantity of 1.
@@ -1983,15 +1973,15 @@ Partial Public Class interfaces_servicio_reporte
                     a_dtt_catalogoSug.Columns.Add("id")
                     a_dtt_catalogoSug.Columns.Add("cantidad", GetType(Integer))
                 End If
-                drw_seleccion = a_dtt_catalogoSug.Select("id='" & array_hActividad(0).Replace("'", "''") & "'")
+                drw_seleccion = a_dtt_catalogoSug.Select("id='" & array_hCatalogo(0).Replace("'", "''") & "'")
                 If drw_seleccion.Length = 0 Then
                     a_dtt_catalogoSug.Rows.Add(a_dtt_catalogoSug.NewRow)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("tipoDocumento") = drp_documento.SelectedValue
                     ' The stored name is the tipoDocumento enum member in upper case. A value with
                     ' no matching member gives its number as text.
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("nombreDocumento") = CType(CInt(drp_documento.SelectedValue), samm_logica.enu_tipoDocumento).ToString.ToUpper
-                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hActividad(2).ToString
-                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("id") = array_hActividad(0)
+                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("catalogo") = array_hCatalogo(2)
+                    a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("id") = array_hCatalogo(0)
                     a_dtt_catalogoSug.Rows(a_dtt_catalogoSug.Rows.Count - 1).Item("cantidad") = 1
                 End If
                 ' The catalogue display is refreshed even when the id was already in the list.
@@ -2123,11 +2113,11 @@ Partial Public Class interfaces_servicio_reporte
         Dim doc_ot As New doc_documento_ot(CInt(Request.QueryString("idot")), -1)
 
         If doc_ot.a_int_id_equipo <> 0 Then
-            Dim equ_equipoR As New equ_equipo(doc_ot.a_int_id_equipo, f_int_usuarioActual)
+            Dim obj_equipo As New equ_equipo(doc_ot.a_int_id_equipo, f_int_usuarioActual)
             ' The equipment is kept in a_equ_equipo for later use during the same request.
-            a_equ_equipo = equ_equipoR
-            Dim horometroAc As Double = equ_equipoR.a_dbl_horometroActual.ToString
-            Dim fechaHoro As String = equ_equipoR.a_dat_ultimaLectura_fh.ToString
+            a_equ_equipo = obj_equipo
+            Dim horometroAc As Double = obj_equipo.a_dbl_horometroActual
+            Dim fechaHoro As String = obj_equipo.a_dat_ultimaLectura_fh.ToString
             ' The placeholder shows the last meter reading and its date as a hint. It does not
             ' fill a value.
             txt_horometro.Attributes.Add("placeholder", f_str_textoDesdeArchivoRecurso("res_etiquetas", "ultimoHorometro") & ": " & horometroAc & " | " & f_str_textoDesdeArchivoRecurso("res_etiquetas", "fechaHorometro") & ": " & fechaHoro)
@@ -2296,7 +2286,7 @@ Partial Public Class interfaces_servicio_reporte
         End If
         For Each it_item As ListItem In cbl_actividades.Items
             If it_item.Selected Then
-                cbl_selecTodo.Checked = 1
+                cbl_selecTodo.Checked = True
                 ' Values are appended only when str_selectedItem already exists. If it is Nothing,
                 ' it stays Nothing.
                 If Not str_selectedItem Is Nothing Then
@@ -2323,7 +2313,7 @@ Partial Public Class interfaces_servicio_reporte
                 End If
             Else
                 Dim dr_drow() As Data.DataRow = a_dtt_actividades.Select("id='" & it_item.Value & "'")
-                cbl_selecTodo.Checked = 0
+                cbl_selecTodo.Checked = False
                 If dr_drow.Length > 0 Then
                     a_dtt_actividades.Rows.Remove(a_dtt_actividades.Select("id='" & it_item.Value & "'")(0))
                     s_ajustarTiempos("actualizar")
@@ -2339,9 +2329,9 @@ Partial Public Class interfaces_servicio_reporte
         ' unchecked.
         For Each it_item As ListItem In cbl_actividades.Items
             If it_item.Selected Then
-                cbl_selecTodo.Checked = 1
+                cbl_selecTodo.Checked = True
             Else
-                cbl_selecTodo.Checked = 0
+                cbl_selecTodo.Checked = False
                 Exit For
             End If
         Next
@@ -2359,7 +2349,7 @@ Partial Public Class interfaces_servicio_reporte
 
         If cbl_selecTodo.Checked Then
             For Each it_item As ListItem In cbl_actividades.Items
-                it_item.Selected = 1
+                it_item.Selected = True
                 If Not str_selectedItem Is Nothing Then
                     If Not str_selectedItem.Contains(it_item.Value) Then
                         str_selectedItem &= it_item.Value & "||"
@@ -2386,7 +2376,7 @@ Partial Public Class interfaces_servicio_reporte
             End If
         Else
             For Each it_item As ListItem In cbl_actividades.Items
-                it_item.Selected = 0
+                it_item.Selected = False
                 Dim dr_drow() As Data.DataRow = a_dtt_actividades.Select("id='" & it_item.Value & "'")
                 If dr_drow.Length > 0 Then
                     a_dtt_actividades.Rows.Remove(a_dtt_actividades.Select("id='" & it_item.Value & "'")(0))
@@ -2455,7 +2445,7 @@ Partial Public Class interfaces_servicio_reporte
                     For Each it_items As ListItem In cbl_actividades.Items
                         ' Compares the row id with the item value through late binding.
                         If dr_dataRow("id") = it_items.Value Then
-                            it_items.Selected = 1
+                            it_items.Selected = True
                         End If
                     Next
                 Next
@@ -2465,7 +2455,7 @@ Partial Public Class interfaces_servicio_reporte
                 For Each dr_dataRow As Data.DataRow In a_dtt_actividades.Rows
                     For Each it_items As ListItem In cbl_actividadesTodas.Items
                         If dr_dataRow("id") = it_items.Value Then
-                            it_items.Selected = 1
+                            it_items.Selected = True
                         End If
                     Next
                 Next
@@ -2480,10 +2470,10 @@ Partial Public Class interfaces_servicio_reporte
     ''' unbound.
     ''' </summary>
     Public Sub s_cargar_tipo_catalogo()
-        Dim dtt_dataTable As Data.DataTable
-        dtt_dataTable = samm_datos.cat_tipoCatalogo.f_dttcat_tipoCatalogos("active = 1", "", "id,tipoCatalogo", f_str_empresaActual())
-        If dtt_dataTable.Rows.Count > 0 Then
-            drp_tipoCatalogo.DataSource = dtt_dataTable
+        Dim dtt_tiposCatalogo As Data.DataTable
+        dtt_tiposCatalogo = samm_datos.cat_tipoCatalogo.f_dttcat_tipoCatalogos("active = 1", "", "id,tipoCatalogo", f_str_empresaActual())
+        If dtt_tiposCatalogo.Rows.Count > 0 Then
+            drp_tipoCatalogo.DataSource = dtt_tiposCatalogo
             drp_tipoCatalogo.DataTextField = "tipoCatalogo"
             drp_tipoCatalogo.DataValueField = "id"
             drp_tipoCatalogo.DataBind()
@@ -2553,7 +2543,7 @@ Partial Public Class interfaces_servicio_reporte
     ''' p_idReporte. Insert messages are concatenated, and an empty string means no message was
     ''' returned.
     ''' </summary>
-    Public Function s_agregarSugeridos(ByVal p_idReporte As Integer) As String
+    Public Function f_str_agregarSugeridos(ByVal p_idReporte As Integer) As String
         Dim a_str_resultado As String = ""
         If grd_catalogosSug.Rows.Count > 0 Then
             Dim a_doc_documento As New samm_datos.doc_pendienteDocumento(f_int_usuarioActual())
@@ -2613,15 +2603,15 @@ Partial Public Class interfaces_servicio_reporte
         Dim a_dtr_row As Data.DataRow
 
         '1. CARGAMOS DATOS DE LAS ACTIVIDADES
-        Dim a_stt_subtipos As String
-        a_stt_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & 3, "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
+        Dim a_str_subtipos As String
+        a_str_subtipos = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.cat_subtipoCatalogo.f_dttcat_subtipoCatalogos("id_tipoCatalogo=" & CInt(enu_tipoCatalogo.actividades), "", "id", f_str_empresaActual("cat_subtipoCatalogo")), "id", ",")
 
         '2. CARGAMOS DATOS DEL ITEMS
         'Uso una tabla temporal por tema de performance. La idea es no consultar tantas veces la base de datos por información que vamos a necesitar.
         Dim a_dtt_datosItem As Data.DataTable
-        Dim a_int_clase As New ArrayList
+        Dim a_arr_idsAgregados As New ArrayList
         Dim itemSubtipoActividad() As String
-        itemSubtipoActividad = a_stt_subtipos.Split(",")
+        itemSubtipoActividad = a_str_subtipos.Split(",")
 
         Dim a_int_idot As Integer
         ' TryParse leaves a_int_idot at 0 when idot is missing or not numeric, so the item query
@@ -2652,27 +2642,27 @@ Partial Public Class interfaces_servicio_reporte
                 a_dtr_row("cantidadPlaneado") = itemActividades("cantidadPlaneado")
                 a_dtr_row("esUrgente") = itemActividades("esUrgente")
                 a_dtt_datoscatalogo.Rows.Add(a_dtr_row)
-                a_int_clase.Add(itemActividades("id"))
+                a_arr_idsAgregados.Add(itemActividades("id"))
 
-                ' This walks up the parent chain until it reaches an id already in a_int_clase or
+                ' This walks up the parent chain until it reaches an id already in a_arr_idsAgregados or
                 ' a parent id of 0 or less. Each ancestor is added once, after its child. For
                 ' example, item 40 with parent 25, whose parent is 10, whose parent is 0, yields
                 ' rows 40, 25, 10. A later sibling under 25 stops at once.
-                While Not a_int_clase.Contains(itemActividades("id_superior")) And itemActividades("id_superior") > 0
-                    Dim doc_itemDocumento = New capadatos.samm_datos.doc_itemDocumento(itemActividades("id_superior"), -1)
+                While Not a_arr_idsAgregados.Contains(itemActividades("id_superior")) And itemActividades("id_superior") > 0
+                    Dim a_doc_itemSuperior = New capadatos.samm_datos.doc_itemDocumento(itemActividades("id_superior"), -1)
                     a_dtr_row = a_dtt_datoscatalogo.NewRow
-                    a_dtr_row("item") = doc_itemDocumento.a_str_itemDocumento
-                    a_dtr_row("id") = doc_itemDocumento.a_int_id
-                    a_dtr_row("id_superior") = doc_itemDocumento.a_int_id_itemDocumento_superior
-                    a_dtr_row("id_catalogo") = doc_itemDocumento.a_int_id_catalogo
-                    a_dtr_row("cantidadEjecutado") = doc_itemDocumento.a_dbl_cantidadEjecutado
-                    a_dtr_row("cantidadPlaneado") = doc_itemDocumento.a_dbl_cantidadPlaneado
-                    a_dtr_row("esUrgente") = doc_itemDocumento.a_bol_esUrgente
+                    a_dtr_row("item") = a_doc_itemSuperior.a_str_itemDocumento
+                    a_dtr_row("id") = a_doc_itemSuperior.a_int_id
+                    a_dtr_row("id_superior") = a_doc_itemSuperior.a_int_id_itemDocumento_superior
+                    a_dtr_row("id_catalogo") = a_doc_itemSuperior.a_int_id_catalogo
+                    a_dtr_row("cantidadEjecutado") = a_doc_itemSuperior.a_dbl_cantidadEjecutado
+                    a_dtr_row("cantidadPlaneado") = a_doc_itemSuperior.a_dbl_cantidadPlaneado
+                    a_dtr_row("esUrgente") = a_doc_itemSuperior.a_bol_esUrgente
                     a_dtt_datoscatalogo.Rows.Add(a_dtr_row)
-                    a_int_clase.Add(doc_itemDocumento.a_int_id)
+                    a_arr_idsAgregados.Add(a_doc_itemSuperior.a_int_id)
                     ' Overwriting id_superior on the local source row is what moves the loop one
                     ' level up. Without it the same parent would be fetched again.
-                    itemActividades("id_superior") = doc_itemDocumento.a_int_id_itemDocumento_superior
+                    itemActividades("id_superior") = a_doc_itemSuperior.a_int_id_itemDocumento_superior
                 End While
 
             End If
@@ -2701,14 +2691,14 @@ Partial Public Class interfaces_servicio_reporte
     ''' Sends the activities table to the client autocomplete, clears txt_actividades, then adds one
     ''' header row per category and marks matching list entries as headers.
     ''' </summary>
-    Private Sub s_ejecutaScriptCheck(Optional ByVal a_dtt_tiemposCheck As System.Data.DataTable = Nothing)
-        Me.s_ejecutaScriptControl("txt_actividades", a_dtt_tiemposCheck, "actividadesReporteUnificado", "hActividad", "codigoInventario", "textoDescripcion")
+    Private Sub s_ejecutaScriptCheck(Optional ByVal p_dtt_tiemposCheck As System.Data.DataTable = Nothing)
+        Me.s_ejecutaScriptControl("txt_actividades", p_dtt_tiemposCheck, "actividadesReporteUnificado", "hActividad", "codigoInventario", "textoDescripcion")
         Me.txt_actividades.Text = ""
         ' Category rows are built only when the times table carries a categoria column and has
         ' rows.
         If a_dtt_tiempos.Columns.Contains("categoria") Then
             If a_dtt_tiempos.Rows.Count <> 0 Then
-                Dim view = New DataView(a_dtt_tiemposCheck, "", "", DataViewRowState.CurrentRows)
+                Dim view = New DataView(p_dtt_tiemposCheck, "", "", DataViewRowState.CurrentRows)
                 For Each categoria As DataRow In view.ToTable(True, {"categoria"}).Rows
                     Dim itCodigo = a_dtt_tiempos.NewRow
                     itCodigo("categoria") = categoria("categoria")
@@ -2736,21 +2726,21 @@ Partial Public Class interfaces_servicio_reporte
         End If
     End Sub
 
-    Private Sub s_ejecutaScriptControl(ByVal a_str_control As String, ByVal a_dtt_tiemposCheck As System.Data.DataTable, ByVal a_str_tabla As String, ByVal a_str_hControl As String, ByVal a_str_valor As String, ByVal a_str_descripcion As String)
-        Dim serDT As String = New Serializar().Serialize(a_dtt_tiemposCheck)
+    Private Sub s_ejecutaScriptControl(ByVal p_str_control As String, ByVal p_dtt_datos As System.Data.DataTable, ByVal p_str_tabla As String, ByVal p_str_hControl As String, ByVal p_str_valor As String, ByVal p_str_descripcion As String)
+        Dim serDT As String = New Serializar().Serialize(p_dtt_datos)
         ' Both callers register under the same type and key. Only the first registration in a
         ' request is emitted, so a later call in the same postback adds no script. The serialized
         ' table is placed inside single-quoted JavaScript arguments.
-        System.Web.UI.ScriptManager.RegisterStartupScript(Me.Page, Me.Page.GetType(), "autocompletar control", "autocompletarControl('" & a_str_control & "','" & serDT & "','" & a_str_tabla & "','" & a_str_hControl & "','" & a_str_valor & "','" & a_str_descripcion & "');", True)
+        System.Web.UI.ScriptManager.RegisterStartupScript(Me.Page, Me.Page.GetType(), "autocompletar control", "autocompletarControl('" & p_str_control & "','" & serDT & "','" & p_str_tabla & "','" & p_str_hControl & "','" & p_str_valor & "','" & p_str_descripcion & "');", True)
     End Sub
 
     Public Sub s_ejecutaPost()
         If drp_tipoCatalogo.SelectedIndex > 0 Then
             ' Quotes are removed from catalogo because the result is serialized into the
             ' single-quoted script call.
-            Dim dataTable = samm_datos.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') +  ' - ' + codigoInventario as catalogo", f_str_empresaActual())
-            dataTable.TableName = "cat_catalogo"
-            s_ejecutaScriptControl("txt_listaCatalogos", dataTable, "cat_catalogo", "hCatalogo", "id", "catalogo")
+            Dim dtt_catalogos = samm_datos.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') +  ' - ' + codigoInventario as catalogo", f_str_empresaActual())
+            dtt_catalogos.TableName = "cat_catalogo"
+            s_ejecutaScriptControl("txt_listaCatalogos", dtt_catalogos, "cat_catalogo", "hCatalogo", "id", "catalogo")
         End If
     End Sub
 
@@ -2758,10 +2748,10 @@ Partial Public Class interfaces_servicio_reporte
     ''' The table must have catalogo and id columns. Binding hides the times message and the
     ''' suggestions panel.
     ''' </summary>
-    Public Sub inicializarCatalogo(ByVal a_dtt_catalogos As DataTable)
+    Public Sub inicializarCatalogo(ByVal p_dtt_catalogos As DataTable)
         cbl_catalogos.Visible = True
         lbl_tiemposMsg.Visible = False
-        cbl_catalogos.DataSource = a_dtt_catalogos
+        cbl_catalogos.DataSource = p_dtt_catalogos
         cbl_catalogos.DataTextField = "catalogo"
         cbl_catalogos.DataValueField = "id"
         cbl_catalogos.DataBind()
@@ -2785,7 +2775,7 @@ Partial Public Class interfaces_servicio_reporte
                 ' The list position in drp_tipoCatalogo is used as the catalog type id, so the
                 ' order of its items must match those ids. Both kinds of quote are stripped from
                 ' names before they reach the list or the autocomplete script.
-                Dim l_dtt_catalogos As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""'," & "''" & "),'''','') as catalogo", f_str_empresaActual)
+                Dim l_dtt_catalogos As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id_subtipoCatalogo in (select id from cat_subtipoCatalogo where id_tipoCatalogo = " & drp_tipoCatalogo.SelectedIndex & " and active = 1)", "", "id,replace(replace([catalogo],'""',''),'''','') as catalogo", f_str_empresaActual)
 
                 If l_dtt_catalogos.Rows.Count > 0 Then
                     ' Up to a_int_cantidadReg rows are shown as checkboxes, and more switch to the
@@ -2935,12 +2925,12 @@ Partial Public Class interfaces_servicio_reporte
     ''' <summary>
     ''' (Recurso Humano) Obtener los trabajees o tareas del recurso humano
     ''' </summary>
-    ''' <param name="a_bol_checks">Indica si se marcan las actividades programadas</param>
+    ''' <param name="p_bol_checks">Indica si se marcan las actividades programadas</param>
     ''' <remarks>
     ''' [DataTable.Select]          Selecciona el registro de la programación asignada 
     ''' [f_dttort_programaciones]   Obtener los registro la programaciones ejecutadas
     ''' </remarks>
-    Private Sub f_dtt_obtenerProgramadas(Optional ByVal a_bol_checks As Boolean = False)
+    Private Sub s_obtenerProgramadas(Optional ByVal p_bol_checks As Boolean = False)
         Dim dt_datos As DataTable = Nothing
         Dim l_int_prog As Integer = 0
         ' A missing or non-numeric Prog leaves 0.
@@ -2959,9 +2949,9 @@ Partial Public Class interfaces_servicio_reporte
         If dt_datos.Rows.Count > 0 Then
 
             For Each dr_row As DataRow In dt_datos.Rows
-                ' Activities are only marked when a_bol_checks is True. Otherwise the query runs
+                ' Activities are only marked when p_bol_checks is True. Otherwise the query runs
                 ' and nothing on the page changes.
-                If a_bol_checks Then
+                If p_bol_checks Then
 
                     Dim l_dtt_actividades As DataTable = sc.cat_catalogo.f_dttcat_catalogos("id=" & dr_row("id_catalogo"), "", "catalogo, codigoInventario", f_str_empresaActual)
                     If l_dtt_actividades.Rows.Count > 0 Then
@@ -3025,10 +3015,10 @@ Partial Public Class interfaces_servicio_reporte
         ' The checkbox must sit directly in a grid cell, with the chain CheckBox, cell,
         ' GridViewRow. Wrapping it in another container breaks this cast.
         Dim grdr_registro As GridViewRow = CType(CType(sender, CheckBox).Parent.Parent, GridViewRow)
-        cbl_falla_causa = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_causa"), Global.System.Web.UI.WebControls.CheckBoxList), Global.System.Web.UI.WebControls.CheckBoxList)
-        cbl_falla_efecto = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_efecto"), Global.System.Web.UI.WebControls.CheckBoxList), Global.System.Web.UI.WebControls.CheckBoxList)
-        lbl_falla_causa = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_causas"), Global.System.Web.UI.WebControls.Label), Global.System.Web.UI.WebControls.Label)
-        lbl_falla_efecto = CType(CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_efectos"), Global.System.Web.UI.WebControls.Label), Global.System.Web.UI.WebControls.Label)
+        cbl_falla_causa = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_causa"), Global.System.Web.UI.WebControls.CheckBoxList)
+        cbl_falla_efecto = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("cbl_falla_efecto"), Global.System.Web.UI.WebControls.CheckBoxList)
+        lbl_falla_causa = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_causas"), Global.System.Web.UI.WebControls.Label)
+        lbl_falla_efecto = CType(grd_falla.Rows(grdr_registro.RowIndex).FindControl("lbl_falla_efectos"), Global.System.Web.UI.WebControls.Label)
 
         If chb.Checked Then
             Dim l_dtt_analisisFallas As DataTable
@@ -3038,7 +3028,7 @@ Partial Public Class interfaces_servicio_reporte
             Dim l_int_idCatEquipo As Integer = 0
             ' An empty or non-numeric equipment id becomes 0.
             Integer.TryParse(hd_idCatEquipo.Value, l_int_idCatEquipo)
-            l_dtt_analisisFallas = sc.equ_analisisFalla.f_dttequ_analisisFallas("[id_catalogo.equipo] = " & l_int_idCatEquipo & " and " & "id_falla = " & l_int_idFallaSeleccionada, "", "id, equ_falla_falla falla, id_falla_causa, equ_falla_causa_falla, id_falla_efecto, equ_falla_efecto_falla", "")
+            l_dtt_analisisFallas = sc.equ_analisisFalla.f_dttequ_analisisFallas("[id_catalogo.equipo] = " & l_int_idCatEquipo & " and id_falla = " & l_int_idFallaSeleccionada, "", "id, equ_falla_falla falla, id_falla_causa, equ_falla_causa_falla, id_falla_efecto, equ_falla_efecto_falla", "")
             cbl_falla_causa.Visible = True
             ' Causes and effects come from the same analysis rows. A zero id means that row has no
             ' cause or no effect, so it is left out of that list.
@@ -3064,33 +3054,33 @@ Partial Public Class interfaces_servicio_reporte
         End If
     End Sub
     Protected Sub chb_grupo_CheckedChanged(sender As Object, e As EventArgs) Handles chb_grupo.CheckedChanged
-        Dim dropDown As String()
-        Dim padre As String
-        Dim nombreCookie = ""
+        Dim arr_nombrePagina As String()
+        Dim str_clavePreferencia As String
+        Dim str_valorPreferencia = ""
         ' This call both refills drp_tecnicos and returns the value saved as the preference.
-        nombreCookie = seleccionarGrupoUsuario()
+        str_valorPreferencia = seleccionarGrupoUsuario()
         Dim rutaPagina As String = HttpContext.Current.Request.Url.AbsolutePath
         ' se requiere de el arreglo nombre [nombrePagina] = Ruta de la pagina que se consulta {"Default.Desktop.aspx"}
         Dim nombrePagina = rutaPagina.Split("/")
         ' Obtiene el elemento de la posición [nombrePagina.Length -1 ] del arreglo  {Default.Desktop.aspx}	String
         Dim nombrePaginaEnvio As String = nombrePagina(nombrePagina.Length - 1)
         ' se requiere obtener la profundidad de los punto (.) de la pagina se requiere obtener {Default},{Desktop},{aspx}
-        dropDown = nombrePaginaEnvio.Split(".")
+        arr_nombrePagina = nombrePaginaEnvio.Split(".")
         ' The key is the enum name, an underscore, and the page file name up to its first dot. For
         ' example, "/x/interfaces_servicio_reporte.aspx" gives
         ' "tecnicosReporteActvidad_interfaces_servicio_reporte".
-        padre = enu_preferencias.tecnicosReporteActvidad.ToString() & "_" & dropDown(0)
-        s_guardarPreferencia(padre, nombreCookie)
+        str_clavePreferencia = enu_preferencias.tecnicosReporteActvidad.ToString() & "_" & arr_nombrePagina(0)
+        s_guardarPreferencia(str_clavePreferencia, str_valorPreferencia)
         ' The session copy of preferences is dropped after saving, so readers must cope with
         ' Nothing.
         Me.Page.Session("preferencias") = Nothing
     End Sub
     Public Function seleccionarGrupoUsuario() As String
-        Dim str_dependencia As String = ""
+        Dim str_valorPreferencia As String = ""
         Dim l_dtt_usuarios As DataTable
         If chb_grupo.Checked Then
             ' The returned value is "True," or "False," with a trailing comma.
-            str_dependencia = chb_grupo.Checked.ToString & ","
+            str_valorPreferencia = chb_grupo.Checked.ToString & ","
             Dim l_obj_usuario As New sc.seg_usuario(f_int_usuarioActual(), f_str_empresaActual)
             l_dtt_usuarios = sc.seg_usuario.f_dttseg_usuarios(" id_grupo =" & l_obj_usuario.a_int_id_grupo, "", "", f_str_empresaActual)
 
@@ -3113,12 +3103,12 @@ Partial Public Class interfaces_servicio_reporte
                 drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
 
             Else
-                Dim l_transporte_Criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
+                Dim l_str_criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
                 If a_bol_esproveedor Then
-                    l_transporte_Criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
+                    l_str_criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
                 End If
 
-                Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_transporte_Criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
+                Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_str_criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
                 drp_tecnicos.DataSource = l_dtt_tecnico
                 drp_tecnicos.DataTextField = "nombre"
                 drp_tecnicos.DataValueField = "usuario"
@@ -3126,19 +3116,19 @@ Partial Public Class interfaces_servicio_reporte
                 drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
             End If
         Else
-            Dim l_transporte_Criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
+            Dim l_str_criterio As String = "habilitado=1 and seg_cargo_estecnico=1"
             If a_bol_esproveedor Then
-                l_transporte_Criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
+                l_str_criterio &= " and id in (select distinct id_usuario from view_ter_contacto where id_tercero=" & f_int_proveedorAutenticado() & ")"
             End If
-            Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_transporte_Criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
+            Dim l_dtt_tecnico As DataTable = sc.seg_usuario.f_dttseg_usuarios(l_str_criterio, "", "  usuario+'|'+ cast(id as varchar(max)) as usuario,id,nombre", "")
             drp_tecnicos.DataSource = l_dtt_tecnico
             drp_tecnicos.DataTextField = "nombre"
             drp_tecnicos.DataValueField = "usuario"
             drp_tecnicos.DataBind()
             drp_tecnicos.Items.Insert(0, New ListItem("-Seleccione-", "0"))
-            str_dependencia = chb_grupo.Checked.ToString & ","
+            str_valorPreferencia = chb_grupo.Checked.ToString & ","
         End If
-        Return str_dependencia
+        Return str_valorPreferencia
     End Function
     Protected Sub chb_seleccionar(sender As Object, e As EventArgs)
 
@@ -3302,7 +3292,7 @@ Partial Public Class interfaces_servicio_reporte
     Private Function f_str_guardarSecciones(ByVal p_int_idReporteTecnico As Integer, ByVal p_int_idOt As Integer) As String
         Dim l_str_mensajes As String = ""
         If div_chequeo.Visible AndAlso p_int_idOt > 0 Then l_str_mensajes &= f_str_registrarchequeo(p_int_idReporteTecnico, p_int_idOt)
-        If div_sugeridos.Visible AndAlso a_dtt_catalogoSug IsNot Nothing Then l_str_mensajes &= s_agregarSugeridos(p_int_idReporteTecnico)
+        If div_sugeridos.Visible AndAlso a_dtt_catalogoSug IsNot Nothing Then l_str_mensajes &= f_str_agregarSugeridos(p_int_idReporteTecnico)
         If div_gastos.Visible AndAlso a_dtt_gastos IsNot Nothing Then
             For Each l_grd_fila As GridViewRow In grd_gastos.Rows
                 Dim l_obj_gasto As New ort_reporteTecnico_gasto(f_int_usuarioActual())
@@ -3339,7 +3329,7 @@ Partial Public Class interfaces_servicio_reporte
             Next
         End If
         For Each l_rpt As Repeater In {rpt_variables, rpt_componentes}
-            If Not l_rpt.Visible OrElse Not CType(l_rpt.Parent, Control).Visible Then Continue For
+            If Not l_rpt.Visible OrElse Not l_rpt.Parent.Visible Then Continue For
             For Each l_rpi As RepeaterItem In l_rpt.Items
                 Dim l_str_valor As String = CType(l_rpi.FindControl("txt_valor"), TextBox).Text
                 If l_str_valor = "" Then Continue For
