@@ -4,15 +4,15 @@ Partial Class servicios_img_rdrmnu
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Only a non-empty "rdr" whose "../.."-prefixed path passes f_bln_rutaLocal is followed;
         ' anything else goes to the application root.
-        If Request.QueryString("rdr") <> "" AndAlso f_bln_rutaLocal(".." & "/.." & Request.QueryString("rdr")) Then
+        If Request.QueryString("rdr") <> "" AndAlso f_bln_rutaLocal("../.." & Request.QueryString("rdr")) Then
             Dim strRutaRedirect As String
             ' The [USUARIOACTUAL] token becomes the current user's id.
             strRutaRedirect = Request.QueryString("rdr").Replace("[USUARIOACTUAL]", CStr(web.f_int_usuarioActual))
             's_guarda Preferecia
-            FormularioASPX.s_guardaPreferencia("samm_menuReciente" & ";::;" & Request.QueryString("func") & _
+            FormularioASPX.s_guardaPreferencia("samm_menuReciente;::;" & Request.QueryString("func") & _
                                       ";::;#" & Request.QueryString("col") & _
-                                       ";::;" & ".." & "/.." & strRutaRedirect, web.f_int_usuarioActual.ToString)
-            Response.Redirect(".." & "/.." & strRutaRedirect)
+                                       ";::;../.." & strRutaRedirect, web.f_int_usuarioActual.ToString)
+            Response.Redirect("../.." & strRutaRedirect)
         Else
             Response.Redirect("~/")
         End If
