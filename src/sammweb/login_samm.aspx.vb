@@ -14,10 +14,10 @@ Partial Class images_login_samm
     End Enum
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim enu_imagen As enu_imagen
+        Dim l_enu_imagen As enu_imagen
         ' "k" must convert to an integer.
-        enu_imagen = CType(CInt(Request.QueryString("k")), enu_imagen)
-        s_seleccionarImagen(enu_imagen)
+        l_enu_imagen = CType(CInt(Request.QueryString("k")), enu_imagen)
+        s_seleccionarImagen(l_enu_imagen)
 
     End Sub
 
