@@ -23,7 +23,7 @@ Partial Class forms_general_auditoria
     Implements System.Web.SessionState.IRequiresSessionState
 
     'Declaracion variables sesion
-    Private t_i_sesion As ISesionUsuario = FabricaSesionUsuario.obtenerSesion("")
+    Private m_i_sesion As ISesionUsuario = FabricaSesionUsuario.obtenerSesion("")
 
     Protected Sub Page_Init1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         If Not IsPostBack Then
@@ -81,7 +81,7 @@ Partial Class forms_general_auditoria
             li_automatico = New ListItem(f_str_textoDesdeArchivoRecurso("res_controles", "resBusqueda"), 1)
             li_automatico.Selected = True
             rdb_tipoBusqueda.Items.Add(li_automatico)
-            lbl_numeroSesiones.Text = f_str_textoDesdeArchivoRecurso("res_etiquetas", "numeroderegistros") & " " & t_i_sesion.f_int_obtenerCantidadRegistros()
+            lbl_numeroSesiones.Text = f_str_textoDesdeArchivoRecurso("res_etiquetas", "numeroderegistros") & " " & m_i_sesion.f_int_obtenerCantidadRegistros()
             lnk_depurar.Text = f_str_textoDesdeArchivoRecurso("res_etiquetas", "gestionarSesiones")
 
         End If
@@ -91,7 +91,7 @@ Partial Class forms_general_auditoria
     ''' <summary>
     ''' Retorna el filtro que se aplicara al select.
     ''' </summary>
-    Function f_str_filltro() As String
+    Function f_str_filtro() As String
 
         Dim lstr_filtro As String
 
@@ -112,9 +112,9 @@ Partial Class forms_general_auditoria
 
         lstr_listaComas = f_str_campoToComas(tablas.f_dtt_tablas(TriState.UseDefault), "tabla")
         Dim tabla_resultados As DataTable = Nothing
-        Dim tabla_resultados_eliminacion As DataTable
+        Dim tabla_resultados_todas As DataTable
         Dim lstr_tabla_consulta As String = ""
-        tabla_resultados_eliminacion = New DataTable
+        tabla_resultados_todas = New DataTable
         If drd_tablas.SelectedIndex = drd_tablas.Items.Count - 1 Then
 
             tabla_resultados = New DataTable
@@ -132,7 +132,7 @@ Partial Class forms_general_auditoria
             For Each lstr_tabla In lstr_listaComas.Split(",")
 
 
-                Dim tablaTempoparl As DataTable = Nothing
+                Dim tablaTemporal As DataTable = Nothing
                 Dim lstr_where As String = p_str_filtro
                 Dim tabla As String = lstr_tabla
                 tabla = "[" & lstr_tabla & "]"
@@ -140,71 +140,71 @@ Partial Class forms_general_auditoria
                 Select Case rdb_tipoOperacion.SelectedIndex
                     Case 0
 
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 0, txt_descripcion.Text)
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 0, txt_descripcion.Text)
 
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "adicion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
 
                     Case 1
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 1, txt_descripcion.Text)
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 1, txt_descripcion.Text)
 
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "edicion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
                     Case 2
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 2, txt_descripcion.Text)
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 2, txt_descripcion.Text)
 
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "eliminacion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
                     Case 3
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 0, txt_descripcion.Text)
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 0, txt_descripcion.Text)
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "adicion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
 
-                        tabla_resultados_eliminacion.Merge(tablaTempoparl)
+                        tabla_resultados_todas.Merge(tablaTemporal)
 
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 1, txt_descripcion.Text)
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 1, txt_descripcion.Text)
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "edicion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
 
-                        tabla_resultados_eliminacion.Merge(tablaTempoparl)
+                        tabla_resultados_todas.Merge(tablaTemporal)
 
-                        tablaTempoparl = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 2, txt_descripcion.Text)
-                        For Each dtr_filaFiltroMac As DataRow In tablaTempoparl.Rows
+                        tablaTemporal = samm_logica.Auditoria.f_dtt_obtenerResultados(lstr_where, lstr_tabla, 2, txt_descripcion.Text)
+                        For Each dtr_filaFiltroMac As DataRow In tablaTemporal.Rows
                             dtr_filaFiltroMac("tabla") = f_str_textoDesdeArchivoRecurso("res_tituloPagina", "forms_" & lstr_tabla.Replace(".", "_"))
                             dtr_filaFiltroMac("tipoOperacion") = f_str_textoDesdeArchivoRecurso("res_controles", "eliminacion")
                             dtr_filaFiltroMac("tablaconsulta") = lstr_tabla
                         Next
 
-                        tabla_resultados_eliminacion.Merge(tablaTempoparl)
+                        tabla_resultados_todas.Merge(tablaTemporal)
 
-                        If tabla_resultados_eliminacion.Rows.Count > 100 Then
-                            Return tabla_resultados_eliminacion
+                        If tabla_resultados_todas.Rows.Count > 100 Then
+                            Return tabla_resultados_todas
                         End If
                 End Select
                 If tabla_resultados.Rows.Count < 100 Then
-                    tabla_resultados.Merge(tablaTempoparl)
+                    tabla_resultados.Merge(tablaTemporal)
                 Else
                     Return tabla_resultados
                 End If
             Next
 
             If rdb_tipoOperacion.SelectedIndex = 3 Then
-                Return tabla_resultados_eliminacion
+                Return tabla_resultados_todas
             End If
 
             Return tabla_resultados
@@ -317,7 +317,7 @@ Partial Class forms_general_auditoria
         If rdb_tipoBusqueda.SelectedIndex = 1 Then
             Dim tabla_resultados As New DataTable
 
-            tabla_resultados = f_dtt_Consultar(f_str_filltro)
+            tabla_resultados = f_dtt_Consultar(f_str_filtro)
 
 
             tabla_resultados.Columns.Add("fechaMovimiento", GetType(Date))
@@ -366,16 +366,16 @@ Partial Class forms_general_auditoria
                 dtv_dataView.RowFilter = "identificador>0"
             End If
 
-            Dim colum_file As DataControlField = Nothing
+            Dim obj_columna As DataControlField = Nothing
 
-            For Each colum_file In grd_resultados.Columns
-                If colum_file.GetType().ToString() = "System.Web.UI.WebControls.BoundField" Then
+            For Each obj_columna In grd_resultados.Columns
+                If obj_columna.GetType().ToString() = "System.Web.UI.WebControls.BoundField" Then
                     Dim compara As String = ""
-                    compara = f_str_textoDesdeArchivoRecurso("res_nombreColumna", colum_file.HeaderText)
+                    compara = f_str_textoDesdeArchivoRecurso("res_nombreColumna", obj_columna.HeaderText)
                     If compara.Contains("nombreColumna.") Then
-                        colum_file.HeaderText = f_str_textoDesdeArchivoRecurso("res_nombreColumna", colum_file.HeaderText).Split(".")(1)
+                        obj_columna.HeaderText = f_str_textoDesdeArchivoRecurso("res_nombreColumna", obj_columna.HeaderText).Split(".")(1)
                     Else
-                        colum_file.HeaderText = f_str_textoDesdeArchivoRecurso("res_nombreColumna", colum_file.HeaderText)
+                        obj_columna.HeaderText = f_str_textoDesdeArchivoRecurso("res_nombreColumna", obj_columna.HeaderText)
                     End If
 
                 End If
@@ -393,7 +393,7 @@ Partial Class forms_general_auditoria
                 lbk_exportar.Visible = True
                 lbk_exportar.OnClientClick = "javascript: window.open('../../forms/general/exportarDatos.aspx?" & IIf(Not txt_descripcion.Text = "", "desc=" & HttpUtility.UrlEncode(txt_descripcion.Text).Replace("'", "%27") & "&", "") & "au=" & rdb_tipoBusqueda.SelectedValue & "&" & _
                                              "op=" & rdb_tipoOperacion.SelectedIndex & "&tbl=" & IIf(drd_tablas.SelectedIndex = drd_tablas.Items.Count - 1, "T", drd_tablas.SelectedValue) & "&" & _
-                                             "f=" & f_str_filltro().Replace("'%", "alt_491").Replace("%'", "alt_492").Replace("'", "alt_39") & "','_blank');return false;"
+                                             "f=" & f_str_filtro().Replace("'%", "alt_491").Replace("%'", "alt_492").Replace("'", "alt_39") & "','_blank');return false;"
             Else
                 lbk_exportar.Visible = False
             End If
@@ -430,7 +430,7 @@ Partial Class forms_general_auditoria
                 lbk_exportar.Visible = True
                 lbk_exportar.OnClientClick = "javascript: window.open('../../forms/general/exportarDatos.aspx?" & "au=" & rdb_tipoBusqueda.SelectedValue & "&" & _
                                              "op=" & rdb_tipoOperacion.SelectedIndex & "&tbl=" & IIf(drd_tablas.SelectedIndex = drd_tablas.Items.Count - 1, "T", drd_tablas.SelectedValue) & "&" & _
-                                             "f=" & f_str_filltro().Replace("'%", "alt_491").Replace("%'", "alt_492").Replace("'", "alt_39") & "','_blank');return false;"
+                                             "f=" & f_str_filtro().Replace("'%", "alt_491").Replace("%'", "alt_492").Replace("'", "alt_39") & "','_blank');return false;"
             Else
                 lbk_exportar.Visible = False
             End If
@@ -439,7 +439,7 @@ Partial Class forms_general_auditoria
 
     End Sub
 
-    Protected Sub rdb_sesiones_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdb_tipoBusqueda.SelectedIndexChanged
+    Protected Sub rdb_tipoBusqueda_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdb_tipoBusqueda.SelectedIndexChanged
 
         If rdb_tipoBusqueda.SelectedIndex = 0 Then
             fec_desde.a_bln_obligatorio = False
@@ -455,9 +455,9 @@ Partial Class forms_general_auditoria
     Protected Sub gri_sesionActiva_RowDataBound(ByVal sender As Object, ByVal e As GridViewRowEventArgs) Handles gri_sesionActiva.RowDataBound
 
         If e.Row.RowType = DataControlRowType.DataRow Then
-            Dim btq_cancelarBusqueda As controles.BotonImagen = CType(e.Row.FindControl("bti_cerrarSesion"), controles.BotonImagen)
+            Dim btiCerrarSesion As controles.BotonImagen = CType(e.Row.FindControl("bti_cerrarSesion"), controles.BotonImagen)
 
-            btq_cancelarBusqueda.CommandArgument = e.Row.RowIndex()
+            btiCerrarSesion.CommandArgument = e.Row.RowIndex()
         End If
     End Sub
 
@@ -501,7 +501,7 @@ Partial Class forms_general_auditoria
     Protected Sub lnk_depurar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnk_depurar.Click
         lbl_mensaje.Text = String.Empty
         Try
-            t_i_sesion.s_depurarSesiones()
+            m_i_sesion.s_depurarSesiones()
             lbl_mensaje.Text = f_str_textoDesdeArchivoRecurso("res_mensajes", "depuracionExitosa")
             lbl_mensaje.Visible = True
         Catch ex As Exception
