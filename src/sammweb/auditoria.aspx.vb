@@ -315,7 +315,7 @@ Partial Class forms_general_auditoria
         td_res.Visible = False
         gri_sesionActiva.Visible = False
         If rdb_tipoBusqueda.SelectedIndex = 1 Then
-            Dim tabla_resultados As New DataTable
+            Dim tabla_resultados As DataTable
 
             tabla_resultados = f_dtt_Consultar(f_str_filtro)
 
@@ -472,8 +472,8 @@ Partial Class forms_general_auditoria
         identificacion = miBoton.CommandArgument
         mi_sesionactiva = Session.SessionID
         ldtt_sesiones = seg_sesion.f_dttseg_sesiones("sesion='" & mi_sesionactiva & "'", "", "id", f_str_empresaActual("seg_sesion"))
-        If ldtt_sesiones.Rows.Count > 0 AndAlso CType(gri_sesionActiva.Rows(identificacion).FindControl(("lbl_id_sesion")), Label).Text <> ldtt_sesiones.Rows(0).Item("id") Then
-            s_cerrarSesionBD(CType(gri_sesionActiva.Rows(identificacion).FindControl(("lbl_id_sesion")), Label).Text)
+        If ldtt_sesiones.Rows.Count > 0 AndAlso CType(gri_sesionActiva.Rows(identificacion).FindControl("lbl_id_sesion"), Label).Text <> ldtt_sesiones.Rows(0).Item("id") Then
+            s_cerrarSesionBD(CType(gri_sesionActiva.Rows(identificacion).FindControl("lbl_id_sesion"), Label).Text)
             s_consultar()
         End If
 
@@ -492,7 +492,7 @@ Partial Class forms_general_auditoria
     Protected Sub grd_resultados_RowCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewCommandEventArgs) Handles grd_resultados.RowCommand
         ' "Restaurar". Accion disparada al presionar el boton imagen restaurar
         If e.CommandName <> "Page" Then
-            s_restaurar(e.CommandArgument.ToString().Split("|")(0), e.CommandArgument.ToString().Split("|")(1).ToString())
+            s_restaurar(e.CommandArgument.ToString().Split("|")(0), e.CommandArgument.ToString().Split("|")(1))
             s_consultar()
         End If
 
