@@ -97,8 +97,8 @@ Public Class ayuda_indice_ayuda
     Sub s_buscarPalabraClave(ByVal p_str As String)
 
         Dim ls_str_path As String = Me.Server.MapPath("~/ayuda/") & CultureInfo.CurrentCulture.Name
-        Dim lstr_stoArchvos(System.IO.Directory.GetFiles(ls_str_path).Length) As String
-        Dim lstr_exepcion(100) As String
+        Dim lstr_contenidoArchivos(System.IO.Directory.GetFiles(ls_str_path).Length) As String
+        Dim lstr_palabras(100) As String
         Dim i As Integer
 
         Dim lint_contadorArchivos As Integer = 0
@@ -111,25 +111,25 @@ Public Class ayuda_indice_ayuda
 
             'cargo los archivos en memoria
             For Each archivo As String In System.IO.Directory.GetFiles(ls_str_path)
-                lstr_stoArchvos(lint_contadorArchivos) = My.Computer.FileSystem.ReadAllText(archivo)
+                lstr_contenidoArchivos(lint_contadorArchivos) = My.Computer.FileSystem.ReadAllText(archivo)
                 lint_contadorArchivos += 1
             Next
 
             'actualizo el grid
-            grid.DataSource = Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_stoArchvos, p_str, f_str_sitioWeb)
+            grid.DataSource = Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_contenidoArchivos, p_str, f_str_sitioWeb)
             grid.DataBind()
 
         Else
 
 
-            If lstr_exepcion.Length > (p_str.Length) Then
+            If lstr_palabras.Length > p_str.Length Then
 
                 'pregunto si es mas de una palabra
-                Dim lint_cantidadpalabras As Integer = buscarnumeropalabras(lstr_exepcion, p_str)
+                Dim lint_cantidadpalabras As Integer = buscarnumeropalabras(lstr_palabras, p_str)
                 'proceso para buscar
                 'cargo los archivos en memoria
                 For Each archivo As String In System.IO.Directory.GetFiles(ls_str_path)
-                    lstr_stoArchvos(lint_contadorArchivos) = My.Computer.FileSystem.ReadAllText(archivo)
+                    lstr_contenidoArchivos(lint_contadorArchivos) = My.Computer.FileSystem.ReadAllText(archivo)
                     lint_contadorArchivos += 1
                 Next
 
@@ -137,9 +137,9 @@ Public Class ayuda_indice_ayuda
                 For i = 0 To lint_cantidadpalabras - 1
 
                     If ldtt_resultados Is Nothing Then
-                        ldtt_resultados = Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_stoArchvos, lstr_exepcion(i), f_str_sitioWeb)
+                        ldtt_resultados = Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_contenidoArchivos, lstr_palabras(i), f_str_sitioWeb)
                     Else
-                        ldtt_resultados.Merge(Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_stoArchvos, lstr_exepcion(i), f_str_sitioWeb))
+                        ldtt_resultados.Merge(Ayuda.f_str_buscar(System.IO.Directory.GetFiles(ls_str_path), lstr_contenidoArchivos, lstr_palabras(i), f_str_sitioWeb))
                     End If
 
                 Next
@@ -150,19 +150,19 @@ Public Class ayuda_indice_ayuda
 
                 'inserto el criterio de busqueda en las diferentes tablas
 
-                Dim valoranior As String = ""
+                Dim valorAnterior As String = ""
                 i = 0
 
                 Do While i < ldtt_nuevo.Rows.Count
                     Dim ldrr_fila As DataRow
                     If ldtt_nuevo.Rows(i)("valorancore").GetType.ToString <> "System.DBNull" Then
 
-                        If valoranior <> ldtt_nuevo.Rows(i)("valorancore") Then
+                        If valorAnterior <> ldtt_nuevo.Rows(i)("valorancore") Then
                             'inserto el criterio de busqueda'
                             ldrr_fila = ldtt_nuevo.NewRow
-                            valoranior = ldtt_nuevo.Rows(i)("valorancore")
+                            valorAnterior = ldtt_nuevo.Rows(i)("valorancore")
                             ldrr_fila("textobuscar") = ""
-                            ldrr_fila("valorancore") = valoranior
+                            ldrr_fila("valorancore") = valorAnterior
                             ldtt_nuevo.Rows.InsertAt(ldrr_fila, i)
                             i += 1
                         End If
@@ -360,20 +360,20 @@ Public Class ayuda_indice_ayuda
 
         Dim contador As Integer
         Dim posicion As Integer
-        Dim bbc As Boolean
+        Dim continuar As Boolean
         Dim i As Integer
 
         p_str = p_str.TrimStart(" "c)
         p_str = p_str.TrimEnd(" "c)
 
-        bbc = True
+        continuar = True
         i = 0
-        Do While bbc
+        Do While continuar
             posicion = p_str.IndexOf(" ")
             If posicion = -1 Then
                 p_arreglo(i) = p_str
                 i = i + 1
-                bbc = False
+                continuar = False
             Else
 
                 p_arreglo(i) = p_str.Substring(0, p_str.IndexOf(" "))
