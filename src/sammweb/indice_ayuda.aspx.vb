@@ -358,7 +358,6 @@ Public Class ayuda_indice_ayuda
 
     Function buscarnumeropalabras(ByRef p_arreglo() As String, ByVal p_str As String) As Integer
 
-        Dim contador As Integer
         Dim posicion As Integer
         Dim continuar As Boolean
         Dim i As Integer
@@ -383,9 +382,8 @@ Public Class ayuda_indice_ayuda
             End If
 
         Loop
-        contador = i
 
-        Return contador
+        Return i
     End Function
 
 
