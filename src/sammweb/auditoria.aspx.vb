@@ -39,7 +39,7 @@ Partial Class forms_general_auditoria
 
         If (Not IsPostBack) Then
 
-            Dim li_automatico As ListItem
+            Dim li_tipoBusqueda As ListItem
             Dim dtt_tabla As DataTable = tablas.f_dtt_tablas(TriState.UseDefault)
             dtt_tabla.Columns.Add("texto")
             For Each dtr_fila As DataRow In dtt_tabla.Rows
@@ -74,13 +74,13 @@ Partial Class forms_general_auditoria
             lbk_exportar.Visible = False
 
 
-            li_automatico = New ListItem(f_str_textoDesdeArchivoRecurso("res_controles", "sesionesActivas"), 0)
-            li_automatico.Selected = False
-            rdb_tipoBusqueda.Items.Add(li_automatico)
+            li_tipoBusqueda = New ListItem(f_str_textoDesdeArchivoRecurso("res_controles", "sesionesActivas"), 0)
+            li_tipoBusqueda.Selected = False
+            rdb_tipoBusqueda.Items.Add(li_tipoBusqueda)
 
-            li_automatico = New ListItem(f_str_textoDesdeArchivoRecurso("res_controles", "resBusqueda"), 1)
-            li_automatico.Selected = True
-            rdb_tipoBusqueda.Items.Add(li_automatico)
+            li_tipoBusqueda = New ListItem(f_str_textoDesdeArchivoRecurso("res_controles", "resBusqueda"), 1)
+            li_tipoBusqueda.Selected = True
+            rdb_tipoBusqueda.Items.Add(li_tipoBusqueda)
             lbl_numeroSesiones.Text = f_str_textoDesdeArchivoRecurso("res_etiquetas", "numeroderegistros") & " " & m_i_sesion.f_int_obtenerCantidadRegistros()
             lnk_depurar.Text = f_str_textoDesdeArchivoRecurso("res_etiquetas", "gestionarSesiones")
 
