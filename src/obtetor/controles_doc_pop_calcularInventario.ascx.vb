@@ -3,7 +3,6 @@ Imports System.Data
 Imports samm_web
 Imports capadatos
 Imports capadatos.samm_datos
-Imports samm
 Imports System.Web.UI.WebControls
 
 ''' <summary>
