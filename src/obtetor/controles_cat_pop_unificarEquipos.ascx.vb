@@ -7,7 +7,6 @@ Imports System.Web.Profile
 
 Imports samm_logica
 Imports samm_controles
-Imports samm_info
 
 ''' <summary>
 ''' Clase que representa el componente controles_cat_pop_unificarEquipos
