@@ -59,8 +59,8 @@ Public Class controles_doc_pop_calcularInventario
             ' it reads as 0.
             Return Me.ViewState("m_int_idDocumento")
         End Get
-        Set(ByVal con_idConsignacion As Integer)
-            Me.ViewState("m_int_idDocumento") = con_idConsignacion
+        Set(ByVal p_int_valor As Integer)
+            Me.ViewState("m_int_idDocumento") = p_int_valor
         End Set
     End Property
 
