@@ -53,7 +53,7 @@ Public Class controles_doc_pop_calcularInventario
     '''<summary>
     '''se utiliza para almacenar en el viewstate el valor de la clave del registro a trabajar
     '''</summary>
-    Public Property m_int_idDocumento() As Integer
+    Public Property a_int_idDocumento() As Integer
         Get
             ' The document id is kept in ViewState so it survives postbacks. If it was never set,
             ' it reads as 0.
@@ -69,11 +69,11 @@ Public Class controles_doc_pop_calcularInventario
     ''' </summary>
     Public Overrides Sub s_establecerParametro(ByVal p_str As String)
         'obtener id recibido desde la pagina de definicion del componente
-        m_int_idDocumento = p_str
+        a_int_idDocumento = p_str
 
         MyBase.s_establecerParametro(p_str)
         a_obj_pop.a_str_parametro = p_str
-        ' The grid queries filter by m_int_idDocumento, so it must be set before loading.
+        ' The grid queries filter by a_int_idDocumento, so it must be set before loading.
         s_funcionCargarGrilla()
     End Sub
 
@@ -81,7 +81,7 @@ Public Class controles_doc_pop_calcularInventario
     ''' Le carga los datos a la grilla
     ''' </summary>
     Public Sub s_funcionCargarGrilla()
-        Dim dtt_doc_itemdocumento As DataTable = doc_itemDocumento.f_dttdoc_itemDocumentos("active = 1  and id_documento=" & m_int_idDocumento, "", "", web.f_str_empresaActual)
+        Dim dtt_doc_itemdocumento As DataTable = doc_itemDocumento.f_dttdoc_itemDocumentos("active = 1  and id_documento=" & a_int_idDocumento, "", "", web.f_str_empresaActual)
         dtt_doc_itemdocumento.Columns.Add(New DataColumn("cantidad_ajuste", GetType(Integer)))
         dtt_doc_itemdocumento.Columns("cantidad_ajuste").DefaultValue = 0
         grv_programacion.DataSource = dtt_doc_itemdocumento
@@ -102,7 +102,7 @@ Public Class controles_doc_pop_calcularInventario
             lbl_mensaje = CType(fil.FindControl("lbl_mensaje"), Label)
             lbl_id = CType(fil.FindControl("lbl_id"), Label)
             Dim doc_itemDocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
-            Dim dtt_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & m_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+            Dim dtt_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
             ' The query returns warehouse rows for every catalog in the document. This filter
             ' keeps only the current item's catalog.
             dtt_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemDocumentoTemp.a_int_id_catalogo
@@ -154,7 +154,7 @@ Public Class controles_doc_pop_calcularInventario
                 Dim dtt_cat_cat_bod As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & doc_itemdocumentoTemp.a_int_id_catalogo, "", "", samm_web.web.f_str_empresaActual)
                 ' Unlike the grid load, this query also selects id, which is needed below to load
                 ' each warehouse record.
-                Dim dtt_cat_cat_bod2 As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & m_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+                Dim dtt_cat_cat_bod2 As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
                 dtt_cat_cat_bod2.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
                 If dtt_cat_cat_bod2.Count > 0 Then
                     lbl_mensaje.Visible = False
