@@ -133,7 +133,7 @@ Public Class controles_doc_pop_calcularInventario
     ''' quantity from planned to executed on the item and writes the outcome to the row's message.
     ''' </summary>
     Protected Sub bti_aceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles bti_aceptar.Click
-        Dim cantitadAjuste As Double
+        Dim l_dbl_cantidadAjuste As Double
         Dim lbl_cantidadAjuste As Label
         Dim txt_cantidadPlaneado As TextBox
         Dim lbl_cantidadPlaneada As Label
@@ -159,14 +159,14 @@ Public Class controles_doc_pop_calcularInventario
                 If dtt_cat_cat_bod2.Count > 0 Then
                     lbl_mensaje.Visible = False
                     If dtt_cat_cat_bod2(0)("id_bodega") > 0 Then
-                        cantitadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                        lbl_cantidadAjuste.Text = cantitadAjuste
+                        l_dbl_cantidadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                        lbl_cantidadAjuste.Text = l_dbl_cantidadAjuste
                         ' A negative entry is rejected before the range check, so no stock or item
                         ' values change.
                         If Convert.ToDouble(txt_cantidadPlaneado.Text) < 0 Then
                             lbl_mensaje.Visible = True
                             lbl_mensaje.Text = "La cantidad ejecutada no puede ser negativa"
-                        ElseIf cantitadAjuste >= 0 Then
+                        ElseIf l_dbl_cantidadAjuste >= 0 Then
                             ' Only the first warehouse row of this item's catalog, the one whose
                             ' id_bodega was checked above, has its existencia reduced by the executed
                             ' quantity. The item is updated in the same transaction, so both are saved
@@ -209,8 +209,8 @@ Public Class controles_doc_pop_calcularInventario
                     Else
                         ' Without a warehouse, the adjustment is still shown, but nothing is
                         ' saved.
-                        cantitadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                        lbl_cantidadAjuste.Text = cantitadAjuste
+                        l_dbl_cantidadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                        lbl_cantidadAjuste.Text = l_dbl_cantidadAjuste
                         lbl_mensaje.Visible = True
                         lbl_mensaje.Text = "No tiene bodega el catalogo"
                     End If
