@@ -137,7 +137,7 @@ Public Class controles_doc_pop_calcularInventario
         Dim lbl_cantidadAjuste As Label
         Dim txt_cantidadPlaneado As TextBox
         Dim lbl_cantidadPlaneada As Label
-        Dim lbl_string As String
+        Dim l_str_resultado As String
         Dim lbl_id As Label
         Dim lbl_mensaje As Label
         For Each fil As GridViewRow In grv_programacion.Rows
@@ -146,7 +146,7 @@ Public Class controles_doc_pop_calcularInventario
             lbl_cantidadPlaneada = CType(fil.FindControl("lbl_cantidadPlaneada"), Label)
             lbl_id = CType(fil.FindControl("lbl_id"), Label)
             lbl_mensaje = CType(fil.FindControl("lbl_mensaje"), Label)
-            lbl_string = ""
+            l_str_resultado = ""
             ' Rows with an empty quantity are skipped, and their message stays as it was.
             If txt_cantidadPlaneado.Text <> "" Then
                 Dim doc_itemdocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
@@ -176,29 +176,29 @@ Public Class controles_doc_pop_calcularInventario
                             For i As Long = 0 To 0
                                 cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtt_cat_cat_bod2(i)("id"), samm_web.web.f_str_empresaActual)
                                 cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                lbl_string = cat_catalogo_bodega.f_strActualizar(l_tra)
+                                l_str_resultado = cat_catalogo_bodega.f_strActualizar(l_tra)
                             Next
                             ' The item is updated only when the warehouse update returned an empty
                             ' string, which this code treats as success. Any other text is shown
                             ' as the row message.
-                            If lbl_string = "" Then
+                            If l_str_resultado = "" Then
                                 ' Executed and planned quantities move by the same amount, so
                                 ' their sum stays constant. For example, executed 2, planned 10
                                 ' and an entry of 3 give executed 5 and planned 7.
                                 doc_itemdocumentoTemp.a_dbl_cantidadEjecutado = doc_itemdocumentoTemp.a_dbl_cantidadEjecutado + Convert.ToDouble(txt_cantidadPlaneado.Text)
                                 doc_itemdocumentoTemp.a_dbl_cantidadPlaneado = doc_itemdocumentoTemp.a_dbl_cantidadPlaneado - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                lbl_string = doc_itemdocumentoTemp.f_strActualizar(l_tra)
-                                If lbl_string = "" Then
+                                l_str_resultado = doc_itemdocumentoTemp.f_strActualizar(l_tra)
+                                If l_str_resultado = "" Then
                                     l_tra.Commit()
                                     lbl_mensaje.Visible = True
                                     lbl_mensaje.Text = "se actualizo valores en bodega y items"
                                 Else
                                     lbl_mensaje.Visible = True
-                                    lbl_mensaje.Text = lbl_string
+                                    lbl_mensaje.Text = l_str_resultado
                                 End If
                             Else
                                 lbl_mensaje.Visible = True
-                                lbl_mensaje.Text = lbl_string
+                                lbl_mensaje.Text = l_str_resultado
                             End If
                             ' Closed without Commit, the connection rolls back what was written.
                             l_cnn.Dispose()
