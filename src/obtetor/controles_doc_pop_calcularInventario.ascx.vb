@@ -102,14 +102,14 @@ Public Class controles_doc_pop_calcularInventario
             lbl_mensaje = CType(fil.FindControl("lbl_mensaje"), Label)
             lbl_id = CType(fil.FindControl("lbl_id"), Label)
             Dim doc_itemDocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
-            Dim dtt_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+            Dim dtv_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
             ' The query returns warehouse rows for every catalog in the document. This filter
             ' keeps only the current item's catalog.
-            dtt_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemDocumentoTemp.a_int_id_catalogo
-            If dtt_cat_cat_bod.Count > 0 Then
+            dtv_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemDocumentoTemp.a_int_id_catalogo
+            If dtv_cat_cat_bod.Count > 0 Then
                 ' An id_bodega of 0 counts as no warehouse. Only the first matching row is
                 ' checked.
-                If dtt_cat_cat_bod(0)("id_bodega") = 0 Then
+                If dtv_cat_cat_bod(0)("id_bodega") = 0 Then
                     lbl_mensaje.Visible = True
                     lbl_mensaje.Text = "No tiene bodega el catalogo"
                     txt_cantidadPlaneado.Enabled = False
@@ -154,11 +154,11 @@ Public Class controles_doc_pop_calcularInventario
                 Dim dtt_cat_cat_bod As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & doc_itemdocumentoTemp.a_int_id_catalogo, "", "", samm_web.web.f_str_empresaActual)
                 ' Unlike the grid load, this query also selects id, which is needed below to load
                 ' each warehouse record.
-                Dim dtt_cat_cat_bod2 As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
-                dtt_cat_cat_bod2.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
-                If dtt_cat_cat_bod2.Count > 0 Then
+                Dim dtv_cat_cat_bod As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+                dtv_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
+                If dtv_cat_cat_bod.Count > 0 Then
                     lbl_mensaje.Visible = False
-                    If dtt_cat_cat_bod2(0)("id_bodega") > 0 Then
+                    If dtv_cat_cat_bod(0)("id_bodega") > 0 Then
                         l_dbl_cantidadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
                         lbl_cantidadAjuste.Text = l_dbl_cantidadAjuste
                         ' A negative entry is rejected before the range check, so no stock or item
@@ -174,7 +174,7 @@ Public Class controles_doc_pop_calcularInventario
                             Dim l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir()
                             Dim l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
                             For i As Long = 0 To 0
-                                cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtt_cat_cat_bod2(i)("id"), samm_web.web.f_str_empresaActual)
+                                cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(i)("id"), samm_web.web.f_str_empresaActual)
                                 cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
                                 l_str_resultado = cat_catalogo_bodega.f_strActualizar(l_tra)
                             Next
