@@ -153,7 +153,7 @@ Public Class controles_doc_pop_calcularInventario
                 Dim cat_catalogo_bodega As samm_datos.cat_catalogo_bodega
                 Dim dtt_cat_cat_bod As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & doc_itemdocumentoTemp.a_int_id_catalogo, "", "", samm_web.web.f_str_empresaActual)
                 ' Unlike the grid load, this query also selects id, which is needed below to load
-                ' each warehouse record.
+                ' the warehouse record.
                 Dim dtv_cat_cat_bod As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
                 dtv_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
                 If dtv_cat_cat_bod.Count > 0 Then
@@ -173,11 +173,9 @@ Public Class controles_doc_pop_calcularInventario
                             ' or neither is.
                             Dim l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir()
                             Dim l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
-                            For i As Long = 0 To 0
-                                cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(i)("id"), samm_web.web.f_str_empresaActual)
-                                cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                l_str_resultado = cat_catalogo_bodega.f_strActualizar(l_tra)
-                            Next
+                            cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(0)("id"), samm_web.web.f_str_empresaActual)
+                            cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                            l_str_resultado = cat_catalogo_bodega.f_strActualizar(l_tra)
                             ' The item is updated only when the warehouse update returned an empty
                             ' string, which this code treats as success. Any other text is shown
                             ' as the row message.
