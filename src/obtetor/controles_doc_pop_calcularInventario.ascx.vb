@@ -150,7 +150,7 @@ Public Class controles_doc_pop_calcularInventario
             ' Rows with an empty quantity are skipped, and their message stays as it was.
             If txt_cantidadPlaneado.Text <> "" Then
                 Dim doc_itemdocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
-                Dim cat_catalogo_bodega As samm_datos.cat_catalogo_bodega
+                Dim l_obj_catalogoBodega As samm_datos.cat_catalogo_bodega
                 Dim dtt_cat_cat_bod As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & doc_itemdocumentoTemp.a_int_id_catalogo, "", "", samm_web.web.f_str_empresaActual)
                 ' Unlike the grid load, this query also selects id, which is needed below to load
                 ' the warehouse record.
@@ -173,9 +173,9 @@ Public Class controles_doc_pop_calcularInventario
                             ' or neither is.
                             Dim l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir()
                             Dim l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
-                            cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(0)("id"), samm_web.web.f_str_empresaActual)
-                            cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                            l_str_resultado = cat_catalogo_bodega.f_strActualizar(l_tra)
+                            l_obj_catalogoBodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(0)("id"), samm_web.web.f_str_empresaActual)
+                            l_obj_catalogoBodega.a_dbl_existencia = l_obj_catalogoBodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                            l_str_resultado = l_obj_catalogoBodega.f_strActualizar(l_tra)
                             ' The item is updated only when the warehouse update returned an empty
                             ' string, which this code treats as success. Any other text is shown
                             ' as the row message.
