@@ -12,7 +12,7 @@ Partial Class controles_doc_pop_asignaTempario
     Inherits Componente
 
 
-    Dim a_dtt_documentotempario As DataTable
+    Dim m_dtt_documentoTempario As DataTable
 
 
 #Region "métodos sobrecargados"
@@ -25,14 +25,14 @@ Partial Class controles_doc_pop_asignaTempario
         ' A non-numeric parameter leaves the id at 0, so the query runs with id_documento=0 and
         ' shows no error.
         Integer.TryParse(p_str, li_idDocumento)
-        a_dtt_documentotempario = samm_datos.doc_documento_catalogo_tempario.f_dttdoc_documento_catalogo_temparios("id_documento=" & li_idDocumento, "", "id,active,[cat_catalogo.tempario_catalogo.tempario] as tempario", web.f_str_empresaActual("doc_documento_catalogo.tempario"))
+        m_dtt_documentoTempario = samm_datos.doc_documento_catalogo_tempario.f_dttdoc_documento_catalogo_temparios("id_documento=" & li_idDocumento, "", "id,active,[cat_catalogo.tempario_catalogo.tempario] as tempario", web.f_str_empresaActual("doc_documento_catalogo.tempario"))
         ' The Int16 counter makes CShort overflow past 32768 rows. An empty table skips the loop.
-        For li_int = 0 To CShort(a_dtt_documentotempario.Rows.Count - 1)
+        For li_int = 0 To CShort(m_dtt_documentoTempario.Rows.Count - 1)
             lit_ = New ListItem
-            lit_.Text = CType(a_dtt_documentotempario.Rows.Item(li_int).Item("tempario"), String)
-            lit_.Selected = CType(a_dtt_documentotempario.Rows.Item(li_int).Item("active"), Boolean)
+            lit_.Text = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("tempario"), String)
+            lit_.Selected = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("active"), Boolean)
             ' The row id kept in Value is what imbGuardar_Click writes back.
-            lit_.Value = CType(a_dtt_documentotempario.Rows.Item(li_int).Item("id"), String)
+            lit_.Value = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("id"), String)
             Me.cbl_.Items.Add(lit_)
         Next li_int
 
