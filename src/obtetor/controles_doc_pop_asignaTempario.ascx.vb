@@ -18,7 +18,7 @@ Partial Class controles_doc_pop_asignaTempario
 #Region "métodos sobrecargados"
     Public Overrides Sub s_establecerParametro(p_str As String)
         Dim li_int As Int16
-        Dim lit_ As ListItem
+        Dim lit_tempario As ListItem
         Dim li_idDocumento As Integer
         MyBase.s_establecerParametro(p_str)
 
@@ -28,12 +28,12 @@ Partial Class controles_doc_pop_asignaTempario
         m_dtt_documentoTempario = samm_datos.doc_documento_catalogo_tempario.f_dttdoc_documento_catalogo_temparios("id_documento=" & li_idDocumento, "", "id,active,[cat_catalogo.tempario_catalogo.tempario] as tempario", web.f_str_empresaActual("doc_documento_catalogo.tempario"))
         ' The Int16 counter makes CShort overflow past 32768 rows. An empty table skips the loop.
         For li_int = 0 To CShort(m_dtt_documentoTempario.Rows.Count - 1)
-            lit_ = New ListItem
-            lit_.Text = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("tempario"), String)
-            lit_.Selected = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("active"), Boolean)
+            lit_tempario = New ListItem
+            lit_tempario.Text = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("tempario"), String)
+            lit_tempario.Selected = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("active"), Boolean)
             ' The row id kept in Value is what imbGuardar_Click writes back.
-            lit_.Value = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("id"), String)
-            Me.cbl_.Items.Add(lit_)
+            lit_tempario.Value = CType(m_dtt_documentoTempario.Rows.Item(li_int).Item("id"), String)
+            Me.cbl_.Items.Add(lit_tempario)
         Next li_int
 
     End Sub
