@@ -44,9 +44,9 @@ Partial Class controles_doc_pop_componente
 #Region "métodos sobrecargados"
 
     Public Overrides Sub s_establecerParametro(p_str As String)
-        Dim loc_objeto As equ_equipo
+        Dim loc_equipo As equ_equipo
         Dim loc_documento As doc_documento_ot
-        Dim loce_equipo As cat_catalogo_equipo
+        Dim loc_catalogoEquipo As cat_catalogo_equipo
 
         MyBase.s_establecerParametro(p_str)
         ' A non-numeric parameter throws here. A value of 0 or less leaves the panel unloaded.
@@ -59,10 +59,10 @@ Partial Class controles_doc_pop_componente
 
             'se carga el objeto equipo para actualizar los datos de horómetro
 
-            loc_objeto = New equ_equipo(loc_documento.a_int_id_equipo, web.f_int_usuarioActual())
-            loce_equipo = New cat_catalogo_equipo(loc_objeto.a_int_id_catalogo_equipo, web.f_int_usuarioActual())
+            loc_equipo = New equ_equipo(loc_documento.a_int_id_equipo, web.f_int_usuarioActual())
+            loc_catalogoEquipo = New cat_catalogo_equipo(loc_equipo.a_int_id_catalogo_equipo, web.f_int_usuarioActual())
 
-            If loce_equipo.a_bol_manejaHorometro Then
+            If loc_catalogoEquipo.a_bol_manejaHorometro Then
                 Me.Label4.Visible = True
                 Me.txt_horometro.Visible = True
                 Me.rfv.Enabled = True
@@ -85,7 +85,7 @@ Partial Class controles_doc_pop_componente
                 txt_horometro.Attributes("onkeypress") = "javascript:pulsaNumero(event,this.id);"
             End If
 
-            Me.lbl_equipo.Text = loc_objeto.a_str_equipo_serial
+            Me.lbl_equipo.Text = loc_equipo.a_str_equipo_serial
         End If
 
     End Sub
