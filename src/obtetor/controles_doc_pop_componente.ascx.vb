@@ -30,7 +30,7 @@ Partial Class controles_doc_pop_componente
 #Region "métodos del formulario"
 
     Protected Sub bti_montar_Click(sender As Object, e As System.Web.UI.ImageClickEventArgs) Handles bti_montar.Click
-        If Page.IsValid Then s_actualizarEquipo(CType(bus_equipo.ValorSeleccionado, Integer))
+        If Page.IsValid Then s_actualizarEquipo(bus_equipo.ValorSeleccionado)
     End Sub
 
     Protected Sub bti_desmontar_Click(sender As Object, e As System.Web.UI.ImageClickEventArgs) Handles bti_desmontar.Click
