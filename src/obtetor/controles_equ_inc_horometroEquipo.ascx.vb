@@ -30,7 +30,7 @@ Partial Class controles_equ_inc_horometroEquipo
     ''' This is backed by ViewState. It reads 0 until first set, and s_enlazar sets it to -1,
     ''' meaning no trace is selected.
     ''' </summary>
-    Public Property a_int_indiceSeleccionado() As Integer
+    Public Property a_int_idTrazaSeleccionada() As Integer
         Get
             Return CInt(ViewState("a_int_indiceSeleccionado"))
         End Get
@@ -85,7 +85,7 @@ Partial Class controles_equ_inc_horometroEquipo
     Protected Sub btiAceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btiAceptar.Click
         lblmensaje.Text = ""
         If Not Page.IsValid Then Return
-        If a_int_indiceSeleccionado = -1 Then
+        If a_int_idTrazaSeleccionada = -1 Then
             ' Label1's text doubles as the mode flag. s_controlesNuevo, s_controlesBuscar and
             ' s_controlesEditar set it, so any change to those resource texts or labels changes
             ' this branch. In search mode, accepting only rebinds with the current filters.
@@ -103,9 +103,9 @@ Partial Class controles_equ_inc_horometroEquipo
                 s_bindGrilla()
             End If
         Else
-            ' a_int_indiceSeleccionado holds the trace id taken from lbl_id, not a grid row index.
+            ' The selected trace's id was taken from lbl_id when its row was selected.
             ' The record's existing document id is passed along with it.
-            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_indiceSeleccionado, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_indiceSeleccionado, -1).a_int_id_documento)
+            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_idTrazaSeleccionada, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_idTrazaSeleccionada, -1).a_int_id_documento)
             If lblmensaje.Text = "" Then
                 s_controlesBuscar(True)
                 s_bindGrilla()
@@ -258,7 +258,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
         ' A non-empty result is an error message. In that case the selection is kept so the user
         ' can see which record failed.
-        l_str_resultado = Equipo.f_str_eliminarTraza(a_int_indiceSeleccionado, a_int_idRegistro, web.f_int_usuarioActual)
+        l_str_resultado = Equipo.f_str_eliminarTraza(a_int_idTrazaSeleccionada, a_int_idRegistro, web.f_int_usuarioActual)
         If l_str_resultado = "" Then
             s_deseleccionarRegistro()
             s_controlesBuscar(True)
@@ -270,7 +270,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
     Public Sub s_deseleccionarRegistro()
         grd_horometro.SelectedIndex = -1
-        a_int_indiceSeleccionado = -1
+        a_int_idTrazaSeleccionada = -1
     End Sub
 
     Public Sub s_bindGrilla()
@@ -365,7 +365,7 @@ Partial Class controles_equ_inc_horometroEquipo
     End Sub
 
     Private Sub s_establecerTrazaSeleccionada(ByVal p_int_idTraza As Integer)
-        a_int_indiceSeleccionado = p_int_idTraza
+        a_int_idTrazaSeleccionada = p_int_idTraza
         Dim l_equ_trazabilidad As New capadatos.samm_datos.equ_trazabilidad(p_int_idTraza, web.f_int_usuarioActual)
         txtNuevoHorometro.Text = l_equ_trazabilidad.a_dbl_horometro
         fecFecha.FechaSeleccionada = l_equ_trazabilidad.a_dat_fecha_ff
