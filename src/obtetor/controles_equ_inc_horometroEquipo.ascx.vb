@@ -144,7 +144,7 @@ Partial Class controles_equ_inc_horometroEquipo
             For i = 2 To 4
                 ' Only cells 2 to 4 post back "Select$<row>", which raises SelectedIndexChanging.
                 ' The origin links and the delete image keep their own click behaviour.
-                e.Row.Cells(i).Attributes("OnClick") = Page.ClientScript.GetPostBackClientHyperlink(CType(grd_horometro, Control), "Select$" & e.Row.RowIndex)
+                e.Row.Cells(i).Attributes("OnClick") = Page.ClientScript.GetPostBackClientHyperlink(grd_horometro, "Select$" & e.Row.RowIndex)
             Next
 
             Dim l_dis_evento As capadatos.samm_datos.dis_evento
@@ -169,9 +169,9 @@ Partial Class controles_equ_inc_horometroEquipo
                 ' is compared. For example, with 06:00 configured, an event starting at 02:30 on
                 ' 15/03 links to 14/03.
                 If l_dis_evento.a_dat_fechaHoraInicio_ff.Hour < CDate(Aplicacion.f_str_parametroGeneral(enu_config.cerca_inicio_dia_evento_ots.ToString, "ots", web.f_str_empresaActual("gen_config"))).Hour Then
-                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & CInt(l_dis_evento.a_int_id_equipo) & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff.AddDays(-1), "dd/MM/yyyy")
+                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & l_dis_evento.a_int_id_equipo & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff.AddDays(-1), "dd/MM/yyyy")
                 Else
-                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & CInt(l_dis_evento.a_int_id_equipo) & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff, "dd/MM/yyyy")
+                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & l_dis_evento.a_int_id_equipo & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff, "dd/MM/yyyy")
                 End If
                 l_str_mostrar = web.f_str_textoDesdeArchivoRecurso("res_metadata", "dis_evento_evento") & " " & Server.HtmlEncode(l_dis_evento.a_str_evento) & "<br/>"
                 l_bol_esNuevo = False
@@ -183,7 +183,7 @@ Partial Class controles_equ_inc_horometroEquipo
                 l_ort_reporteTecnico = New capadatos.samm_datos.ort_reporteTecnico(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
                 l_hyp_link.ToolTip = IIf(l_ort_reporteTecnico.a_str_numero <> "", l_ort_reporteTecnico.a_str_numero, l_ort_reporteTecnico.a_str_trabajos)
                 l_hyp_link.Text = "REP"
-                l_hyp_link.NavigateUrl = "../../forms/ort/ort_reporteTecnico.aspx?rt=" & CInt(l_ort_reporteTecnico.a_int_id) & "&n=4"
+                l_hyp_link.NavigateUrl = "../../forms/ort/ort_reporteTecnico.aspx?rt=" & l_ort_reporteTecnico.a_int_id & "&n=4"
                 l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_reportetecnico") & " " & Server.HtmlEncode(l_ort_reporteTecnico.a_str_trabajos) & "<br/>"
                 l_bol_esNuevo = False
             End If
@@ -208,9 +208,9 @@ Partial Class controles_equ_inc_horometroEquipo
             l_hyp_link = CType(e.Row.FindControl("hyp_alquiler"), HyperLink)
             If l_hyp_link.Visible Then
                 l_doc_documento_alquiler = New capadatos.samm_datos.doc_documento_alquiler(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
-                l_hyp_link.Text = Server.HtmlEncode(CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero)
-                l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_alquiler.aspx?id=" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_id
-                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero) & "<br/>"
+                l_hyp_link.Text = Server.HtmlEncode(l_doc_documento_alquiler.a_str_prefijo & "-" & l_doc_documento_alquiler.a_int_documento_numero)
+                l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_alquiler.aspx?id=" & l_doc_documento_alquiler.a_int_id
+                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & l_doc_documento_alquiler.a_str_prefijo & "-" & l_doc_documento_alquiler.a_int_documento_numero) & "<br/>"
                 l_bol_esNuevo = False
             End If
 
