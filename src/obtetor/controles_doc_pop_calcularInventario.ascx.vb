@@ -3,7 +3,6 @@ Imports System.Data
 Imports samm_web
 Imports capadatos
 Imports capadatos.samm_datos
-Imports samm
 Imports System.Web.UI.WebControls
 
 ''' <summary>
@@ -54,14 +53,14 @@ Public Class controles_doc_pop_calcularInventario
     '''<summary>
     '''se utiliza para almacenar en el viewstate el valor de la clave del registro a trabajar
     '''</summary>
-    Public Property m_int_idDocumento() As Integer
+    Public Property a_int_idDocumento() As Integer
         Get
             ' The document id is kept in ViewState so it survives postbacks. If it was never set,
             ' it reads as 0.
             Return Me.ViewState("m_int_idDocumento")
         End Get
-        Set(ByVal con_idConsignacion As Integer)
-            Me.ViewState("m_int_idDocumento") = con_idConsignacion
+        Set(ByVal p_int_valor As Integer)
+            Me.ViewState("m_int_idDocumento") = p_int_valor
         End Set
     End Property
 
@@ -70,11 +69,11 @@ Public Class controles_doc_pop_calcularInventario
     ''' </summary>
     Public Overrides Sub s_establecerParametro(ByVal p_str As String)
         'obtener id recibido desde la pagina de definicion del componente
-        m_int_idDocumento = p_str
+        a_int_idDocumento = p_str
 
         MyBase.s_establecerParametro(p_str)
         a_obj_pop.a_str_parametro = p_str
-        ' The grid queries filter by m_int_idDocumento, so it must be set before loading.
+        ' The grid queries filter by a_int_idDocumento, so it must be set before loading.
         s_funcionCargarGrilla()
     End Sub
 
@@ -82,7 +81,7 @@ Public Class controles_doc_pop_calcularInventario
     ''' Le carga los datos a la grilla
     ''' </summary>
     Public Sub s_funcionCargarGrilla()
-        Dim dtt_doc_itemdocumento As DataTable = doc_itemDocumento.f_dttdoc_itemDocumentos("active = 1  and id_documento=" & m_int_idDocumento, "", "", web.f_str_empresaActual)
+        Dim dtt_doc_itemdocumento As DataTable = doc_itemDocumento.f_dttdoc_itemDocumentos("active = 1  and id_documento=" & a_int_idDocumento, "", "", web.f_str_empresaActual)
         dtt_doc_itemdocumento.Columns.Add(New DataColumn("cantidad_ajuste", GetType(Integer)))
         dtt_doc_itemdocumento.Columns("cantidad_ajuste").DefaultValue = 0
         grv_programacion.DataSource = dtt_doc_itemdocumento
@@ -103,14 +102,14 @@ Public Class controles_doc_pop_calcularInventario
             lbl_mensaje = CType(fil.FindControl("lbl_mensaje"), Label)
             lbl_id = CType(fil.FindControl("lbl_id"), Label)
             Dim doc_itemDocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
-            Dim dtt_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & m_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+            Dim dtv_cat_cat_bod As New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
             ' The query returns warehouse rows for every catalog in the document. This filter
             ' keeps only the current item's catalog.
-            dtt_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemDocumentoTemp.a_int_id_catalogo
-            If dtt_cat_cat_bod.Count > 0 Then
+            dtv_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemDocumentoTemp.a_int_id_catalogo
+            If dtv_cat_cat_bod.Count > 0 Then
                 ' An id_bodega of 0 counts as no warehouse. Only the first matching row is
                 ' checked.
-                If dtt_cat_cat_bod(0)("id_bodega") = 0 Then
+                If dtv_cat_cat_bod(0)("id_bodega") = 0 Then
                     lbl_mensaje.Visible = True
                     lbl_mensaje.Text = "No tiene bodega el catalogo"
                     txt_cantidadPlaneado.Enabled = False
@@ -134,11 +133,11 @@ Public Class controles_doc_pop_calcularInventario
     ''' quantity from planned to executed on the item and writes the outcome to the row's message.
     ''' </summary>
     Protected Sub bti_aceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles bti_aceptar.Click
-        Dim cantitadAjuste As Double
+        Dim l_dbl_cantidadAjuste As Double
         Dim lbl_cantidadAjuste As Label
         Dim txt_cantidadPlaneado As TextBox
         Dim lbl_cantidadPlaneada As Label
-        Dim lbl_string As String
+        Dim l_str_resultado As String
         Dim lbl_id As Label
         Dim lbl_mensaje As Label
         For Each fil As GridViewRow In grv_programacion.Rows
@@ -147,59 +146,57 @@ Public Class controles_doc_pop_calcularInventario
             lbl_cantidadPlaneada = CType(fil.FindControl("lbl_cantidadPlaneada"), Label)
             lbl_id = CType(fil.FindControl("lbl_id"), Label)
             lbl_mensaje = CType(fil.FindControl("lbl_mensaje"), Label)
-            lbl_string = ""
+            l_str_resultado = ""
             ' Rows with an empty quantity are skipped, and their message stays as it was.
             If txt_cantidadPlaneado.Text <> "" Then
                 Dim doc_itemdocumentoTemp As New doc_itemDocumento(lbl_id.Text, samm_web.web.f_str_empresaActual)
-                Dim cat_catalogo_bodega As samm_datos.cat_catalogo_bodega
+                Dim l_obj_catalogoBodega As samm_datos.cat_catalogo_bodega
                 Dim dtt_cat_cat_bod As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & doc_itemdocumentoTemp.a_int_id_catalogo, "", "", samm_web.web.f_str_empresaActual)
                 ' Unlike the grid load, this query also selects id, which is needed below to load
-                ' each warehouse record.
-                Dim dtt_cat_cat_bod2 As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & m_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
-                dtt_cat_cat_bod2.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
-                If dtt_cat_cat_bod2.Count > 0 Then
+                ' the warehouse record.
+                Dim dtv_cat_cat_bod As DataView = New DataView(samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas("cat_catalogo_id_subtipocatalogo in (select id from view_cat_subtipoCatalogo where cat_tipocatalogo_afectaInventario=1) and id_catalogo in (select id_catalogo from view_doc_itemdocumento where id_documento=" & a_int_idDocumento & ")", "1", "id,id_catalogo,id_bodega,gen_bodega_bodega as bodega, existencia, disponible, reservado, enOrdenes", samm_web.web.f_str_empresaActual("cat_catalogo_bodega")))
+                dtv_cat_cat_bod.RowFilter = "id_catalogo=" & doc_itemdocumentoTemp.a_int_id_catalogo
+                If dtv_cat_cat_bod.Count > 0 Then
                     lbl_mensaje.Visible = False
-                    If dtt_cat_cat_bod2(0)("id_bodega") > 0 Then
-                        cantitadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                        lbl_cantidadAjuste.Text = cantitadAjuste
+                    If dtv_cat_cat_bod(0)("id_bodega") > 0 Then
+                        l_dbl_cantidadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                        lbl_cantidadAjuste.Text = l_dbl_cantidadAjuste
                         ' A negative entry is rejected before the range check, so no stock or item
                         ' values change.
                         If Convert.ToDouble(txt_cantidadPlaneado.Text) < 0 Then
                             lbl_mensaje.Visible = True
                             lbl_mensaje.Text = "La cantidad ejecutada no puede ser negativa"
-                        ElseIf cantitadAjuste >= 0 Then
+                        ElseIf l_dbl_cantidadAjuste >= 0 Then
                             ' Only the first warehouse row of this item's catalog, the one whose
                             ' id_bodega was checked above, has its existencia reduced by the executed
                             ' quantity. The item is updated in the same transaction, so both are saved
                             ' or neither is.
                             Dim l_cnn As Common.DbConnection = ConexionBD.f_cnn_abrir()
                             Dim l_tra As Common.DbTransaction = l_cnn.BeginTransaction()
-                            For i As Long = 0 To 0
-                                cat_catalogo_bodega = New samm_datos.cat_catalogo_bodega(dtt_cat_cat_bod2(i)("id"), samm_web.web.f_str_empresaActual)
-                                cat_catalogo_bodega.a_dbl_existencia = cat_catalogo_bodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                lbl_string = cat_catalogo_bodega.f_strActualizar(l_tra)
-                            Next
+                            l_obj_catalogoBodega = New samm_datos.cat_catalogo_bodega(dtv_cat_cat_bod(0)("id"), samm_web.web.f_str_empresaActual)
+                            l_obj_catalogoBodega.a_dbl_existencia = l_obj_catalogoBodega.a_dbl_existencia - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                            l_str_resultado = l_obj_catalogoBodega.f_strActualizar(l_tra)
                             ' The item is updated only when the warehouse update returned an empty
                             ' string, which this code treats as success. Any other text is shown
                             ' as the row message.
-                            If lbl_string = "" Then
+                            If l_str_resultado = "" Then
                                 ' Executed and planned quantities move by the same amount, so
                                 ' their sum stays constant. For example, executed 2, planned 10
                                 ' and an entry of 3 give executed 5 and planned 7.
                                 doc_itemdocumentoTemp.a_dbl_cantidadEjecutado = doc_itemdocumentoTemp.a_dbl_cantidadEjecutado + Convert.ToDouble(txt_cantidadPlaneado.Text)
                                 doc_itemdocumentoTemp.a_dbl_cantidadPlaneado = doc_itemdocumentoTemp.a_dbl_cantidadPlaneado - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                                lbl_string = doc_itemdocumentoTemp.f_strActualizar(l_tra)
-                                If lbl_string = "" Then
+                                l_str_resultado = doc_itemdocumentoTemp.f_strActualizar(l_tra)
+                                If l_str_resultado = "" Then
                                     l_tra.Commit()
                                     lbl_mensaje.Visible = True
                                     lbl_mensaje.Text = "se actualizo valores en bodega y items"
                                 Else
                                     lbl_mensaje.Visible = True
-                                    lbl_mensaje.Text = lbl_string
+                                    lbl_mensaje.Text = l_str_resultado
                                 End If
                             Else
                                 lbl_mensaje.Visible = True
-                                lbl_mensaje.Text = lbl_string
+                                lbl_mensaje.Text = l_str_resultado
                             End If
                             ' Closed without Commit, the connection rolls back what was written.
                             l_cnn.Dispose()
@@ -210,8 +207,8 @@ Public Class controles_doc_pop_calcularInventario
                     Else
                         ' Without a warehouse, the adjustment is still shown, but nothing is
                         ' saved.
-                        cantitadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
-                        lbl_cantidadAjuste.Text = cantitadAjuste
+                        l_dbl_cantidadAjuste = Convert.ToDouble(lbl_cantidadPlaneada.Text) - Convert.ToDouble(txt_cantidadPlaneado.Text)
+                        lbl_cantidadAjuste.Text = l_dbl_cantidadAjuste
                         lbl_mensaje.Visible = True
                         lbl_mensaje.Text = "No tiene bodega el catalogo"
                     End If

@@ -30,7 +30,7 @@ Partial Class controles_equ_inc_horometroEquipo
     ''' This is backed by ViewState. It reads 0 until first set, and s_enlazar sets it to -1,
     ''' meaning no trace is selected.
     ''' </summary>
-    Public Property a_int_indiceSeleccionado() As Integer
+    Public Property a_int_idTrazaSeleccionada() As Integer
         Get
             Return CInt(ViewState("a_int_indiceSeleccionado"))
         End Get
@@ -85,7 +85,7 @@ Partial Class controles_equ_inc_horometroEquipo
     Protected Sub btiAceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btiAceptar.Click
         lblmensaje.Text = ""
         If Not Page.IsValid Then Return
-        If a_int_indiceSeleccionado = -1 Then
+        If a_int_idTrazaSeleccionada = -1 Then
             ' Label1's text doubles as the mode flag. s_controlesNuevo, s_controlesBuscar and
             ' s_controlesEditar set it, so any change to those resource texts or labels changes
             ' this branch. In search mode, accepting only rebinds with the current filters.
@@ -103,9 +103,9 @@ Partial Class controles_equ_inc_horometroEquipo
                 s_bindGrilla()
             End If
         Else
-            ' a_int_indiceSeleccionado holds the trace id taken from lbl_id, not a grid row index.
+            ' The selected trace's id was taken from lbl_id when its row was selected.
             ' The record's existing document id is passed along with it.
-            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_indiceSeleccionado, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_indiceSeleccionado, -1).a_int_id_documento)
+            lblmensaje.Text = Equipo.f_str_actualizarHorometro(a_int_idRegistro, a_int_idTrazaSeleccionada, If(txtNuevoHorometro.Text = "", 0, CDbl(txtNuevoHorometro.Text)), fecFecha.FechaSeleccionada, web.f_int_usuarioActual, enu_tipoTraza.actualizar_horometro_ofr, "", New capadatos.samm_datos.equ_trazabilidad(a_int_idTrazaSeleccionada, -1).a_int_id_documento)
             If lblmensaje.Text = "" Then
                 s_controlesBuscar(True)
                 s_bindGrilla()
@@ -144,7 +144,7 @@ Partial Class controles_equ_inc_horometroEquipo
             For i = 2 To 4
                 ' Only cells 2 to 4 post back "Select$<row>", which raises SelectedIndexChanging.
                 ' The origin links and the delete image keep their own click behaviour.
-                e.Row.Cells(i).Attributes("OnClick") = Page.ClientScript.GetPostBackClientHyperlink(CType(grd_horometro, Control), "Select$" & e.Row.RowIndex)
+                e.Row.Cells(i).Attributes("OnClick") = Page.ClientScript.GetPostBackClientHyperlink(grd_horometro, "Select$" & e.Row.RowIndex)
             Next
 
             Dim l_dis_evento As capadatos.samm_datos.dis_evento
@@ -169,9 +169,9 @@ Partial Class controles_equ_inc_horometroEquipo
                 ' is compared. For example, with 06:00 configured, an event starting at 02:30 on
                 ' 15/03 links to 14/03.
                 If l_dis_evento.a_dat_fechaHoraInicio_ff.Hour < CDate(Aplicacion.f_str_parametroGeneral(enu_config.cerca_inicio_dia_evento_ots.ToString, "ots", web.f_str_empresaActual("gen_config"))).Hour Then
-                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & CInt(l_dis_evento.a_int_id_equipo) & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff.AddDays(-1), "dd/MM/yyyy")
+                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & l_dis_evento.a_int_id_equipo & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff.AddDays(-1), "dd/MM/yyyy")
                 Else
-                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & CInt(l_dis_evento.a_int_id_equipo) & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff, "dd/MM/yyyy")
+                    l_hyp_link.NavigateUrl = "../../forms/dis/evento.aspx?e=" & l_dis_evento.a_int_id_equipo & "&fec=" & Format(l_dis_evento.a_dat_fechaHoraInicio_ff, "dd/MM/yyyy")
                 End If
                 l_str_mostrar = web.f_str_textoDesdeArchivoRecurso("res_metadata", "dis_evento_evento") & " " & Server.HtmlEncode(l_dis_evento.a_str_evento) & "<br/>"
                 l_bol_esNuevo = False
@@ -183,7 +183,7 @@ Partial Class controles_equ_inc_horometroEquipo
                 l_ort_reporteTecnico = New capadatos.samm_datos.ort_reporteTecnico(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
                 l_hyp_link.ToolTip = IIf(l_ort_reporteTecnico.a_str_numero <> "", l_ort_reporteTecnico.a_str_numero, l_ort_reporteTecnico.a_str_trabajos)
                 l_hyp_link.Text = "REP"
-                l_hyp_link.NavigateUrl = "../../forms/ort/ort_reporteTecnico.aspx?rt=" & CInt(l_ort_reporteTecnico.a_int_id) & "&n=4"
+                l_hyp_link.NavigateUrl = "../../forms/ort/ort_reporteTecnico.aspx?rt=" & l_ort_reporteTecnico.a_int_id & "&n=4"
                 l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "ort_reportetecnico_reportetecnico") & " " & Server.HtmlEncode(l_ort_reporteTecnico.a_str_trabajos) & "<br/>"
                 l_bol_esNuevo = False
             End If
@@ -208,9 +208,9 @@ Partial Class controles_equ_inc_horometroEquipo
             l_hyp_link = CType(e.Row.FindControl("hyp_alquiler"), HyperLink)
             If l_hyp_link.Visible Then
                 l_doc_documento_alquiler = New capadatos.samm_datos.doc_documento_alquiler(CInt(l_hyp_link.Text), web.f_int_usuarioActual)
-                l_hyp_link.Text = Server.HtmlEncode(CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero)
-                l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_alquiler.aspx?id=" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_id
-                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_str_prefijo & "-" & CType(l_doc_documento_alquiler, capadatos.samm_datos.doc_documento).a_int_documento_numero) & "<br/>"
+                l_hyp_link.Text = Server.HtmlEncode(l_doc_documento_alquiler.a_str_prefijo & "-" & l_doc_documento_alquiler.a_int_documento_numero)
+                l_hyp_link.NavigateUrl = "../../forms/doc/doc_documento_alquiler.aspx?id=" & l_doc_documento_alquiler.a_int_id
+                l_str_mostrar &= web.f_str_textoDesdeArchivoRecurso("res_metadata", "equ_alquiler_alquiler") & " " & Server.HtmlEncode(l_doc_documento_alquiler.a_str_documento_alquiler & l_doc_documento_alquiler.a_str_prefijo & "-" & l_doc_documento_alquiler.a_int_documento_numero) & "<br/>"
                 l_bol_esNuevo = False
             End If
 
@@ -232,8 +232,6 @@ Partial Class controles_equ_inc_horometroEquipo
     End Sub
 
     Protected Sub grd_horometro_SelectedIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewSelectEventArgs) Handles grd_horometro.SelectedIndexChanging
-        Dim r_gvr_fila As GridViewRow
-        r_gvr_fila = grd_horometro.Rows(e.NewSelectedIndex)
         s_controlesEditar()
         ' The lbl_id text is converted implicitly to the Integer trace id. It then becomes the
         ' current selection, and its reading and date are loaded into the entry fields.
@@ -258,7 +256,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
         ' A non-empty result is an error message. In that case the selection is kept so the user
         ' can see which record failed.
-        l_str_resultado = Equipo.f_str_eliminarTraza(a_int_indiceSeleccionado, a_int_idRegistro, web.f_int_usuarioActual)
+        l_str_resultado = Equipo.f_str_eliminarTraza(a_int_idTrazaSeleccionada, a_int_idRegistro, web.f_int_usuarioActual)
         If l_str_resultado = "" Then
             s_deseleccionarRegistro()
             s_controlesBuscar(True)
@@ -270,7 +268,7 @@ Partial Class controles_equ_inc_horometroEquipo
 
     Public Sub s_deseleccionarRegistro()
         grd_horometro.SelectedIndex = -1
-        a_int_indiceSeleccionado = -1
+        a_int_idTrazaSeleccionada = -1
     End Sub
 
     Public Sub s_bindGrilla()
@@ -365,7 +363,7 @@ Partial Class controles_equ_inc_horometroEquipo
     End Sub
 
     Private Sub s_establecerTrazaSeleccionada(ByVal p_int_idTraza As Integer)
-        a_int_indiceSeleccionado = p_int_idTraza
+        a_int_idTrazaSeleccionada = p_int_idTraza
         Dim l_equ_trazabilidad As New capadatos.samm_datos.equ_trazabilidad(p_int_idTraza, web.f_int_usuarioActual)
         txtNuevoHorometro.Text = l_equ_trazabilidad.a_dbl_horometro
         fecFecha.FechaSeleccionada = l_equ_trazabilidad.a_dat_fecha_ff
