@@ -232,6 +232,8 @@ Partial Class controles_equ_inc_horometroEquipo
     End Sub
 
     Protected Sub grd_horometro_SelectedIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewSelectEventArgs) Handles grd_horometro.SelectedIndexChanging
+        Dim r_gvr_fila As GridViewRow
+        r_gvr_fila = grd_horometro.Rows(e.NewSelectedIndex)
         s_controlesEditar()
         ' The lbl_id text is converted implicitly to the Integer trace id. It then becomes the
         ' current selection, and its reading and date are loaded into the entry fields.
