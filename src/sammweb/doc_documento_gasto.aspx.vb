@@ -320,8 +320,8 @@ Public Class frm_doc_doc_documento_gasto
 
         Dim l_str_filtro As String = ""
 
-        Dim l_int_ter As Integer = Perfil.f_int_terceroAutenticado(CStr(f_int_usuarioActual()), f_str_empresaActual())
-        Dim l_str_suc As String = Perfil.f_str_sucursalAutenticado(CStr(f_int_usuarioActual()), f_str_empresaActual())
+        Dim l_int_ter As Integer = Perfil.f_int_terceroAutenticado(f_int_usuarioActual(), f_str_empresaActual())
+        Dim l_str_suc As String = Perfil.f_str_sucursalAutenticado(f_int_usuarioActual(), f_str_empresaActual())
 
         If e IsNot Nothing AndAlso TypeOf e Is CommandEventArgs Then
             If CType(e, CommandEventArgs).CommandName.ToLower = "actualizagrilla" Then
@@ -656,7 +656,7 @@ Public Class frm_doc_doc_documento_gasto
         'Actualiza el indice seleccionado por el registro de la grilla
         Me.a_int_idRegistroSeleccionado = CType(CType(e, CommandEventArgs).CommandArgument, Integer)
 
-        If Not IsPostBack And Request.QueryString("nc") = "1" And Not CType(Me.Tabs.FindControl("lnk_inc_comentarios"), Control) Is Nothing Then
+        If Not IsPostBack And Request.QueryString("nc") = "1" And Not Me.Tabs.FindControl("lnk_inc_comentarios") Is Nothing Then
             s_mostrarTab("inc_comentarios")
         Else
             s_mostrarTab(Right(m_mvw.Views(m_mvw.ActiveViewIndex).ID, m_mvw.Views(m_mvw.ActiveViewIndex).ID.Length - 4))
