@@ -698,8 +698,8 @@ Public Class frm_doc_doc_documento_gasto
             Dim l_dtt_funcionalidadOT As DataTable
             l_dtt_funcionalidadOT = gui_funcionalidad.f_dttgui_funcionalidades("nombreControl='doc_documento_ot' and esmenu=1 and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.tab, "", "id", f_str_empresaActual("gui_funcionalidad"))
 
-            Dim l_bla_botonesDelDoc As DataTable
-            l_bla_botonesDelDoc = gui_funcionalidad.f_dttgui_funcionalidades("id_funcionalidad=" & l_dtt_funcionalidadOT.Rows(0)("id") & " and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.comando, "", "id,nombreComando", f_str_empresaActual("gui_funcionalidad"))
+            Dim l_dtt_botonesDelDoc As DataTable
+            l_dtt_botonesDelDoc = gui_funcionalidad.f_dttgui_funcionalidades("id_funcionalidad=" & l_dtt_funcionalidadOT.Rows(0)("id") & " and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.comando, "", "id,nombreComando", f_str_empresaActual("gui_funcionalidad"))
 
             'Los botones que él permite modificar que son
             Dim l_str_botonesModificadosEnDoc As String()
@@ -711,7 +711,7 @@ Public Class frm_doc_doc_documento_gasto
 
             'Recorremos la tabla de comandos del documento
             'Si el comando no esta en la lista de botones modificados y no empieza por gen se oculta
-            For Each l_row As DataRow In l_bla_botonesDelDoc.Rows
+            For Each l_row As DataRow In l_dtt_botonesDelDoc.Rows
                 If Array.IndexOf(l_str_botonesModificadosEnDoc, l_row("nombreComando")) = -1 Then
                     If l_row("nombreComando").ToString.StartsWith("gen") = False Then
                         l_str_comando = l_str_comando & "," & l_row("nombreComando")
@@ -957,13 +957,13 @@ Public Class frm_doc_doc_documento_gasto
             Me.popup.a_str_titulo = Resources.res_etiquetas_ort.pop_registrarParametros
             Me.popup.a_str_control = "equ/" & _
                         p_str_comando.Split("|"c)(1) & ".ascx"
-            Dim l_ots As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
-            Me.popup.a_str_parametro = l_ots.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
+            Dim l_ot As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
+            Me.popup.a_str_parametro = l_ot.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
         End If
 
         If p_str_comando.Split("|"c)(1).ToLower = "pop_overhall" Then
-            Dim l_ots As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
-            Me.popup.a_str_parametro = l_ots.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
+            Dim l_ot As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
+            Me.popup.a_str_parametro = l_ot.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
         End If
 
         'Llamado al formulario de desmontaje del equipo
