@@ -173,13 +173,11 @@ Public Class frm_doc_doc_documento_gasto
             System.Web.UI.ScriptManager _
                 .RegisterClientScriptInclude(Page, GetType(Page), _
                 "barraHerramientas", _
-                "../../js/Interfaz/barraHerramientas.js" & _
-                "?" & Aplicacion.f_str_version)
+                "../../js/Interfaz/barraHerramientas.js?" & Aplicacion.f_str_version)
             System.Web.UI.ScriptManager _
                 .RegisterClientScriptInclude(Page, GetType(Page), _
                 "arbol", _
-                "../../js/interfaz/arbol.js" & _
-                "?" & Aplicacion.f_str_version)
+                "../../js/interfaz/arbol.js?" & Aplicacion.f_str_version)
         End If
 
         'Tomamos el nombre de la tabla
