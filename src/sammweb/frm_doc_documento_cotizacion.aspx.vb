@@ -221,8 +221,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         'Armar el link relacionado.
         If barraHerramientas.FindControl("imb_firmar") IsNot Nothing AndAlso _
-           CType(CType(barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen), _
-                 ImageButton).Enabled Then
+           CType(barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen).Enabled Then
             CType(Me.barraHerramientas.FindControl("lnk_firmar"), LinkButton).OnClientClick = _
                 "javascript: popup_ventanaNuevo('doc_documento_cotizacion','firma',null,null,'&qry=r=" & idReporte & "|id=" & Me.a_int_idRegistroSeleccionado & "|acep=1');return false;"
             CType(Me.barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen).OnClientClick = _
@@ -474,16 +473,16 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim td_celda2 As New TableCell
         Dim m_obj_documento_cotizacion As doc_documento_cotizacion
 
-        m_obj_documento_cotizacion = New doc_documento_cotizacion(CType(m_obj_documento, doc_documento).a_int_id, web.f_int_usuarioActual)
+        m_obj_documento_cotizacion = New doc_documento_cotizacion(m_obj_documento.a_int_id, web.f_int_usuarioActual)
 
-        If CType(m_obj_documento, doc_documento).a_dbl_trm <> 0 Then
+        If m_obj_documento.a_dbl_trm <> 0 Then
 
             td_celda2.Controls.Add(New LiteralControl("<span class='lbl_etiquetaInformacion'>"))
             td_celda2.Controls.Add(New LiteralControl(Resources.res_metadata.doc_documento_trm & ": "))
             td_celda2.Controls.Add(New LiteralControl("</span>"))
             td_celda2.Controls.Add(New LiteralControl("</br>"))
             td_celda2.Controls.Add(New LiteralControl("<span class='lbl_docResaltado'>"))
-            td_celda2.Controls.Add(New LiteralControl(CType(m_obj_documento, doc_documento).a_dbl_trm))
+            td_celda2.Controls.Add(New LiteralControl(m_obj_documento.a_dbl_trm))
             td_celda2.Controls.Add(New LiteralControl("</span>"))
             td_celda2.Controls.Add(New LiteralControl("</br>"))
 
@@ -690,7 +689,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 If CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
                     Me.Tabs.s_inhabilitarLinks()
                     s_mostrarTab("inc_datosEquipo")
-                    DirectCast(Me.Tabs, controles_generales_tabs).a_str_tabActivo = "inc_datosEquipo"
+                    Me.Tabs.a_str_tabActivo = "inc_datosEquipo"
                     Me.Tabs.s_habilitarTab(m_str_tabla)
                     Me.barraHerramientas.a_bln_inhabilitarTodos = True
                     Me.barraHerramientas.a_int_idDocumento = 0
