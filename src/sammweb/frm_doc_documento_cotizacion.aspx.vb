@@ -259,7 +259,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         Me.imbImprimir.OnClientClick = IIf(Not IsPostBack, "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", Me.imbImprimir.OnClientClick)
 
-        If (web.f_bln_empresaActualEsHoja()) Then
+        If web.f_bln_empresaActualEsHoja() Then
             Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
             Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
         Else
@@ -672,7 +672,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         str_filtro = ""
         str_filtroSucursal = ""
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs Then
             If CType(e, CommandEventArgs).CommandName.ToLower = "actualizagrilla" Then
                 str_filtro = CType(e, System.Web.UI.WebControls.CommandEventArgs).CommandArgument
                 'Se guarda el filtro solicitado por el usuario 
@@ -734,7 +734,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             End If
         End If
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
         ElseIf str_filtro Is Nothing Then
             Me.imbExportar.OnClientClick = "javascript: window.open('../../forms/general/exportarDatos.aspx?tbl=" & m_str_tabla & "&f=','_blank');return false;"
         Else
@@ -793,7 +793,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             If str_filtroEMP <> "" Then str_filtro &= " and " & str_filtroEMP
         End If
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
         Else
             CType(Page.Master.FindControl("upp_botones"), UpdatePanel).Update()
 
