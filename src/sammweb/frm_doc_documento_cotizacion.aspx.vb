@@ -549,7 +549,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim str_config As String
 
         int_cantidadViews = 0
-        dtt_funcionalidadesFormulario = gui_funcionalidad.f_dttgui_funcionalidades("id_tipofuncionalidad=" & 3 & " and nombreControl='" & m_str_tabla & "'", "", "", "")
+        dtt_funcionalidadesFormulario = gui_funcionalidad.f_dttgui_funcionalidades("id_tipofuncionalidad=" & enu_tipoFuncionalidad.tab & " and nombreControl='" & m_str_tabla & "'", "", "", "")
 
         If dtt_funcionalidadesFormulario.Rows.Count > 0 Then
             int_idFuncionalidad = CInt(dtt_funcionalidadesFormulario.Rows(0)("id"))
