@@ -471,9 +471,9 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim tbl_informacion2 As New Table
         Dim tr_fila2 As New TableRow
         Dim td_celda2 As New TableCell
-        Dim m_obj_documento_cotizacion As doc_documento_cotizacion
+        Dim obj_documentoCotizacion As doc_documento_cotizacion
 
-        m_obj_documento_cotizacion = New doc_documento_cotizacion(m_obj_documento.a_int_id, web.f_int_usuarioActual)
+        obj_documentoCotizacion = New doc_documento_cotizacion(m_obj_documento.a_int_id, web.f_int_usuarioActual)
 
         If m_obj_documento.a_dbl_trm <> 0 Then
 
@@ -650,7 +650,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     End Sub
 
     Public Sub s_enlazarGrilla(ByVal sender As Object, ByVal e As EventArgs)
-        Dim bl_ordena As String
+        Dim str_filtroAvanzado As String
         Dim bln_filtroAvanzado_estado As Boolean
         Dim bln_esCliente As Boolean
         Dim bln_esProveedor As Boolean
@@ -699,23 +699,23 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                     s_seleccionarItemGrilla(Me, New System.Web.UI.WebControls.CommandEventArgs("", CType(e, CommandEventArgs).CommandArgument.ToString().Remove(0, 10)))
                 End If
             ElseIf CType(e, CommandEventArgs).CommandName = "filtroAvanzado" Then
-                bl_ordena = CType(e, CommandEventArgs).CommandArgument
-                If bl_ordena <> "" Then
-                    bln_filtroAvanzado_estado = Boolean.Parse(bl_ordena.Split("@")(2).TrimStart)
-                    Me.griPrincipal.a_str_mensajeFiltro = bl_ordena.Split("@")(1)
-                    bl_ordena = bl_ordena.Split("@")(0)
+                str_filtroAvanzado = CType(e, CommandEventArgs).CommandArgument
+                If str_filtroAvanzado <> "" Then
+                    bln_filtroAvanzado_estado = Boolean.Parse(str_filtroAvanzado.Split("@")(2).TrimStart)
+                    Me.griPrincipal.a_str_mensajeFiltro = str_filtroAvanzado.Split("@")(1)
+                    str_filtroAvanzado = str_filtroAvanzado.Split("@")(0)
                     If Request.QueryString("st") <> "" Then
                         Me.griPrincipal.a_str_mensajeFiltro &= "," & Resources.res_metadata.cat_subtipocatalogo_subtipocatalogo & " = " & New cat_subtipoCatalogo(CInt(Request.QueryString("st")), web.f_int_usuarioActual).a_str_subtipoCatalogo
                     End If
 
                     If bln_filtroAvanzado_estado Then
                         If t_str_filtroFormulario <> Nothing Then
-                            str_filtro = bl_ordena & " and " & t_str_filtroFormulario
+                            str_filtro = str_filtroAvanzado & " and " & t_str_filtroFormulario
                         Else
-                            str_filtro = bl_ordena
+                            str_filtro = str_filtroAvanzado
                         End If
                     Else
-                        str_filtro = bl_ordena
+                        str_filtro = str_filtroAvanzado
                     End If
                 End If
             End If
@@ -871,10 +871,10 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             If CType(e, CommandEventArgs).CommandName = "aceptarConfirmar" Then
                 If CType(e, CommandEventArgs).CommandArgument = "eliminar" Then
                     Dim str_resultado As String = ""
-                    Dim m_obj_documento_cotizacion As New doc_documento_cotizacion(web.f_int_usuarioActual)
-                    m_obj_documento_cotizacion.a_int_id = a_int_idRegistroSeleccionado
-                    m_obj_documento_cotizacion.a_bol_active = False
-                    str_resultado = m_obj_documento_cotizacion.f_strActivar(Nothing)
+                    Dim obj_documentoCotizacion As New doc_documento_cotizacion(web.f_int_usuarioActual)
+                    obj_documentoCotizacion.a_int_id = a_int_idRegistroSeleccionado
+                    obj_documentoCotizacion.a_bol_active = False
+                    str_resultado = obj_documentoCotizacion.f_strActivar(Nothing)
                     If str_resultado <> "" Then
                         Throw New Exception(str_resultado)
                     Else
@@ -938,8 +938,8 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
     Public Overrides Sub s_estableceGenerarDeOtroDoc()
         If Me.Request.QueryString("src") <> "" And Not Me.IsPostBack Then
-            Dim dtt_documentoOrigen As New doc_documento(CInt(Me.Request.QueryString("src")), -1)
-            If Documento.f_bln_puedeCrear(dtt_documentoOrigen, m_enu_tipoDocumento, web.f_str_empresaActual("doc_flujodocumento")) Then
+            Dim obj_documentoOrigen As New doc_documento(CInt(Me.Request.QueryString("src")), -1)
+            If Documento.f_bln_puedeCrear(obj_documentoOrigen, m_enu_tipoDocumento, web.f_str_empresaActual("doc_flujodocumento")) Then
                 a_int_idRegistroSeleccionado = 0
                 m_obj_formulario.a_int_idRegistroSeleccionado = 0
                 m_obj_formulario.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
@@ -951,7 +951,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     Private Function f_str_filtroCotizacionesXasesor() As String
         Dim str_filtro As String
         Dim seg_usuarioActivo As New seg_usuario(web.f_int_usuarioActual, -1)
-        Dim seg_cargo As New seg_cargo(seg_usuarioActivo.a_int_id_cargo, -1)
+        Dim seg_cargoUsuario As New seg_cargo(seg_usuarioActivo.a_int_id_cargo, -1)
 
         str_filtro = ""
 
@@ -960,7 +960,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             'Y es un usuario interno
             'Si se activa la configuración sólo ve las cotizaciones de sus clientes asociados, a menos que sea un coordinador administrativo que ve todas (porque les asigna el proyecto).
             If Aplicacion.f_str_parametroGeneral("CotClientesAsociados", "documentos", web.f_str_empresaActual("gen_config")) = "1" AndAlso _
-                Tercero.f_bol_escomercial(web.f_int_usuarioActual, web.f_str_empresaActual("seg_usuario")) AndAlso Not seg_cargo.a_bol_esAdministrativo Then
+                Tercero.f_bol_escomercial(web.f_int_usuarioActual, web.f_str_empresaActual("seg_usuario")) AndAlso Not seg_cargoUsuario.a_bol_esAdministrativo Then
 
                 str_filtro = "doc_documento_cotizacion_id_TERCERO_CLIENTE in (select id_tercero from ter_contacto where active=1 and id_usuario=" & web.f_int_usuarioActual() & ")"
 
