@@ -90,8 +90,8 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
     Protected Sub imbNuevo_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbNuevo.Click
         m_mvw.SetActiveView(m_mvw.FindControl("svw_" & m_str_tabla))
-        Dim obj As Object = m_mvw.Controls(m_mvw.ActiveViewIndex).FindControl(m_str_tabla)
-        CType(obj, formularioASCX).a_bln_atributoObligatorio = False
+        Dim obj_formulario As Object = m_mvw.Controls(m_mvw.ActiveViewIndex).FindControl(m_str_tabla)
+        CType(obj_formulario, formularioASCX).a_bln_atributoObligatorio = False
         a_int_idRegistroSeleccionado = 0
         s_estadoInicial()
         m_obj_formulario.Focus()
@@ -498,14 +498,14 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim dtt_configuracion As Data.DataTable
         Dim obj_metodo As Reflection.MethodInfo
         Dim obj_controlHijo As Object
-        Dim str_LlanadasComentarios As String
+        Dim str_tipoComunicacion As String
 
         'Revisa si el administrador quiere usar conversación o llamadas
         If m_str_tabla <> p_str_nombreControl Then
             dtt_configuracion = gen_config.f_dttgen_configes("modulo = 'documentos' and config = 'UsarHilosConversacion'", "eid", "id, config,valor", web.f_str_empresaActual)
-            str_LlanadasComentarios = dtt_configuracion.Rows(0).Item("valor").ToString
+            str_tipoComunicacion = dtt_configuracion.Rows(0).Item("valor").ToString
 
-            If str_LlanadasComentarios <> "" And str_LlanadasComentarios.Contains("False") Then
+            If str_tipoComunicacion <> "" And str_tipoComunicacion.Contains("False") Then
                 p_str_nombreControl = "inc_comentariosAnt"
             End If
         End If
