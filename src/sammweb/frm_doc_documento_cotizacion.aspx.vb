@@ -468,30 +468,30 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     End Function
 
     Public Function f_lbl_trm(ByVal p_int_id As Integer, ByVal p_bln_link As Boolean) As Table
-        Dim tbl_informacion2 As New Table
-        Dim tr_fila2 As New TableRow
-        Dim td_celda2 As New TableCell
+        Dim tbl_informacion As New Table
+        Dim tr_fila As New TableRow
+        Dim td_celda As New TableCell
         Dim obj_documentoCotizacion As doc_documento_cotizacion
 
         obj_documentoCotizacion = New doc_documento_cotizacion(m_obj_documento.a_int_id, web.f_int_usuarioActual)
 
         If m_obj_documento.a_dbl_trm <> 0 Then
 
-            td_celda2.Controls.Add(New LiteralControl("<span class='lbl_etiquetaInformacion'>"))
-            td_celda2.Controls.Add(New LiteralControl(Resources.res_metadata.doc_documento_trm & ": "))
-            td_celda2.Controls.Add(New LiteralControl("</span>"))
-            td_celda2.Controls.Add(New LiteralControl("</br>"))
-            td_celda2.Controls.Add(New LiteralControl("<span class='lbl_docResaltado'>"))
-            td_celda2.Controls.Add(New LiteralControl(m_obj_documento.a_dbl_trm))
-            td_celda2.Controls.Add(New LiteralControl("</span>"))
-            td_celda2.Controls.Add(New LiteralControl("</br>"))
+            td_celda.Controls.Add(New LiteralControl("<span class='lbl_etiquetaInformacion'>"))
+            td_celda.Controls.Add(New LiteralControl(Resources.res_metadata.doc_documento_trm & ": "))
+            td_celda.Controls.Add(New LiteralControl("</span>"))
+            td_celda.Controls.Add(New LiteralControl("</br>"))
+            td_celda.Controls.Add(New LiteralControl("<span class='lbl_docResaltado'>"))
+            td_celda.Controls.Add(New LiteralControl(m_obj_documento.a_dbl_trm))
+            td_celda.Controls.Add(New LiteralControl("</span>"))
+            td_celda.Controls.Add(New LiteralControl("</br>"))
 
-            tr_fila2.Controls.Add(td_celda2)
+            tr_fila.Controls.Add(td_celda)
         End If
 
-        tbl_informacion2.Controls.Add(tr_fila2)
+        tbl_informacion.Controls.Add(tr_fila)
 
-        Return tbl_informacion2
+        Return tbl_informacion
     End Function
 
     Protected Sub s_mostrarTab(ByVal p_str_nombreControl As String)
