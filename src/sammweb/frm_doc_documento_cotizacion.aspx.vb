@@ -344,9 +344,9 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim tbl_informacion As New Table
         Dim tr_fila As New TableRow
         Dim td_celda As New TableCell
-        Dim lbl_estado As Label
+        Dim lbl_titulo As Label
         Dim lbl_documento As Label
-        Dim lbl_docPrincipal As Label
+        Dim lbl_trm As Label
 
         'Si aun no existe el documento, se crea
         If m_obj_documento Is Nothing AndAlso a_int_idRegistroSeleccionado > 0 Then
@@ -361,17 +361,17 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tr_fila.Controls.Add(f_tr_estadoDocumentoMovil(m_obj_documento))
 
                 lbl_documento = New Label
-                lbl_estado = New Label
-                lbl_docPrincipal = New Label
+                lbl_titulo = New Label
+                lbl_trm = New Label
 
                 'Se le asigna el css
                 lbl_documento.CssClass = "lbl_textoInformacion"
-                lbl_estado.CssClass = "lbl_etiquetaInformacion"
-                lbl_docPrincipal.CssClass = "lbl_etiquetaInformacion"
+                lbl_titulo.CssClass = "lbl_etiquetaInformacion"
+                lbl_trm.CssClass = "lbl_etiquetaInformacion"
 
                 'Se llenan los controles
-                lbl_estado.Text = Resources.res_metadata.doc_documento_documento & ": "
-                lbl_docPrincipal.Text = Resources.res_metadata.doc_documento_trm & ": "
+                lbl_titulo.Text = Resources.res_metadata.doc_documento_documento & ": "
+                lbl_trm.Text = Resources.res_metadata.doc_documento_trm & ": "
 
                 td_celda = New TableCell
 
@@ -380,7 +380,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tr_fila.Controls.Add(td_celda)
 
                 td_celda = New TableCell
-                td_celda.Controls.Add(lbl_estado)
+                td_celda.Controls.Add(lbl_titulo)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
                 td_celda.Controls.Add(lbl_documento)
                 tr_fila.Controls.Add(td_celda)
@@ -414,9 +414,9 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim tbl_informacion As New Table
         Dim tr_fila As New TableRow
         Dim td_celda As New TableCell
-        Dim lbl_estado As Label
+        Dim lbl_titulo As Label
         Dim lbl_documento As Label
-        Dim lbl_docPrincipal As Label
+        Dim lbl_trm As Label
 
         'Si aun no existe el documento, se crea
         If m_obj_documento Is Nothing AndAlso a_int_idRegistroSeleccionado > 0 Then
@@ -431,21 +431,21 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tbl_informacion.Controls.Add(f_tr_estadoDocumento(m_obj_documento))
 
                 lbl_documento = New Label
-                lbl_estado = New Label
-                lbl_docPrincipal = New Label
+                lbl_titulo = New Label
+                lbl_trm = New Label
 
                 'Se le asigna el css
                 lbl_documento.CssClass = "lbl_textoInformacion"
-                lbl_estado.CssClass = "lbl_etiquetaInformacion"
-                lbl_docPrincipal.CssClass = "lbl_etiquetaInformacion"
+                lbl_titulo.CssClass = "lbl_etiquetaInformacion"
+                lbl_trm.CssClass = "lbl_etiquetaInformacion"
 
                 'Se llenan los controles
-                lbl_estado.Text = Resources.res_metadata.doc_documento_documento & ": "
-                lbl_docPrincipal.Text = Resources.res_metadata.doc_documento_trm & ": "
+                lbl_titulo.Text = Resources.res_metadata.doc_documento_documento & ": "
+                lbl_trm.Text = Resources.res_metadata.doc_documento_trm & ": "
                 lbl_documento.Text = .a_str_documento
                 td_celda.Controls.Add(f_lbl_numeroDoc(a_int_idRegistroSeleccionado, False))
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
-                td_celda.Controls.Add(lbl_estado)
+                td_celda.Controls.Add(lbl_titulo)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
                 td_celda.Controls.Add(lbl_documento)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
