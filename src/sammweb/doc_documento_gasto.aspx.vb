@@ -922,7 +922,7 @@ Public Class frm_doc_doc_documento_gasto
 
 
     'Este procedimiento reinicia el formulario cuando se ordena la grilla.
-    Public Sub s_ordernarGrilla(ByVal sender As Object, ByVal e As EventArgs) Handles griPrincipal.Ordenar
+    Public Sub s_ordenarGrilla(ByVal sender As Object, ByVal e As EventArgs) Handles griPrincipal.Ordenar
         s_estadoInicial()
     End Sub
 

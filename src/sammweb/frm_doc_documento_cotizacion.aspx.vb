@@ -229,7 +229,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         End If
     End Sub
 
-    Public Sub s_ordernarGrilla(ByVal sender As Object, ByVal e As System.EventArgs) Handles griPrincipal.Ordenar
+    Public Sub s_ordenarGrilla(ByVal sender As Object, ByVal e As System.EventArgs) Handles griPrincipal.Ordenar
         s_estadoInicial()
     End Sub
 
