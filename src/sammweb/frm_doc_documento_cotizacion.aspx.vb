@@ -728,7 +728,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         If str_filtroCotizacionesXasesor <> "" Then
             If str_filtro = "" Then
-                str_filtro = IIf(str_filtro = "", str_filtroCotizacionesXasesor, "")
+                str_filtro = str_filtroCotizacionesXasesor
             Else
                 str_filtro = str_filtro & " and " & str_filtroCotizacionesXasesor
             End If
