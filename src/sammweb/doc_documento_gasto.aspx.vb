@@ -173,13 +173,11 @@ Public Class frm_doc_doc_documento_gasto
             System.Web.UI.ScriptManager _
                 .RegisterClientScriptInclude(Page, GetType(Page), _
                 "barraHerramientas", _
-                "../../js/Interfaz/barraHerramientas.js" & _
-                "?" & Aplicacion.f_str_version)
+                "../../js/Interfaz/barraHerramientas.js?" & Aplicacion.f_str_version)
             System.Web.UI.ScriptManager _
                 .RegisterClientScriptInclude(Page, GetType(Page), _
                 "arbol", _
-                "../../js/interfaz/arbol.js" & _
-                "?" & Aplicacion.f_str_version)
+                "../../js/interfaz/arbol.js?" & Aplicacion.f_str_version)
         End If
 
         'Tomamos el nombre de la tabla
@@ -320,8 +318,8 @@ Public Class frm_doc_doc_documento_gasto
 
         Dim l_str_filtro As String = ""
 
-        Dim l_int_ter As Integer = Perfil.f_int_terceroAutenticado(CStr(f_int_usuarioActual()), f_str_empresaActual())
-        Dim l_str_suc As String = Perfil.f_str_sucursalAutenticado(CStr(f_int_usuarioActual()), f_str_empresaActual())
+        Dim l_int_ter As Integer = Perfil.f_int_terceroAutenticado(f_int_usuarioActual(), f_str_empresaActual())
+        Dim l_str_suc As String = Perfil.f_str_sucursalAutenticado(f_int_usuarioActual(), f_str_empresaActual())
 
         If e IsNot Nothing AndAlso TypeOf e Is CommandEventArgs Then
             If CType(e, CommandEventArgs).CommandName.ToLower = "actualizagrilla" Then
@@ -656,7 +654,7 @@ Public Class frm_doc_doc_documento_gasto
         'Actualiza el indice seleccionado por el registro de la grilla
         Me.a_int_idRegistroSeleccionado = CType(CType(e, CommandEventArgs).CommandArgument, Integer)
 
-        If Not IsPostBack And Request.QueryString("nc") = "1" And Not CType(Me.Tabs.FindControl("lnk_inc_comentarios"), Control) Is Nothing Then
+        If Not IsPostBack And Request.QueryString("nc") = "1" And Not Me.Tabs.FindControl("lnk_inc_comentarios") Is Nothing Then
             s_mostrarTab("inc_comentarios")
         Else
             s_mostrarTab(Right(m_mvw.Views(m_mvw.ActiveViewIndex).ID, m_mvw.Views(m_mvw.ActiveViewIndex).ID.Length - 4))
@@ -698,8 +696,8 @@ Public Class frm_doc_doc_documento_gasto
             Dim l_dtt_funcionalidadOT As DataTable
             l_dtt_funcionalidadOT = gui_funcionalidad.f_dttgui_funcionalidades("nombreControl='doc_documento_ot' and esmenu=1 and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.tab, "", "id", f_str_empresaActual("gui_funcionalidad"))
 
-            Dim l_bla_botonesDelDoc As DataTable
-            l_bla_botonesDelDoc = gui_funcionalidad.f_dttgui_funcionalidades("id_funcionalidad=" & l_dtt_funcionalidadOT.Rows(0)("id") & " and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.comando, "", "id,nombreComando", f_str_empresaActual("gui_funcionalidad"))
+            Dim l_dtt_botonesDelDoc As DataTable
+            l_dtt_botonesDelDoc = gui_funcionalidad.f_dttgui_funcionalidades("id_funcionalidad=" & l_dtt_funcionalidadOT.Rows(0)("id") & " and id_tipoFuncionalidad=" & enu_tipoFuncionalidad.comando, "", "id,nombreComando", f_str_empresaActual("gui_funcionalidad"))
 
             'Los botones que él permite modificar que son
             Dim l_str_botonesModificadosEnDoc As String()
@@ -711,7 +709,7 @@ Public Class frm_doc_doc_documento_gasto
 
             'Recorremos la tabla de comandos del documento
             'Si el comando no esta en la lista de botones modificados y no empieza por gen se oculta
-            For Each l_row As DataRow In l_bla_botonesDelDoc.Rows
+            For Each l_row As DataRow In l_dtt_botonesDelDoc.Rows
                 If Array.IndexOf(l_str_botonesModificadosEnDoc, l_row("nombreComando")) = -1 Then
                     If l_row("nombreComando").ToString.StartsWith("gen") = False Then
                         l_str_comando = l_str_comando & "," & l_row("nombreComando")
@@ -924,7 +922,7 @@ Public Class frm_doc_doc_documento_gasto
 
 
     'Este procedimiento reinicia el formulario cuando se ordena la grilla.
-    Public Sub s_ordernarGrilla(ByVal sender As Object, ByVal e As EventArgs) Handles griPrincipal.Ordenar
+    Public Sub s_ordenarGrilla(ByVal sender As Object, ByVal e As EventArgs) Handles griPrincipal.Ordenar
         s_estadoInicial()
     End Sub
 
@@ -957,13 +955,13 @@ Public Class frm_doc_doc_documento_gasto
             Me.popup.a_str_titulo = Resources.res_etiquetas_ort.pop_registrarParametros
             Me.popup.a_str_control = "equ/" & _
                         p_str_comando.Split("|"c)(1) & ".ascx"
-            Dim l_ots As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
-            Me.popup.a_str_parametro = l_ots.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
+            Dim l_ot As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
+            Me.popup.a_str_parametro = l_ot.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
         End If
 
         If p_str_comando.Split("|"c)(1).ToLower = "pop_overhall" Then
-            Dim l_ots As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
-            Me.popup.a_str_parametro = l_ots.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
+            Dim l_ot As New doc_documento_ot(a_int_idRegistroSeleccionado, f_int_usuarioActual)
+            Me.popup.a_str_parametro = l_ot.a_int_id_equipo & "|" & a_int_idRegistroSeleccionado
         End If
 
         'Llamado al formulario de desmontaje del equipo

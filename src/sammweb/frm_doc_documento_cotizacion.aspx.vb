@@ -90,8 +90,8 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
     Protected Sub imbNuevo_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbNuevo.Click
         m_mvw.SetActiveView(m_mvw.FindControl("svw_" & m_str_tabla))
-        Dim obj As Object = m_mvw.Controls(m_mvw.ActiveViewIndex).FindControl(m_str_tabla)
-        CType(obj, formularioASCX).a_bln_atributoObligatorio = False
+        Dim obj_formulario As Object = m_mvw.Controls(m_mvw.ActiveViewIndex).FindControl(m_str_tabla)
+        CType(obj_formulario, formularioASCX).a_bln_atributoObligatorio = False
         a_int_idRegistroSeleccionado = 0
         s_estadoInicial()
         m_obj_formulario.Focus()
@@ -221,8 +221,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         'Armar el link relacionado.
         If barraHerramientas.FindControl("imb_firmar") IsNot Nothing AndAlso _
-           CType(CType(barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen), _
-                 ImageButton).Enabled Then
+           CType(barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen).Enabled Then
             CType(Me.barraHerramientas.FindControl("lnk_firmar"), LinkButton).OnClientClick = _
                 "javascript: popup_ventanaNuevo('doc_documento_cotizacion','firma',null,null,'&qry=r=" & idReporte & "|id=" & Me.a_int_idRegistroSeleccionado & "|acep=1');return false;"
             CType(Me.barraHerramientas.FindControl("imb_firmar"), controles.BotonImagen).OnClientClick = _
@@ -230,7 +229,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         End If
     End Sub
 
-    Public Sub s_ordernarGrilla(ByVal sender As Object, ByVal e As System.EventArgs) Handles griPrincipal.Ordenar
+    Public Sub s_ordenarGrilla(ByVal sender As Object, ByVal e As System.EventArgs) Handles griPrincipal.Ordenar
         s_estadoInicial()
     End Sub
 
@@ -260,7 +259,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         Me.imbImprimir.OnClientClick = IIf(Not IsPostBack, "javascript: popup_ventanaNuevo('" & m_str_tabla & "','imp');return false;", Me.imbImprimir.OnClientClick)
 
-        If (web.f_bln_empresaActualEsHoja()) Then
+        If web.f_bln_empresaActualEsHoja() Then
             Me.imbNuevo.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "crear")
             Me.imbCompartir.Enabled = obj_seguridad.f_bln_tienePermiso(Split(Me.Request.Path.Split("/")(Me.Request.Path.Split("/").Length - 1), ".aspx")(0), "compartir")
         Else
@@ -345,9 +344,9 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim tbl_informacion As New Table
         Dim tr_fila As New TableRow
         Dim td_celda As New TableCell
-        Dim lbl_estado As Label
+        Dim lbl_titulo As Label
         Dim lbl_documento As Label
-        Dim lbl_docPrincipal As Label
+        Dim lbl_trm As Label
 
         'Si aun no existe el documento, se crea
         If m_obj_documento Is Nothing AndAlso a_int_idRegistroSeleccionado > 0 Then
@@ -362,17 +361,17 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tr_fila.Controls.Add(f_tr_estadoDocumentoMovil(m_obj_documento))
 
                 lbl_documento = New Label
-                lbl_estado = New Label
-                lbl_docPrincipal = New Label
+                lbl_titulo = New Label
+                lbl_trm = New Label
 
                 'Se le asigna el css
                 lbl_documento.CssClass = "lbl_textoInformacion"
-                lbl_estado.CssClass = "lbl_etiquetaInformacion"
-                lbl_docPrincipal.CssClass = "lbl_etiquetaInformacion"
+                lbl_titulo.CssClass = "lbl_etiquetaInformacion"
+                lbl_trm.CssClass = "lbl_etiquetaInformacion"
 
                 'Se llenan los controles
-                lbl_estado.Text = Resources.res_metadata.doc_documento_documento & ": "
-                lbl_docPrincipal.Text = Resources.res_metadata.doc_documento_trm & ": "
+                lbl_titulo.Text = Resources.res_metadata.doc_documento_documento & ": "
+                lbl_trm.Text = Resources.res_metadata.doc_documento_trm & ": "
 
                 td_celda = New TableCell
 
@@ -381,7 +380,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tr_fila.Controls.Add(td_celda)
 
                 td_celda = New TableCell
-                td_celda.Controls.Add(lbl_estado)
+                td_celda.Controls.Add(lbl_titulo)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
                 td_celda.Controls.Add(lbl_documento)
                 tr_fila.Controls.Add(td_celda)
@@ -415,9 +414,9 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim tbl_informacion As New Table
         Dim tr_fila As New TableRow
         Dim td_celda As New TableCell
-        Dim lbl_estado As Label
+        Dim lbl_titulo As Label
         Dim lbl_documento As Label
-        Dim lbl_docPrincipal As Label
+        Dim lbl_trm As Label
 
         'Si aun no existe el documento, se crea
         If m_obj_documento Is Nothing AndAlso a_int_idRegistroSeleccionado > 0 Then
@@ -432,21 +431,21 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 tbl_informacion.Controls.Add(f_tr_estadoDocumento(m_obj_documento))
 
                 lbl_documento = New Label
-                lbl_estado = New Label
-                lbl_docPrincipal = New Label
+                lbl_titulo = New Label
+                lbl_trm = New Label
 
                 'Se le asigna el css
                 lbl_documento.CssClass = "lbl_textoInformacion"
-                lbl_estado.CssClass = "lbl_etiquetaInformacion"
-                lbl_docPrincipal.CssClass = "lbl_etiquetaInformacion"
+                lbl_titulo.CssClass = "lbl_etiquetaInformacion"
+                lbl_trm.CssClass = "lbl_etiquetaInformacion"
 
                 'Se llenan los controles
-                lbl_estado.Text = Resources.res_metadata.doc_documento_documento & ": "
-                lbl_docPrincipal.Text = Resources.res_metadata.doc_documento_trm & ": "
+                lbl_titulo.Text = Resources.res_metadata.doc_documento_documento & ": "
+                lbl_trm.Text = Resources.res_metadata.doc_documento_trm & ": "
                 lbl_documento.Text = .a_str_documento
                 td_celda.Controls.Add(f_lbl_numeroDoc(a_int_idRegistroSeleccionado, False))
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
-                td_celda.Controls.Add(lbl_estado)
+                td_celda.Controls.Add(lbl_titulo)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
                 td_celda.Controls.Add(lbl_documento)
                 td_celda.Controls.Add(New LiteralControl("<br/>"))
@@ -469,44 +468,44 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     End Function
 
     Public Function f_lbl_trm(ByVal p_int_id As Integer, ByVal p_bln_link As Boolean) As Table
-        Dim tbl_informacion2 As New Table
-        Dim tr_fila2 As New TableRow
-        Dim td_celda2 As New TableCell
-        Dim m_obj_documento_cotizacion As doc_documento_cotizacion
+        Dim tbl_informacion As New Table
+        Dim tr_fila As New TableRow
+        Dim td_celda As New TableCell
+        Dim obj_documentoCotizacion As doc_documento_cotizacion
 
-        m_obj_documento_cotizacion = New doc_documento_cotizacion(CType(m_obj_documento, doc_documento).a_int_id, web.f_int_usuarioActual)
+        obj_documentoCotizacion = New doc_documento_cotizacion(m_obj_documento.a_int_id, web.f_int_usuarioActual)
 
-        If CType(m_obj_documento, doc_documento).a_dbl_trm <> 0 Then
+        If m_obj_documento.a_dbl_trm <> 0 Then
 
-            td_celda2.Controls.Add(New LiteralControl("<span class='lbl_etiquetaInformacion'>"))
-            td_celda2.Controls.Add(New LiteralControl(Resources.res_metadata.doc_documento_trm & ": "))
-            td_celda2.Controls.Add(New LiteralControl("</span>"))
-            td_celda2.Controls.Add(New LiteralControl("</br>"))
-            td_celda2.Controls.Add(New LiteralControl("<span class='lbl_docResaltado'>"))
-            td_celda2.Controls.Add(New LiteralControl(CType(m_obj_documento, doc_documento).a_dbl_trm))
-            td_celda2.Controls.Add(New LiteralControl("</span>"))
-            td_celda2.Controls.Add(New LiteralControl("</br>"))
+            td_celda.Controls.Add(New LiteralControl("<span class='lbl_etiquetaInformacion'>"))
+            td_celda.Controls.Add(New LiteralControl(Resources.res_metadata.doc_documento_trm & ": "))
+            td_celda.Controls.Add(New LiteralControl("</span>"))
+            td_celda.Controls.Add(New LiteralControl("</br>"))
+            td_celda.Controls.Add(New LiteralControl("<span class='lbl_docResaltado'>"))
+            td_celda.Controls.Add(New LiteralControl(m_obj_documento.a_dbl_trm))
+            td_celda.Controls.Add(New LiteralControl("</span>"))
+            td_celda.Controls.Add(New LiteralControl("</br>"))
 
-            tr_fila2.Controls.Add(td_celda2)
+            tr_fila.Controls.Add(td_celda)
         End If
 
-        tbl_informacion2.Controls.Add(tr_fila2)
+        tbl_informacion.Controls.Add(tr_fila)
 
-        Return tbl_informacion2
+        Return tbl_informacion
     End Function
 
     Protected Sub s_mostrarTab(ByVal p_str_nombreControl As String)
         Dim dtt_configuracion As Data.DataTable
         Dim obj_metodo As Reflection.MethodInfo
         Dim obj_controlHijo As Object
-        Dim str_LlanadasComentarios As String
+        Dim str_tipoComunicacion As String
 
         'Revisa si el administrador quiere usar conversación o llamadas
         If m_str_tabla <> p_str_nombreControl Then
             dtt_configuracion = gen_config.f_dttgen_configes("modulo = 'documentos' and config = 'UsarHilosConversacion'", "eid", "id, config,valor", web.f_str_empresaActual)
-            str_LlanadasComentarios = dtt_configuracion.Rows(0).Item("valor").ToString
+            str_tipoComunicacion = dtt_configuracion.Rows(0).Item("valor").ToString
 
-            If str_LlanadasComentarios <> "" And str_LlanadasComentarios.Contains("False") Then
+            If str_tipoComunicacion <> "" And str_tipoComunicacion.Contains("False") Then
                 p_str_nombreControl = "inc_comentariosAnt"
             End If
         End If
@@ -550,7 +549,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         Dim str_config As String
 
         int_cantidadViews = 0
-        dtt_funcionalidadesFormulario = gui_funcionalidad.f_dttgui_funcionalidades("id_tipofuncionalidad=" & 3 & " and nombreControl='" & m_str_tabla & "'", "", "", "")
+        dtt_funcionalidadesFormulario = gui_funcionalidad.f_dttgui_funcionalidades("id_tipofuncionalidad=" & enu_tipoFuncionalidad.tab & " and nombreControl='" & m_str_tabla & "'", "", "", "")
 
         If dtt_funcionalidadesFormulario.Rows.Count > 0 Then
             int_idFuncionalidad = CInt(dtt_funcionalidadesFormulario.Rows(0)("id"))
@@ -651,7 +650,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     End Sub
 
     Public Sub s_enlazarGrilla(ByVal sender As Object, ByVal e As EventArgs)
-        Dim bl_ordena As String
+        Dim str_filtroAvanzado As String
         Dim bln_filtroAvanzado_estado As Boolean
         Dim bln_esCliente As Boolean
         Dim bln_esProveedor As Boolean
@@ -673,7 +672,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
         str_filtro = ""
         str_filtroSucursal = ""
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs Then
             If CType(e, CommandEventArgs).CommandName.ToLower = "actualizagrilla" Then
                 str_filtro = CType(e, System.Web.UI.WebControls.CommandEventArgs).CommandArgument
                 'Se guarda el filtro solicitado por el usuario 
@@ -690,7 +689,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                 If CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
                     Me.Tabs.s_inhabilitarLinks()
                     s_mostrarTab("inc_datosEquipo")
-                    DirectCast(Me.Tabs, controles_generales_tabs).a_str_tabActivo = "inc_datosEquipo"
+                    Me.Tabs.a_str_tabActivo = "inc_datosEquipo"
                     Me.Tabs.s_habilitarTab(m_str_tabla)
                     Me.barraHerramientas.a_bln_inhabilitarTodos = True
                     Me.barraHerramientas.a_int_idDocumento = 0
@@ -700,23 +699,23 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
                     s_seleccionarItemGrilla(Me, New System.Web.UI.WebControls.CommandEventArgs("", CType(e, CommandEventArgs).CommandArgument.ToString().Remove(0, 10)))
                 End If
             ElseIf CType(e, CommandEventArgs).CommandName = "filtroAvanzado" Then
-                bl_ordena = CType(e, CommandEventArgs).CommandArgument
-                If bl_ordena <> "" Then
-                    bln_filtroAvanzado_estado = Boolean.Parse(bl_ordena.Split("@")(2).TrimStart)
-                    Me.griPrincipal.a_str_mensajeFiltro = bl_ordena.Split("@")(1)
-                    bl_ordena = bl_ordena.Split("@")(0)
+                str_filtroAvanzado = CType(e, CommandEventArgs).CommandArgument
+                If str_filtroAvanzado <> "" Then
+                    bln_filtroAvanzado_estado = Boolean.Parse(str_filtroAvanzado.Split("@")(2).TrimStart)
+                    Me.griPrincipal.a_str_mensajeFiltro = str_filtroAvanzado.Split("@")(1)
+                    str_filtroAvanzado = str_filtroAvanzado.Split("@")(0)
                     If Request.QueryString("st") <> "" Then
                         Me.griPrincipal.a_str_mensajeFiltro &= "," & Resources.res_metadata.cat_subtipocatalogo_subtipocatalogo & " = " & New cat_subtipoCatalogo(CInt(Request.QueryString("st")), web.f_int_usuarioActual).a_str_subtipoCatalogo
                     End If
 
                     If bln_filtroAvanzado_estado Then
                         If t_str_filtroFormulario <> Nothing Then
-                            str_filtro = bl_ordena & " and " & t_str_filtroFormulario
+                            str_filtro = str_filtroAvanzado & " and " & t_str_filtroFormulario
                         Else
-                            str_filtro = bl_ordena
+                            str_filtro = str_filtroAvanzado
                         End If
                     Else
-                        str_filtro = bl_ordena
+                        str_filtro = str_filtroAvanzado
                     End If
                 End If
             End If
@@ -729,13 +728,13 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
         If str_filtroCotizacionesXasesor <> "" Then
             If str_filtro = "" Then
-                str_filtro = IIf(str_filtro = "", str_filtroCotizacionesXasesor, "")
+                str_filtro = str_filtroCotizacionesXasesor
             Else
                 str_filtro = str_filtro & " and " & str_filtroCotizacionesXasesor
             End If
         End If
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
         ElseIf str_filtro Is Nothing Then
             Me.imbExportar.OnClientClick = "javascript: window.open('../../forms/general/exportarDatos.aspx?tbl=" & m_str_tabla & "&f=','_blank');return false;"
         Else
@@ -794,7 +793,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             If str_filtroEMP <> "" Then str_filtro &= " and " & str_filtroEMP
         End If
 
-        If Not e Is Nothing AndAlso TypeOf (e) Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
+        If Not e Is Nothing AndAlso TypeOf e Is CommandEventArgs AndAlso CType(e, CommandEventArgs).CommandArgument.ToString().Contains("inc_datosEquipo") Then
         Else
             CType(Page.Master.FindControl("upp_botones"), UpdatePanel).Update()
 
@@ -872,10 +871,10 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             If CType(e, CommandEventArgs).CommandName = "aceptarConfirmar" Then
                 If CType(e, CommandEventArgs).CommandArgument = "eliminar" Then
                     Dim str_resultado As String = ""
-                    Dim m_obj_documento_cotizacion As New doc_documento_cotizacion(web.f_int_usuarioActual)
-                    m_obj_documento_cotizacion.a_int_id = a_int_idRegistroSeleccionado
-                    m_obj_documento_cotizacion.a_bol_active = False
-                    str_resultado = m_obj_documento_cotizacion.f_strActivar(Nothing)
+                    Dim obj_documentoCotizacion As New doc_documento_cotizacion(web.f_int_usuarioActual)
+                    obj_documentoCotizacion.a_int_id = a_int_idRegistroSeleccionado
+                    obj_documentoCotizacion.a_bol_active = False
+                    str_resultado = obj_documentoCotizacion.f_strActivar(Nothing)
                     If str_resultado <> "" Then
                         Throw New Exception(str_resultado)
                     Else
@@ -939,8 +938,8 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
 
     Public Overrides Sub s_estableceGenerarDeOtroDoc()
         If Me.Request.QueryString("src") <> "" And Not Me.IsPostBack Then
-            Dim dtt_documentoOrigen As New doc_documento(CInt(Me.Request.QueryString("src")), -1)
-            If Documento.f_bln_puedeCrear(dtt_documentoOrigen, m_enu_tipoDocumento, web.f_str_empresaActual("doc_flujodocumento")) Then
+            Dim obj_documentoOrigen As New doc_documento(CInt(Me.Request.QueryString("src")), -1)
+            If Documento.f_bln_puedeCrear(obj_documentoOrigen, m_enu_tipoDocumento, web.f_str_empresaActual("doc_flujodocumento")) Then
                 a_int_idRegistroSeleccionado = 0
                 m_obj_formulario.a_int_idRegistroSeleccionado = 0
                 m_obj_formulario.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
@@ -952,7 +951,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
     Private Function f_str_filtroCotizacionesXasesor() As String
         Dim str_filtro As String
         Dim seg_usuarioActivo As New seg_usuario(web.f_int_usuarioActual, -1)
-        Dim seg_cargo As New seg_cargo(seg_usuarioActivo.a_int_id_cargo, -1)
+        Dim seg_cargoUsuario As New seg_cargo(seg_usuarioActivo.a_int_id_cargo, -1)
 
         str_filtro = ""
 
@@ -961,7 +960,7 @@ Partial Class frm_doc_documento_cotizacion : Inherits FormularioDocumento
             'Y es un usuario interno
             'Si se activa la configuración sólo ve las cotizaciones de sus clientes asociados, a menos que sea un coordinador administrativo que ve todas (porque les asigna el proyecto).
             If Aplicacion.f_str_parametroGeneral("CotClientesAsociados", "documentos", web.f_str_empresaActual("gen_config")) = "1" AndAlso _
-                Tercero.f_bol_escomercial(web.f_int_usuarioActual, web.f_str_empresaActual("seg_usuario")) AndAlso Not seg_cargo.a_bol_esAdministrativo Then
+                Tercero.f_bol_escomercial(web.f_int_usuarioActual, web.f_str_empresaActual("seg_usuario")) AndAlso Not seg_cargoUsuario.a_bol_esAdministrativo Then
 
                 str_filtro = "doc_documento_cotizacion_id_TERCERO_CLIENTE in (select id_tercero from ter_contacto where active=1 and id_usuario=" & web.f_int_usuarioActual() & ")"
 
